@@ -1,0 +1,220 @@
+Public Class frmImportIPTV
+    Dim tb_riga_canaleIPTV As New List(Of canaleIPTV)
+
+    Private Sub frmImportIPTV_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        btDownload.Enabled = True
+        btApplica.Enabled = False
+        cmsSelezionaElementi.Enabled = False
+        cmsDeselezionaElementi.Enabled = False
+    End Sub
+
+    Private Sub btDownload_Click(sender As Object, e As EventArgs) Handles btDownload.Click
+        Dim NomeCanale As String = ""
+        Dim nomeCanaleSplit As String = ""
+        Dim nomeChannelSplit As String = ""
+        Dim urlChannelSplit As String = ""
+
+        OpenFileDialog1.InitialDirectory = "c:\\"
+        OpenFileDialog1.Filter = "iptv files (*.m3u)|*.m3u"
+        OpenFileDialog1.FilterIndex = 1
+        OpenFileDialog1.RestoreDirectory = True
+        OpenFileDialog1.ShowDialog()
+
+        ' An empty name means no file was chosen; the current list is left untouched.
+        If OpenFileDialog1.FileName = "" Then Exit Sub
+
+        ' A new file replaces the previous entries rather than appending to them.
+        tb_riga_canaleIPTV.Clear()
+
+        Try
+            Cursor = Cursors.WaitCursor
+
+            Dim fileName As String = OpenFileDialog1.FileName
+
+            Dim fileContent As String = System.IO.File.ReadAllText(fileName)
+            Dim strcanali() As String = Split(fileContent, "#EXTINF:")
+
+            For i As Integer = 0 To strcanali.Length - 1
+                ' Element 0 holds the attributes before the first comma and element 1 the text up
+                ' to the next comma; chunks without a comma, such as a header-only first chunk,
+                ' are skipped.
+                Dim canale() As String = Split(strcanali(i), ",")
+
+                If canale.Length > 1 Then
+                    NomeCanale = Trim(canale(0))
+                    ' Only a CRLF line break separates title from address; element 0 is the title
+                    ' and element 1 the stream URL, so a file with bare LF line endings yields an
+                    ' empty URL.
+                    Dim nomeCanaleIPTV() As String = Split(Trim(canale(1)), vbCrLf)
+                    ' With a colon, only the text between the first and second colon is kept as
+                    ' the name: "News: Rai 1" gives "Rai 1", "A:B:C" gives "B".
+                    Dim nomeChannel() As String = Split(Trim(nomeCanaleIPTV(0)), ":")
+                    If nomeChannel.Length > 1 Then
+                        nomeCanaleSplit = Trim(nomeChannel(0))
+                        nomeChannelSplit = Trim(nomeChannel(1))
+                    Else
+                        nomeCanaleSplit = ""
+                        nomeChannelSplit = Trim(nomeChannel(0))
+                    End If
+
+                    If nomeCanaleIPTV.Length > 1 Then
+                        urlChannelSplit = Trim(nomeCanaleIPTV(1))
+                    Else
+                        urlChannelSplit = ""
+                    End If
+
+                    Dim nuovoCanaleIPTV As New canaleIPTV
+                    nuovoCanaleIPTV.nomeCanaleIPTV = nomeChannelSplit
+                    nuovoCanaleIPTV.URLCanaleIPTV = urlChannelSplit
+                    tb_riga_canaleIPTV.Add(nuovoCanaleIPTV)
+                End If
+            Next
+
+            With olvListaCanaliIPTV
+                .FullRowSelect = True
+                .UseCustomSelectionColors = True
+                .HideSelection = False
+                .ShowItemToolTips = True
+                .ShowImagesOnSubItems = True
+                .ShowGroups = False
+                .UseFiltering = True
+                .HeaderWordWrap = True
+                .DragSource = New BrightIdeasSoftware.SimpleDragSource
+                .HighlightBackgroundColor = Color.FromArgb(180, 230, 255)
+                .HighlightForegroundColor = Color.Black
+                .UnfocusedHighlightBackgroundColor = Color.FromArgb(180, 230, 255)
+                .UnfocusedHighlightForegroundColor = Color.Black
+                .CheckBoxes = True
+                OlvNomeIPTV.HeaderCheckBox = False
+                .SetObjects(tb_riga_canaleIPTV)
+            End With
+
+            cmsSelezionaElementi.Enabled = True
+            cmsDeselezionaElementi.Enabled = True
+
+            ' Applica stays off until a box is ticked.
+            btApplica.Enabled = False
+
+            Cursor = Cursors.Default
+        Catch ex As Exception
+            Cursor = Cursors.Default
+            Dim msgbox As New frmMessageBox("Display", 2, msg034)
+            msgbox.ShowDialog()
+        End Try
+    End Sub
+
+    Private Sub btApplica_Click(sender As Object, e As EventArgs) Handles btApplica.Click
+        If olvListaCanaliIPTV.CheckedObjects.Count = 0 Then
+            Dim msgbox As New frmMessageBox("Display", 2, msg052)
+            msgbox.ShowDialog()
+            Exit Sub
+        End If
+
+        Cursor = Cursors.WaitCursor
+
+
+        For Each itm In olvListaCanaliIPTV.CheckedObjects
+            Dim ablock As New ListaCanali
+
+            If tb_ListaCanaliGenerali.Count = 0 Then
+                ablock.id = 1
+            Else
+                ' Ids are max plus one, recomputed per item because each new entry is added at
+                ' once: existing ids 3 and 7 give 8, then 9.
+                ablock.id = tb_ListaCanaliGenerali.Select(Function(tb) tb.id).Max + 1
+            End If
+
+            ' The item is late-bound; VB name matching ignores case, so urlCanaleIPTV reaches
+            ' URLCanaleIPTV.
+            ablock.url = itm.urlCanaleIPTV
+            ablock.IPTV = True
+            ablock.satPos = 9999
+
+            Dim nidCanali = From tb In tb_ListaCanaliGenerali Where tb.IPTV Select tb.SID
+            ' SIDs are numbered only among IPTV entries: existing IPTV SIDs 1 and 2 give 3, then
+            ' 4; with none the first is 1.
+            ablock.SID = If(nidCanali.Count > 0, nidCanali.Max + 1, 1)
+
+            ablock.NameSpaces = "00000000"
+            ablock.NomeSatellite = "IPTV"
+            ablock.typeCanale = 0
+            ablock.radio = False
+            ablock.TV = True
+            ablock.dati = False
+            ablock.NomeCanale = itm.nomeCanaleIPTV
+            ablock.Servicetype = &H1001
+
+            tb_ListaCanaliGenerali.Add(ablock)
+        Next
+
+        If olvListaCanaliIPTV.CheckedObjects.Count > 0 AndAlso (From tb1 In tb_ListaSatelliti Where tb1.position = 4097).Count = 0 Then
+            Dim nuovoSat As New ListaSatelliti
+
+            If tb_ListaSatelliti.Count = 0 Then
+                nuovoSat.id = 1
+            Else
+                nuovoSat.id = tb_ListaSatelliti.Select(Function(tb) tb.id).Max + 1
+            End If
+            nuovoSat.SatName = "IPTV"
+            nuovoSat.position = 9999
+
+            tb_ListaSatelliti.Add(nuovoSat)
+        End If
+
+        Cursor = Cursors.Default
+
+        btApplica.Enabled = False
+
+        Me.Tag = "OFF"
+        Me.Dispose()
+    End Sub
+
+    Private Sub btChiudi_Click(sender As Object, e As EventArgs) Handles btChiudi.Click
+        Me.Tag = "OFF"
+        Me.Dispose()
+    End Sub
+
+    Private Sub olvListaCanaliIPTV_ItemChecked(sender As Object, e As ItemCheckedEventArgs) Handles olvListaCanaliIPTV.ItemChecked
+        ' The sender is late-bound, so CheckedIndices is resolved at run time.
+        If sender.CheckedIndices.Count > 0 Then
+            btApplica.Enabled = True
+        Else
+            btApplica.Enabled = False
+        End If
+    End Sub
+
+    Public Sub New()
+        InitializeComponent()
+        ' Must follow InitializeComponent, since it writes to the controls.
+        Call ImpostaLingua()
+    End Sub
+
+    Public Sub ImpostaLingua()
+        ' With no language set, the designer texts stay as they are.
+        If s_Lingua = "" Then Exit Sub
+
+        Me.Text = CercaTraduzione("importiptv", s_Lingua)
+        btChiudi.Text = CercaTraduzione("chiudi", s_Lingua)
+        btApplica.Text = CercaTraduzione("applica", s_Lingua)
+        btDownload.Text = CercaTraduzione("download", s_Lingua)
+        lblInfo.Text = CercaTraduzione("scaricaiptv", s_Lingua)
+        cmsSelezionaElementi.Text = CercaTraduzione("selezionacanaliiptv", s_Lingua)
+        cmsDeselezionaElementi.Text = CercaTraduzione("deselezionacanaliiptv", s_Lingua)
+    End Sub
+
+    Private Sub cmsSelezionaElementi_Click_1(sender As Object, e As EventArgs) Handles cmsSelezionaElementi.Click
+        Cursor = Cursors.WaitCursor
+
+        olvListaCanaliIPTV.CheckAll()
+
+        Cursor = Cursors.Default
+    End Sub
+
+    Private Sub cmsDeselezionaElementi_Click_1(sender As Object, e As EventArgs) Handles cmsDeselezionaElementi.Click
+        Cursor = Cursors.WaitCursor
+
+        olvListaCanaliIPTV.UncheckAll()
+
+        Cursor = Cursors.Default
+    End Sub
+End Class
