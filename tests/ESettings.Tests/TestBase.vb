@@ -1,0 +1,22 @@
+''' <summary>
+''' Shared set-up of the tests: the program's own start (registry, language, lookup tables) runs once,
+''' with the test's bin folder as the startup path, as when the program starts.
+''' </summary>
+Public Module TestBase
+    Private avviato As Boolean = False
+
+    Public Sub AvviaProgramma()
+        If avviato Then Return
+        Dim chiave As Microsoft.Win32.RegistryKey = Nothing
+        InizializzaRegistro(chiave)
+        s_Lingua = "English"
+        InizializzaDati()
+        avviato = True
+    End Sub
+
+    Public Function CartellaTemp(nome As String) As String
+        Dim p = Path.Combine(Path.GetTempPath(), "esettings-tests", nome & "-" & Guid.NewGuid().ToString("N").Substring(0, 6))
+        Directory.CreateDirectory(p)
+        Return p & Path.DirectorySeparatorChar
+    End Function
+End Module
