@@ -20,6 +20,7 @@ Module Modulo_ALi3612
     Public tot_tp As Integer = 0
     Public tot_ch As Integer = 0
     Public tot_fav As Integer = 0
+    Private deltaALI As Integer = 0
 
     ''' <summary>
     ''' Default block start; leggiPosBloccoUSERDB replaces it with the position found in the dump.
