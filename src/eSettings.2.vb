@@ -260,7 +260,7 @@ Partial Public Class eSettings
                     idb = a.id                            '  prende l'id del canale selezionato
                     ' Channels are matched by id. Each one already in the favourites adds its name
                     ' on its own line to the refusal message.
-                    indx_pref = tb_ListaPreferiti.FindIndex(Function(x) x.Idcanale = idb) 'cerca se l'indice in tb_preferiti
+                    indx_pref = tb_ListaPreferiti.FindIndex(Function(x) x.idChannel = idb) 'cerca se l'indice in tb_preferiti
                     If indx_pref <> -1 Then                  'ad"index" del canale trovato
                         msgerr = msgerr & tb_ListaPreferiti.Item(indx_pref).CanaleName + vbLf
                     End If

@@ -192,9 +192,9 @@ Partial Public Class eSettings
         Dim query = From b As ListaPreferiti In tb_ListaPreferiti
                     Group Join l As ListaCanali In tb_ListaCanaliGenerali On l.id Equals b.idChannel Into cj = Group
                     Where (b.TypeBouquet = idb.typebouquet AndAlso b.IDBouquet = idb.idBouquet)
-                    From f In cj.DefaultIfEmpty()
+                    From f In cj.DefaultIfEmpty(New ListaCanali)
                     Select New With {.IDPreferiti = b.IDPreferiti, .ChannelName = b.CanaleName, .sat = f.NomeSatellite, .FavoriteType = b.FavoriteType, f.SID,
-                                     b.idChannel, f.NTSC, f.Scrambled_ufficiale, f.radio, b.satPos, f.HD, f.IPTV, f.iptv_Resolution}
+                                     b.idChannel, f.dati, f.criptato, f.radio, b.satPos, f.HD, f.IPTV, f.Servicetype, f.lock, f.skip, .NomeCanale = b.CanaleName, f.typeCanale}
                     Distinct
 
         pos_ListaBouquet = olvListaBouquet.SelectedIndex
@@ -238,7 +238,7 @@ Partial Public Class eSettings
         ' exclude IPTV, so the totals can overlap.
         tss_Tot_Canali_TV.Text = OlvListaCanali.Objects.Cast(Of Object).Where(Function(dr) dr.IPTV = False And dr.radio = False).Count
         tss_Tot_Canali_Radio.Text = OlvListaCanali.Objects.Cast(Of Object).Where(Function(dr) dr.Radio = True).Count
-        tss_Tot_Canali_Dati.Text = OlvListaCanali.Objects.Cast(Of Object).Where(Function(dr) dr.NTSC = True).Count
+        tss_Tot_Canali_Dati.Text = OlvListaCanali.Objects.Cast(Of Object).Where(Function(dr) dr.dati = True).Count
         tss_Tot_Canali_IPTV.Text = OlvListaCanali.Objects.Cast(Of Object).Where(Function(dr) dr.iptv = True).Count
 
         ' Availability follows the channel list, so a filter that matches nothing also disables

@@ -276,9 +276,9 @@ Partial Public Class eSettings
             Exit Sub
         End If
 
-        ' First throws InvalidOperationException when no record matches gs_tipoSistema. This
+        ' First throws InvalidOperationException when no record has the key returned in the dialog's Tag. This
         ' handler does not catch it.
-        tmpTipoSistema = wtb_TipoSistema.First(Function(n) n.ID_Record = gs_tipoSistema)
+        tmpTipoSistema = wtb_TipoSistema.First(Function(n) n.key = ut.Tag)
 
         ' The "XXX" placeholder in msg027 is replaced with the description of the current system
         ' type.

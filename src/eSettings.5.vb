@@ -76,7 +76,7 @@ Partial Public Class eSettings
 
         Dim msgSysSat As String
         ' First throws if no entry in wtb_TipoSistema has the returned code.
-        msgSysSat = Replace(msg027, "XXX", wtb_TipoSistema.First(Function(x) x.Codice = myInput.Tag).Descrizione)
+        msgSysSat = Replace(msg027, "XXX", wtb_TipoSistema.First(Function(x) x.key = myInput.Tag).Descrizione)
 
         Dim myMSGBOX As New frmMessageBox("Display", 2, msgSysSat)
         myMSGBOX.ShowDialog()

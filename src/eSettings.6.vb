@@ -96,7 +96,7 @@ Partial Public Class eSettings
         ' applies to that channel in every bouquet, not only the selected one.
         For Each item In olvListaPreferiti.SelectedObjects
             Dim pos_bersaglio As Integer = item.idchannel
-            tb_ListaCanaliGenerali.Find(Function(c) c.idchannel = pos_bersaglio).lock = True
+            tb_ListaCanaliGenerali.Find(Function(c) c.id = pos_bersaglio).lock = True
         Next
 
         ' The channel list is reset to its first row and reloaded, then the bouquet selection
@@ -114,7 +114,7 @@ Partial Public Class eSettings
 
         For Each item In olvListaPreferiti.SelectedObjects
             Dim pos_bersaglio As Integer = item.idchannel
-            tb_ListaCanaliGenerali.Find(Function(c) c.idchannel = pos_bersaglio).lock = False
+            tb_ListaCanaliGenerali.Find(Function(c) c.id = pos_bersaglio).lock = False
         Next
 
         OlvListaCanali.SelectedIndex = 0
@@ -129,7 +129,7 @@ Partial Public Class eSettings
 
         For Each item In olvListaPreferiti.SelectedObjects
             Dim pos_bersaglio As Integer = item.idchannel
-            tb_ListaCanaliGenerali.Find(Function(c) c.idchannel = pos_bersaglio).skip = True
+            tb_ListaCanaliGenerali.Find(Function(c) c.id = pos_bersaglio).skip = True
         Next
 
         OlvListaCanali.SelectedIndex = 0
@@ -145,7 +145,7 @@ Partial Public Class eSettings
 
         For Each item In olvListaPreferiti.SelectedObjects
             Dim pos_bersaglio As Integer = item.idchannel
-            tb_ListaCanaliGenerali.Find(Function(c) c.idchannel = pos_bersaglio).skip = False
+            tb_ListaCanaliGenerali.Find(Function(c) c.id = pos_bersaglio).skip = False
         Next
 
         OlvListaCanali.SelectedIndex = 0

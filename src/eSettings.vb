@@ -57,7 +57,7 @@ Partial Public Class eSettings
 
         ' A bouquet entry matches only when service, transport stream, original network and
         ' satellite position all agree.
-        Dim lista As IEnumerable(Of ListaPreferiti) = From chso In tb_ListaPreferiti Where (chso.serviceID = sw.serviceID) And (chso.transportStreamID = sw.transportStreamID) And (chso.originalNetworkID = sw.originalNetworkID) And (chso.position = sw.satPos)
+        Dim lista As IEnumerable(Of ListaPreferiti) = From chso In tb_ListaPreferiti Where (chso.SID = sw.SID) And (chso.idChannel = sw.id) And (chso.satPos = sw.satPos)
 
         If lista Is Nothing Then Return
         ' The header is written even when no bouquet holds the channel, leaving it with nothing
@@ -279,7 +279,7 @@ Partial Public Class eSettings
 
         ' Popolamento ListBox TipoCanale
 
-        Dim tipoC = From d In wtb_TipoCanale Select New tabellaDati With {.Descrizione = d.Descrizione, .key = d.key}
+        Dim tipoC = From d In wtb_TipoCanale Select New tabellaDati(d.key, d.Descrizione)
 
         cbTipo.Items.Clear()
         cbTipo.DisplayMember = "key"
