@@ -644,8 +644,8 @@ Public Class frmSalvaFile
         Me.ControlBox = False
         Dim wProf As Microsoft.Win32.RegistryKey
 
-        ' Rows with key 5 are not offered as save formats.
-        Dim w_tb_TipoSistema = (From tbapp1 In wtb_TipoSistema Where Not tbapp1.key = 5)
+        ' Every system is offered, so the list position equals the SettingType compared in btSalva_Click.
+        Dim w_tb_TipoSistema = (From tbapp1 In wtb_TipoSistema)
         Me.cbSettings.DisplayMember = "key"
         Me.cbSettings.ValueMember = "value"
         For Each wRow As tabellaDati In w_tb_TipoSistema
