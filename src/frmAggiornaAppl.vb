@@ -79,7 +79,7 @@ Public Class frmAggiornaAppl
 
     Public Sub ext_ExtractionFinished()
         Me.Cursor = Cursors.Default
-        Process.Start(Path.GetTempPath & "eSettings+\AutoUpdate.exe", Application.StartupPath)
+        Process.Start(Path.GetTempPath & "eSettings+/AutoUpdate.exe", Application.StartupPath)
         End
     End Sub
 

@@ -3,6 +3,27 @@ Imports System.Text
 Imports Microsoft.Win32
 
 ''' <summary>
+''' Runs azione while a timer hands every modal dialog that opens to risposta, which answers it.
+''' </summary>
+Public Module Dialoghi
+    Public Sub RispondiDialoghi(azione As Action, risposta As Action(Of Form))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible).ToList()
+                                       risposta(f)
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            azione()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+    End Sub
+End Module
+
+''' <summary>
 ''' The receiver stand-in (stubs/receiver: FTP and telnet on free loopback ports) over a temporary
 ''' root holding an Enigma2 set (/etc/tuxbox/, /etc/enigma2/) and a Neutrino HD set
 ''' (/var/tuxbox/config/, /var/tuxbox/config/zapit/), and temporary registry profiles pointing at it.
@@ -194,23 +215,11 @@ Public Class ReceiverTests
         ' The default profile is preselected (Mono's registry gives subkey names in lower case).
         Assert.Equal(Registry.CurrentUser.OpenSubKey("eSettings+").GetValue("Default").ToString, CStr(cb.SelectedItem), ignoreCase:=True)
         cb.SelectedItem = r.Nome(profilo)
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f In Application.OpenForms.OfType(Of frmMessageBox)().ToList()
-                                       messaggi.Add(f.Testo)
-                                       f.Close()
-                                   Next
-                                   For Each f In Application.OpenForms.OfType(Of frmAggiornaPID)().ToList()
-                                       CType(f.Controls.Find("btChiudi", True)(0), Button).PerformClick()
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            CType(frm.Controls.Find("btSalva", True)(0), Button).PerformClick()
-        Finally
-            timer.Stop()
-            timer.Dispose()
-        End Try
+        RispondiDialoghi(Sub() CType(frm.Controls.Find("btSalva", True)(0), Button).PerformClick(),
+                         Sub(f)
+                             If TypeOf f Is frmMessageBox Then messaggi.Add(CType(f, frmMessageBox).Testo) : f.Close()
+                             If TypeOf f Is frmAggiornaPID Then CType(f.Controls.Find("btChiudi", True)(0), Button).PerformClick()
+                         End Sub)
         If Not frm.IsDisposed Then frm.Dispose()
         Return log
     End Function
