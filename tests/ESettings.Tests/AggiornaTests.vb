@@ -1,7 +1,6 @@
 Imports System.IO.Compression
 Imports System.Net
 Imports System.Threading
-Imports Microsoft.Win32
 
 ''' <summary>
 ''' The web stand-in (stubs/web) on a free loopback port, serving update_prod/ (update.dat,
@@ -42,8 +41,6 @@ Public Class AggiornaTests
 
     Private ReadOnly w As WebFixture
     Private ReadOnly messaggi As New List(Of String)
-    Private ReadOnly chiave As RegistryKey = Registry.CurrentUser.OpenSubKey("eSettings+", True)
-    Private ReadOnly vecchie As Dictionary(Of String, Object)
     Private ReadOnly versione As String = GetType(frmAggiornaAppl).Assembly.GetName.Version.ToString
     Private Shared principale As eSettings
 
@@ -52,20 +49,18 @@ Public Class AggiornaTests
         w = fixture
         If principale Is Nothing Then principale = New eSettings
         msg037 = "msg037" : msg038 = "msg038" : msg040 = "msg040" : msg041 = "msg041"
-        vecchie = {"Proxy", "urlProxy", "portProxy"}.ToDictionary(Function(n) n, Function(n) chiave.GetValue(n))
         Proxy(w.Porta)
     End Sub
 
-    ''' <summary>The program's own proxy setting, read by ImpostaProxy as at the start.</summary>
+    ''' <summary>
+    ''' The program's proxy, as ImpostaProxy sets it from the registry (Proxy="True",
+    ''' urlProxy="127.0.0.1", portProxy); set here directly so that the shared registry stays as it is.
+    ''' </summary>
     Private Sub Proxy(porta As Integer)
-        chiave.SetValue("Proxy", "True") : chiave.SetValue("urlProxy", "127.0.0.1") : chiave.SetValue("portProxy", porta)
-        principale.ImpostaProxy()
+        myProxy.Address = New Uri("http://127.0.0.1:" & porta)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each v In vecchie
-            chiave.SetValue(v.Key, v.Value)
-        Next
         myProxy.Address = Nothing
     End Sub
 
