@@ -152,6 +152,7 @@ Namespace BrightIdeasSoftware
         ''' <summary>Rebuilds every row from the objects, applying filters, sorting and groups.</summary>
         Private Sub CostruisciRighe()
             ChiudiModifica(True)
+            CreaHandle()
             If Columns.Count = 0 AndAlso colonne.Count > 0 Then
                 Columns.AddRange(colonne.Where(Function(c) c.IsVisible).ToArray())
             End If
@@ -279,6 +280,7 @@ Namespace BrightIdeasSoftware
         Public Sub RefreshItem(it As OLVListItem)
             If it Is Nothing Then Return
             RiempiRiga(it, Columns.Cast(Of ColumnHeader)().Select(Function(c) TryCast(c, OLVColumn)).ToList())
+            RaiseEvent FormatRow(Me, New FormatRowEventArgs With {.ListView = Me, .Item = it, .RowIndex = it.Index, .UseCellFormatEvents = UseCellFormatEvents})
         End Sub
 
         Private Class ConfrontoValori
@@ -307,6 +309,7 @@ Namespace BrightIdeasSoftware
                 Return If(SelectedIndices.Count = 1, SelectedIndices(0), -1)
             End Get
             Set(value As Integer)
+                CreaHandle()
                 inCostruzione += 1
                 Try
                     For Each it As ListViewItem In SelectedItems.Cast(Of ListViewItem)().ToList()
@@ -387,7 +390,8 @@ Namespace BrightIdeasSoftware
         ''' <summary>SelectionChanged comes once per burst of changes: after the pending messages when
         ''' the list is on screen, at once otherwise.</summary>
         Private Sub SegnalaSelezione()
-            If IsHandleCreated AndAlso Visible Then
+            Dim f As Form = FindForm()
+            If IsHandleCreated AndAlso f IsNot Nothing AndAlso f.Visible Then
                 If selezioneInAttesa Then Return
                 selezioneInAttesa = True
                 BeginInvoke(New MethodInvoker(AddressOf SelezioneDifferita))
@@ -721,6 +725,12 @@ Namespace BrightIdeasSoftware
             SegnalaSelezione()
         End Sub
 #End Region
+
+        ''' <summary>The list keeps its selection only once it has a window handle, so the handle is
+        ''' made as soon as rows or a selection are set, also before the form is shown.</summary>
+        Private Sub CreaHandle()
+            If Not IsHandleCreated AndAlso Not IsDisposed AndAlso Not Disposing Then CreateHandle()
+        End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
