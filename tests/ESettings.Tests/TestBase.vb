@@ -1,3 +1,6 @@
+' The tests share the program's global tables and registry, so they run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Shared set-up of the tests: the program's own start (registry, language, lookup tables) runs once,
 ''' with the test's bin folder as the startup path, as when the program starts.
