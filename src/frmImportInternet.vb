@@ -28,7 +28,7 @@ Public Class frmImportInternet
     Public Function CaricaElenco() As List(Of FileImport)
         Try
             Dim wc As New Net.WebClient
-            If myProxy IsNot Nothing Then wc.Proxy = myProxy
+            If myProxy IsNot Nothing AndAlso myProxy.Address IsNot Nothing Then wc.Proxy = myProxy
             Dim xs As New Xml.Serialization.XmlSerializer(GetType(List(Of FileImport)))
             Return xs.Deserialize(New IO.MemoryStream(wc.DownloadData(host & "listaSat_NEW.xml")))
         Catch ex As Exception
