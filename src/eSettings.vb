@@ -246,6 +246,11 @@ Partial Public Class eSettings
     Private flag_canali_pref_copia As Boolean = True
     Private flag_canali_pref_Incolla As Boolean = False
     Private flag_selectedindex As Integer = (-1)
+    Private flag_numeri_canali_pref As Boolean = False
+    Private pos_ListaBouquet As Integer = 0
+    Private pos_ListaPreferiti As Integer = 0
+    Private SerachRow As Integer = 0
+    Private buffer_riga As IList
 
     Public Sub New()
         ' This call is required by the Windows Form Designer.
