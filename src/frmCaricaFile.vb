@@ -138,7 +138,8 @@ Public Class frmCaricaFile
             Case SettingType.Spark, SettingType.Spark2
                 richiesti = {"sat.xml", "tv_prog.xml"}
             Case SettingType.NeutrinoHD, SettingType.NeutrinoAPI4
-                richiesti = {"services.xml", "bouquets.xml", "ubouquets.xml"}
+                ' Spelled as the readers open them.
+                richiesti = {"services.xml", "Bouquets.xml", "UBouquets.xml"}
             Case SettingType.ALi3612, SettingType.ALi3516
                 If Not IO.File.Exists(percorso) Then
                     MessaggioFileErrato()

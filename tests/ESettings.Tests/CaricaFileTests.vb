@@ -59,7 +59,7 @@ Public Class CaricaFileTests
         Assert.Equal(bouquet, String.Join(";", righe))
     End Sub
 
-    Private Const canaliAttesi As String = "BBC One@282;Das Erste@192;Rai 1@130;Rai 2@130;Radio Eins@192"
+    Private Const canaliAttesi As String = "BBC One@282;Das Erste@192;Radio Eins@192;Rai 1@130;Rai 2@130"
     Private Const bouquetAttesi As String = "Preferiti=Rai 1,Das Erste;Sport=Rai 2,BBC One"
 
     <Fact>
