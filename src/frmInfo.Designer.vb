@@ -43,7 +43,7 @@ Partial Class frmInfo
         'lblVersione
         '
         Me.lblVersione.AutoSize = True
-        Me.lblVersione.Location = New System.Drawing.Point(12, 50)
+        Me.lblVersione.Location = New System.Drawing.Point(12, 45)
         Me.lblVersione.Name = "lblVersione"
         Me.lblVersione.Size = New System.Drawing.Size(0, 15)
         Me.lblVersione.TabIndex = 1
@@ -65,7 +65,7 @@ Partial Class frmInfo
         '
         Me.Panel1.Controls.Add(Me.btChiudi)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.Panel1.Location = New System.Drawing.Point(5, 88)
+        Me.Panel1.Location = New System.Drawing.Point(5, 100)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(312, 45)
         Me.Panel1.TabIndex = 69
@@ -77,7 +77,7 @@ Partial Class frmInfo
         Me.Panel2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel2.Location = New System.Drawing.Point(5, 5)
         Me.Panel2.Name = "Panel2"
-        Me.Panel2.Size = New System.Drawing.Size(312, 83)
+        Me.Panel2.Size = New System.Drawing.Size(312, 95)
         Me.Panel2.TabIndex = 70
         '
         'frmInfo
@@ -85,7 +85,7 @@ Partial Class frmInfo
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(225, Byte), Integer), CType(CType(235, Byte), Integer), CType(CType(245, Byte), Integer))
-        Me.ClientSize = New System.Drawing.Size(322, 138)
+        Me.ClientSize = New System.Drawing.Size(322, 150)
         Me.ControlBox = False
         Me.Controls.Add(Me.Panel2)
         Me.Controls.Add(Me.Panel1)
