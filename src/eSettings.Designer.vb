@@ -222,7 +222,7 @@ Partial Class eSettings
         Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuStrip1_File, Me.MenuStrip1_Strumenti, Me.MenuStrip1_Configura, Me.MenuStrip1_Help})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
-        Me.MenuStrip1.Size = New System.Drawing.Size(1184, 24)
+        Me.MenuStrip1.Size = New System.Drawing.Size(1000, 24)
         Me.MenuStrip1.TabIndex = 0
         Me.MenuStrip1.Text = "MenuStrip1"
         '
@@ -366,7 +366,7 @@ Partial Class eSettings
         Me.MenuTool_Apri.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuTool_Open, Me.MenuTool_Salva, Me.MenuTool_FromDecoder, Me.MenuTool_ToDecoder, Me.ToolStripButton1, Me.ToolStripButton2, Me.ToolStripButton3, Me.ToolStripButton4, Me.ToolStripButton5})
         Me.MenuTool_Apri.Location = New System.Drawing.Point(0, 24)
         Me.MenuTool_Apri.Name = "MenuTool_Apri"
-        Me.MenuTool_Apri.Size = New System.Drawing.Size(1184, 25)
+        Me.MenuTool_Apri.Size = New System.Drawing.Size(1000, 25)
         Me.MenuTool_Apri.TabIndex = 1
         Me.MenuTool_Apri.Text = "ToolStrip1"
         '
@@ -444,7 +444,7 @@ Partial Class eSettings
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Location = New System.Drawing.Point(0, 49)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(1184, 612)
+        Me.Panel1.Size = New System.Drawing.Size(1000, 551)
         Me.Panel1.TabIndex = 2
         '
         'SplitContainer2
@@ -460,8 +460,8 @@ Partial Class eSettings
         'SplitContainer2.Panel2
         '
         Me.SplitContainer2.Panel2.Controls.Add(Me.SplitContainer3)
-        Me.SplitContainer2.Size = New System.Drawing.Size(1184, 612)
-        Me.SplitContainer2.SplitterDistance = 640
+        Me.SplitContainer2.Size = New System.Drawing.Size(1000, 551)
+        Me.SplitContainer2.SplitterDistance = 540
         Me.SplitContainer2.TabIndex = 0
         '
         'Panel3
@@ -472,7 +472,7 @@ Partial Class eSettings
         Me.Panel3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel3.Location = New System.Drawing.Point(0, 0)
         Me.Panel3.Name = "Panel3"
-        Me.Panel3.Size = New System.Drawing.Size(640, 612)
+        Me.Panel3.Size = New System.Drawing.Size(540, 551)
         Me.Panel3.TabIndex = 0
         '
         'Panel2
@@ -482,7 +482,7 @@ Partial Class eSettings
         Me.Panel2.Dock = System.Windows.Forms.DockStyle.Top
         Me.Panel2.Location = New System.Drawing.Point(0, 0)
         Me.Panel2.Name = "Panel2"
-        Me.Panel2.Size = New System.Drawing.Size(640, 32)
+        Me.Panel2.Size = New System.Drawing.Size(540, 32)
         Me.Panel2.TabIndex = 0
         '
         'FlowLayoutPanel2
@@ -494,7 +494,7 @@ Partial Class eSettings
         Me.FlowLayoutPanel2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FlowLayoutPanel2.Location = New System.Drawing.Point(0, 0)
         Me.FlowLayoutPanel2.Name = "FlowLayoutPanel2"
-        Me.FlowLayoutPanel2.Size = New System.Drawing.Size(608, 32)
+        Me.FlowLayoutPanel2.Size = New System.Drawing.Size(508, 32)
         Me.FlowLayoutPanel2.TabIndex = 0
         Me.FlowLayoutPanel2.WrapContents = False
         '
@@ -542,7 +542,7 @@ Partial Class eSettings
         '
         Me.Panel7.Controls.Add(Me.PictureBox1)
         Me.Panel7.Dock = System.Windows.Forms.DockStyle.Right
-        Me.Panel7.Location = New System.Drawing.Point(608, 0)
+        Me.Panel7.Location = New System.Drawing.Point(508, 0)
         Me.Panel7.Name = "Panel7"
         Me.Panel7.Size = New System.Drawing.Size(32, 32)
         Me.Panel7.TabIndex = 1
@@ -561,7 +561,7 @@ Partial Class eSettings
         Me.Panel4.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel4.Location = New System.Drawing.Point(0, 32)
         Me.Panel4.Name = "Panel4"
-        Me.Panel4.Size = New System.Drawing.Size(640, 558)
+        Me.Panel4.Size = New System.Drawing.Size(540, 497)
         Me.Panel4.TabIndex = 1
         '
         'OlvListaCanali
@@ -580,7 +580,7 @@ Partial Class eSettings
         Me.OlvListaCanali.Location = New System.Drawing.Point(0, 0)
         Me.OlvListaCanali.Name = "OlvListaCanali"
         Me.OlvListaCanali.ShowGroups = False
-        Me.OlvListaCanali.Size = New System.Drawing.Size(640, 558)
+        Me.OlvListaCanali.Size = New System.Drawing.Size(540, 497)
         Me.OlvListaCanali.SmallImageList = Me.ImageList2
         Me.OlvListaCanali.TabIndex = 0
         Me.OlvListaCanali.UseCompatibleStateImageBehavior = False
@@ -625,9 +625,9 @@ Partial Class eSettings
         '
         Me.StatusStrip1.ImageList = Me.ImageList2
         Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tss_Tot_Canali_TV, Me.tss_Tot_Canali_Radio, Me.tss_Tot_Canali_Dati, Me.tss_Tot_Canali_IPTV, Me.ToolStripStatusLabel1, Me.tss_Tot_Canali_in_lista})
-        Me.StatusStrip1.Location = New System.Drawing.Point(0, 590)
+        Me.StatusStrip1.Location = New System.Drawing.Point(0, 529)
         Me.StatusStrip1.Name = "StatusStrip1"
-        Me.StatusStrip1.Size = New System.Drawing.Size(640, 22)
+        Me.StatusStrip1.Size = New System.Drawing.Size(540, 22)
         Me.StatusStrip1.SizingGrip = False
         Me.StatusStrip1.TabIndex = 2
         Me.StatusStrip1.Text = "StatusStrip1"
@@ -687,8 +687,8 @@ Partial Class eSettings
         '
         Me.SplitContainer3.Panel2.Controls.Add(Me.Panel6)
         Me.SplitContainer3.Panel2.Controls.Add(Me.StatusStrip3)
-        Me.SplitContainer3.Size = New System.Drawing.Size(540, 612)
-        Me.SplitContainer3.SplitterDistance = 200
+        Me.SplitContainer3.Size = New System.Drawing.Size(456, 551)
+        Me.SplitContainer3.SplitterDistance = 180
         Me.SplitContainer3.TabIndex = 0
         '
         'Panel5
@@ -697,7 +697,7 @@ Partial Class eSettings
         Me.Panel5.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel5.Location = New System.Drawing.Point(0, 0)
         Me.Panel5.Name = "Panel5"
-        Me.Panel5.Size = New System.Drawing.Size(200, 590)
+        Me.Panel5.Size = New System.Drawing.Size(180, 529)
         Me.Panel5.TabIndex = 0
         '
         'olvListaBouquet
@@ -713,7 +713,7 @@ Partial Class eSettings
         Me.olvListaBouquet.Location = New System.Drawing.Point(0, 0)
         Me.olvListaBouquet.Name = "olvListaBouquet"
         Me.olvListaBouquet.ShowGroups = False
-        Me.olvListaBouquet.Size = New System.Drawing.Size(200, 590)
+        Me.olvListaBouquet.Size = New System.Drawing.Size(180, 529)
         Me.olvListaBouquet.SmallImageList = Me.ImageList2
         Me.olvListaBouquet.TabIndex = 0
         Me.olvListaBouquet.UseCompatibleStateImageBehavior = False
@@ -741,9 +741,9 @@ Partial Class eSettings
         'StatusStrip2
         '
         Me.StatusStrip2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tss_Tot_Bouquet})
-        Me.StatusStrip2.Location = New System.Drawing.Point(0, 590)
+        Me.StatusStrip2.Location = New System.Drawing.Point(0, 529)
         Me.StatusStrip2.Name = "StatusStrip2"
-        Me.StatusStrip2.Size = New System.Drawing.Size(200, 22)
+        Me.StatusStrip2.Size = New System.Drawing.Size(180, 22)
         Me.StatusStrip2.SizingGrip = False
         Me.StatusStrip2.TabIndex = 1
         Me.StatusStrip2.Text = "StatusStrip2"
@@ -760,7 +760,7 @@ Partial Class eSettings
         Me.Panel6.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel6.Location = New System.Drawing.Point(0, 0)
         Me.Panel6.Name = "Panel6"
-        Me.Panel6.Size = New System.Drawing.Size(336, 590)
+        Me.Panel6.Size = New System.Drawing.Size(272, 529)
         Me.Panel6.TabIndex = 0
         '
         'olvListaPreferiti
@@ -779,7 +779,7 @@ Partial Class eSettings
         Me.olvListaPreferiti.Location = New System.Drawing.Point(0, 0)
         Me.olvListaPreferiti.Name = "olvListaPreferiti"
         Me.olvListaPreferiti.ShowGroups = False
-        Me.olvListaPreferiti.Size = New System.Drawing.Size(336, 590)
+        Me.olvListaPreferiti.Size = New System.Drawing.Size(272, 529)
         Me.olvListaPreferiti.SmallImageList = Me.ImageList2
         Me.olvListaPreferiti.TabIndex = 0
         Me.olvListaPreferiti.UseCompatibleStateImageBehavior = False
@@ -822,9 +822,9 @@ Partial Class eSettings
         'StatusStrip3
         '
         Me.StatusStrip3.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tss_Tot_CanaliPreferiti})
-        Me.StatusStrip3.Location = New System.Drawing.Point(0, 590)
+        Me.StatusStrip3.Location = New System.Drawing.Point(0, 529)
         Me.StatusStrip3.Name = "StatusStrip3"
-        Me.StatusStrip3.Size = New System.Drawing.Size(336, 22)
+        Me.StatusStrip3.Size = New System.Drawing.Size(272, 22)
         Me.StatusStrip3.SizingGrip = False
         Me.StatusStrip3.TabIndex = 1
         Me.StatusStrip3.Text = "StatusStrip3"
@@ -1137,7 +1137,7 @@ Partial Class eSettings
         'tsCerca_Testo
         '
         Me.tsCerca_Testo.Name = "tsCerca_Testo"
-        Me.tsCerca_Testo.Size = New System.Drawing.Size(140, 25)
+        Me.tsCerca_Testo.Size = New System.Drawing.Size(140, 21)
         '
         'tsCerca_CercaGIU
         '
@@ -1175,7 +1175,7 @@ Partial Class eSettings
         'tsFiltro_Testo
         '
         Me.tsFiltro_Testo.Name = "tsFiltro_Testo"
-        Me.tsFiltro_Testo.Size = New System.Drawing.Size(140, 25)
+        Me.tsFiltro_Testo.Size = New System.Drawing.Size(140, 21)
         '
         'tsFiltro_Filtro
         '
@@ -1232,7 +1232,7 @@ Partial Class eSettings
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(1184, 661)
+        Me.ClientSize = New System.Drawing.Size(1000, 600)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.MenuTool_Apri)
         Me.Controls.Add(Me.MenuStrip1)
