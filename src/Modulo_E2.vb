@@ -17,17 +17,322 @@ Module Modulo_E2
     Public w_tb_E2_Service As New List(Of E2_Service)
     Public w_tb_E2_preferiti As New List(Of E2_Preferiti)
 
+    #Region "Tabelle di decodifica Enigma2"
+    ' Codes of lamedb/satellites.xml that have no shared wtb_ table in Modulo_Generico: key = Enigma2
+    ' integer, Descrizione = generic text, as the shared tables do.
+    Private wtb_E2_FEC As tabellaDati() = TabellaE2("0", "AUTO", "1", "1/2", "2", "2/3", "3", "3/4", "4", "5/6", "5", "7/8", "6", "8/9", "7", "3/5", "8", "4/5", "9", "9/10", "10", "6/7", "15", "NONE")
+    Private wtb_E2_BandWidth As tabellaDati() = TabellaE2("0", "8MHz", "1", "7MHz", "2", "6MHz", "3", "AUTO", "4", "5MHz", "5", "1.712MHz", "6", "10MHz")
+    Private wtb_E2_ModulazioneT As tabellaDati() = TabellaE2("0", "QPSK", "1", "QAM16", "2", "QAM64", "3", "AUTO", "4", "QAM256")
+    Private wtb_E2_ModulazioneC As tabellaDati() = TabellaE2("0", "AUTO", "1", "QAM16", "2", "QAM32", "3", "QAM64", "4", "QAM128", "5", "QAM256")
+    Private wtb_E2_SistemaT As tabellaDati() = TabellaE2("0", "DVB-T", "1", "DVB-T2")
+
+    ' lamedb, blacklist and bouquet files: UTF-8 without BOM (the receiver checks the first line
+    ' of lamedb byte by byte) and LF line ends.
+    Private ReadOnly CodificaE2 As New System.Text.UTF8Encoding(False)
+
+    Private Function TabellaE2(ByVal ParamArray coppie() As String) As tabellaDati()
+        Dim elenco(coppie.Length \ 2 - 1) As tabellaDati
+        For i As Integer = 0 To elenco.Length - 1
+            elenco(i) = New tabellaDati(coppie(2 * i), coppie(2 * i + 1))
+        Next
+        Return elenco
+    End Function
+
+    ''' <summary>Generic text of an Enigma2 code; "" when the code is not in the table.</summary>
+    Private Function TestoE2(ByVal tabella As tabellaDati(), ByVal codice As Integer) As String
+        Dim riga As tabellaDati = tabella.FirstOrDefault(Function(f) f.key = codice.ToString)
+        Return If(riga Is Nothing, "", riga.Descrizione)
+    End Function
+
+    ''' <summary>Enigma2 code of a generic text (case ignored); predefinito when not found.</summary>
+    Private Function CodiceE2(ByVal tabella As tabellaDati(), ByVal testo As String, ByVal predefinito As Integer) As Integer
+        If String.IsNullOrEmpty(testo) Then Return predefinito
+        Dim riga As tabellaDati = tabella.FirstOrDefault(Function(f) String.Equals(f.Descrizione, testo, StringComparison.OrdinalIgnoreCase))
+        Return If(riga Is Nothing, predefinito, CInt(riga.key))
+    End Function
+
+    Private Function NumE2(ByVal valore As String, ByVal predefinito As Integer) As Integer
+        Dim n As Integer
+        Return If(Integer.TryParse(valore, Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, n), n, predefinito)
+    End Function
+
+    Private Function HexE2(ByVal valore As String) As Integer
+        Dim n As Integer
+        Return If(Integer.TryParse(valore, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, n), n, 0)
+    End Function
+
+    ''' <summary>Namespace as 8 lower-case hex digits ("c00000" gives "00c00000"); "" if not hex.</summary>
+    Private Function NormNS(ByVal valore As String) As String
+        Dim n As UInteger
+        If UInteger.TryParse(valore.Trim, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, n) Then Return n.ToString("x8")
+        Return ""
+    End Function
+
+    ''' <summary>Orbital position of the receiver (0-3599, west = 3600 - x) in tenths with west negative.</summary>
+    Private Function PosGenerica(ByVal orbpos As Integer) As Integer
+        Return If(orbpos > 1800, orbpos - 3600, orbpos)
+    End Function
+
+    Private Function ChiaveE2(ByVal ns As String, ByVal tid As Integer, ByVal nid As Integer) As String
+        Return ns & ":" & tid.ToString & ":" & nid.ToString
+    End Function
+    #End Region
+
+    #Region "Lettura file Enigma2"
+    ''' <summary>
+    ''' Reads satellites.xml (optional: nothing happens when the file is missing) into
+    ''' w_tb_E2_Satelliti, one row per transponder; a sat without transponders gives one row with
+    ''' frequency -1. Attributes left out keep the -1 of E2_Satelliti.
+    ''' </summary>
     Public Sub ReadSatelite(ByVal wpath As String)
+        If Not File.Exists(wpath & "satellites.xml") Then Exit Sub
+        Dim wNome As String = ""
+        Dim wFlags As Integer = 0
+        Dim wPos As Integer = 0
+        Dim wConTp As Boolean = True
+        Dim xmlr As New XmlTextReader(wpath & "satellites.xml")
+        xmlr.WhitespaceHandling = WhitespaceHandling.None
+        xmlr.XmlResolver = Nothing
+        xmlr.DtdProcessing = DtdProcessing.Ignore
+        Try
+            While xmlr.Read()
+                If xmlr.NodeType = XmlNodeType.Element AndAlso xmlr.Name = "sat" Then
+                    wNome = xmlr.GetAttribute("name")
+                    wFlags = NumE2(xmlr.GetAttribute("flags"), 0)
+                    wPos = PosGenerica(NumE2(xmlr.GetAttribute("position"), 0))
+                    wConTp = False
+                    If xmlr.IsEmptyElement Then AggiungiSatSenzaTp(wNome, wFlags, wPos) : wConTp = True
+                ElseIf xmlr.NodeType = XmlNodeType.EndElement AndAlso xmlr.Name = "sat" Then
+                    If Not wConTp Then AggiungiSatSenzaTp(wNome, wFlags, wPos)
+                    wConTp = True
+                ElseIf xmlr.NodeType = XmlNodeType.Element AndAlso xmlr.Name = "transponder" Then
+                    Dim tb As New E2_Satelliti
+                    tb.id = CUInt(w_tb_E2_Satelliti.Count)
+                    tb.SatName = wNome
+                    tb.flags = wFlags
+                    tb.position = wPos
+                    tb.frequency = NumE2(xmlr.GetAttribute("frequency"), -1)
+                    Dim sr As Long
+                    tb.symbol_rate = If(Long.TryParse(xmlr.GetAttribute("symbol_rate"), sr), sr, -1)
+                    tb.polarization = NumE2(xmlr.GetAttribute("polarization"), -1)
+                    tb.fec_inner = NumE2(xmlr.GetAttribute("fec_inner"), -1)
+                    tb.inversion = NumE2(xmlr.GetAttribute("inversion"), -1)
+                    tb.modulation = NumE2(xmlr.GetAttribute("modulation"), -1)
+                    tb.system = NumE2(xmlr.GetAttribute("system"), -1)
+                    tb.pilot = NumE2(xmlr.GetAttribute("pilot"), -1)
+                    tb.rolloff = NumE2(xmlr.GetAttribute("rolloff"), -1)
+                    w_tb_E2_Satelliti.Add(tb)
+                    wConTp = True
+                End If
+            End While
+        Catch ex As XmlException
+            ' A damaged file keeps what was read up to the error.
+        Finally
+            xmlr.Close()
+        End Try
     End Sub
 
+    Private Sub AggiungiSatSenzaTp(ByVal nome As String, ByVal flags As Integer, ByVal pos As Integer)
+        w_tb_E2_Satelliti.Add(New E2_Satelliti With {.id = CUInt(w_tb_E2_Satelliti.Count), .SatName = nome, .flags = flags, .position = pos})
+    End Sub
+
+    ''' <summary>
+    ''' Reads lamedb (version 4, and 3 which has the same layout) into w_tb_E2_Trasponder and
+    ''' w_tb_E2_Service. Transponder: "ns:tsid:onid" (hex), a tab line "s|t|c parameters", "/".
+    ''' Service: "sid:ns:tsid:onid:type:number" (hex ids, decimal type), name, "p:provider,c:NNhhhh,f:hex".
+    ''' satPos is in tenths with west negative, 8888 for DVB-T, 7777 for DVB-C. StandardDVB keeps the
+    ''' parameter line ("s ...", "t ...", "c ..."), which is what the terrestrial and cable
+    ''' parameters without a field of their own are read from.
+    ''' </summary>
     Public Sub ReadLameDB(ByVal wpath As String)
+        If Not File.Exists(wpath & "lamedb") Then Exit Sub
+        Dim righe() As String = File.ReadAllLines(wpath & "lamedb", CodificaE2)
+        Dim i As Integer = 0
+        Dim sezione As String = ""
+        While i < righe.Length
+            Dim riga As String = righe(i).Trim
+            If riga = "transponders" Or riga = "services" Then
+                sezione = riga
+            ElseIf riga = "end" Then
+                sezione = ""
+            ElseIf sezione = "transponders" And riga.Split(":"c).Length = 3 And i + 1 < righe.Length Then
+                Dim chiave() As String = riga.Split(":"c)
+                Dim tp As New E2_Trasponder
+                tp.id = CUInt(w_tb_E2_Trasponder.Count)
+                tp.NameSpaces = NormNS(chiave(0))
+                tp.TID = HexE2(chiave(1))
+                tp.NID = HexE2(chiave(2))
+                Dim param As String = righe(i + 1).Trim
+                i += 1
+                If param.Length > 2 Then
+                    Dim p() As String = param.Substring(2).Split(":"c)
+                    Dim v(11) As Integer
+                    For k As Integer = 0 To 11
+                        v(k) = If(k < p.Length, NumE2(p(k), -1), -1)
+                    Next
+                    tp.StandardDVB = param
+                    tp.frequency = v(0)
+                    Select Case param(0)
+                        Case "s"c
+                            tp.SymRate = v(1)
+                            tp.Polarization = v(2)
+                            tp.FEC = v(3)
+                            tp.satPos = PosGenerica(v(4))
+                            tp.Inversion = v(5)
+                            tp.TrasponderFlag = v(6)
+                            ' DVB-S lines stop after the flags: system DVB-S, modulation QPSK.
+                            tp.StandardTrasm = If(v(7) = -1, 0, v(7))
+                            tp.Modulation = If(v(8) = -1, 1, v(8))
+                            tp.RollOff = v(9)
+                            tp.pilot = v(10)
+                        Case "t"c
+                            tp.satPos = 8888
+                            tp.Modulation = v(4)
+                            tp.Inversion = v(8)
+                            tp.TrasponderFlag = v(9)
+                            tp.StandardTrasm = If(v(10) = -1, 0, v(10))
+                        Case "c"c
+                            tp.satPos = 7777
+                            tp.SymRate = v(1)
+                            tp.Inversion = v(2)
+                            tp.Modulation = v(3)
+                            tp.FEC = v(4)
+                            tp.TrasponderFlag = v(5)
+                            tp.StandardTrasm = v(6)
+                    End Select
+                End If
+                w_tb_E2_Trasponder.Add(tp)
+            ElseIf sezione = "services" And riga.Split(":"c).Length >= 6 And i + 2 < righe.Length Then
+                Dim campi() As String = riga.Split(":"c)
+                Dim sv As New E2_Service
+                sv.id = CUInt(w_tb_E2_Service.Count + 1)
+                sv.SID = HexE2(campi(0))
+                sv.NameSpaces = NormNS(campi(1))
+                sv.TID = HexE2(campi(2))
+                sv.NID = HexE2(campi(3))
+                sv.Servicetype = NumE2(campi(4), 1)
+                sv.ServiceNumber = NumE2(campi(5), 0)
+                sv.NomeCanale = righe(i + 1).TrimEnd(ChrW(13))
+                For Each dato As String In righe(i + 2).Split(","c)
+                    If dato.StartsWith("p:") Then
+                        sv.Provider = dato.Substring(2)
+                    ElseIf dato.StartsWith("c:") And dato.Length >= 6 Then
+                        Dim valore As Integer = HexE2(dato.Substring(4))
+                        Select Case NumE2(dato.Substring(2, 2), -1)
+                            Case 0 : sv.VideoPID = valore
+                            Case 1 : sv.AudioPID = valore
+                            Case 2 : sv.TeletextPID = valore
+                            Case 3 : sv.PCRPID = valore
+                            Case 4 : sv.AC3PID = valore
+                            Case 5 : sv.VideoType = valore
+                            Case 6 : sv.AudioChannel = valore
+                            Case 7 : sv.AC3Delay = valore
+                            Case 8 : sv.PCMDelay = valore
+                            Case 9 : sv.SubtitlePID = valore
+                        End Select
+                    ElseIf dato.StartsWith("f:") Then
+                        sv.Flags = HexE2(dato.Substring(2))
+                    End If
+                Next
+                ' Service flags of the receiver: 1 no SDT, 2 hidden, 4 cached PIDs instead of PMT, 64 new.
+                sv.bNoSDT = (sv.Flags And 1) <> 0
+                sv.bskip = (sv.Flags And 2) <> 0
+                sv.bNoPMT = (sv.Flags And 4) <> 0
+                sv.bNew = (sv.Flags And 64) <> 0
+                w_tb_E2_Service.Add(sv)
+                i += 2
+            End If
+            i += 1
+        End While
     End Sub
 
+    ''' <summary>
+    ''' Reads blacklist (optional): every line is a service reference "1:0:type:sid:tsid:onid:ns:0:0:0:";
+    ''' the services it names get lock = True.
+    ''' </summary>
     Public Sub ReadBlacklist(ByVal wpath As String)
+        If Not File.Exists(wpath & "blacklist") Then Exit Sub
+        For Each riga As String In File.ReadAllLines(wpath & "blacklist", CodificaE2)
+            Dim campi() As String = riga.Trim.Split(":"c)
+            If campi.Length < 7 Then Continue For
+            Dim wSID As Integer = HexE2(campi(3))
+            Dim wTID As Integer = HexE2(campi(4))
+            Dim wNID As Integer = HexE2(campi(5))
+            Dim wNS As String = NormNS(campi(6))
+            For Each sv As E2_Service In w_tb_E2_Service.Where(Function(f) f.SID = wSID And f.TID = wTID And f.NID = wNID And f.NameSpaces = wNS)
+                sv.lock = True
+            Next
+        Next
     End Sub
 
+    ''' <summary>
+    ''' Reads bouquets.tv and bouquets.radio and every userbouquet file they name into
+    ''' w_tb_E2_preferiti, in file order. Each row holds the fields of one "#SERVICE" reference
+    ''' (FavoriteType = reference type: 1 DVB, 4097 stream; IdentService = reference flags: 7 bouquet,
+    ''' 64 marker; ServiceType = service type), Description the "#DESCRIPTION" line after it and url
+    ''' the stream address (or, on the bouquet row, the userbouquet file name). Each bouquet starts
+    ''' with its own row (IdentService 7); TypeBouquet is 0 for TV, 1 for radio.
+    ''' </summary>
     Public Sub ReadBouquets(ByVal wpath As String)
+        Dim ID_bq As Integer = -1
+        Dim ID_pr As Integer = -1
+        For Each tipo As Integer In {0, 1}
+            Dim nomeFile As String = If(tipo = 0, "bouquets.tv", "bouquets.radio")
+            If Not File.Exists(wpath & nomeFile) Then Continue For
+            For Each riga As String In File.ReadAllLines(wpath & nomeFile, CodificaE2)
+                Dim pos1 As Integer = riga.IndexOf("FROM BOUQUET """)
+                If Not riga.StartsWith("#SERVICE") Or pos1 = -1 Then Continue For
+                Dim pos2 As Integer = riga.IndexOf(""""c, pos1 + 14)
+                If pos2 = -1 Then Continue For
+                Dim nomeBouquet As String = riga.Substring(pos1 + 14, pos2 - pos1 - 14)
+                ' Only plain file names in the same folder (frmcaricaFTP downloads no others).
+                If nomeBouquet.IndexOfAny({"/"c, "\"c}) <> -1 Then Continue For
+                ID_bq += 1
+                ID_pr += 1
+                Dim testa As New E2_Preferiti With {.IDBouquet = ID_bq, .IDPreferiti = ID_pr, .BouquetName = nomeBouquet, .TypeBouquet = tipo,
+                                                    .FavoriteType = 1, .IdentService = 7, .ServiceType = tipo + 1, .url = nomeBouquet}
+                w_tb_E2_preferiti.Add(testa)
+                If Not File.Exists(wpath & nomeBouquet) Then Continue For
+                Dim ultimo As E2_Preferiti = Nothing
+                For Each testo As String In File.ReadAllLines(wpath & nomeBouquet, CodificaE2)
+                    If testo.StartsWith("#NAME ") Then
+                        testa.BouquetName = testo.Substring(6)
+                    ElseIf testo.StartsWith("#SERVICE ") Then
+                        ultimo = Nothing
+                        Dim campi() As String = testo.Substring(9).Split(":"c)
+                        If campi.Length < 10 Then Continue For
+                        Dim pr As New E2_Preferiti
+                        pr.FavoriteType = NumE2(campi(0), 1)
+                        pr.IdentService = NumE2(campi(1), 0)
+                        ' A bouquet named inside a bouquet is not followed.
+                        If pr.IdentService = 7 Then Continue For
+                        ID_pr += 1
+                        pr.IDBouquet = ID_bq
+                        pr.IDPreferiti = ID_pr
+                        pr.BouquetName = testa.BouquetName
+                        pr.TypeBouquet = tipo
+                        pr.ServiceType = HexE2(campi(2))
+                        pr.SID = HexE2(campi(3))
+                        pr.TID = HexE2(campi(4))
+                        pr.NID = HexE2(campi(5))
+                        pr.NameSpaces = NormNS(campi(6))
+                        ' Stream address (":" written as %3a) and name after the ten fields.
+                        If campi.Length > 10 Then pr.url = campi(10).Replace("%3a", ":").Replace("%3A", ":")
+                        If campi.Length > 11 Then pr.Description = String.Join(":", campi, 11, campi.Length - 11)
+                        w_tb_E2_preferiti.Add(pr)
+                        ultimo = pr
+                    ElseIf testo.StartsWith("#DESCRIPTION") And ultimo IsNot Nothing Then
+                        ultimo.Description = If(testo.Length > 13, testo.Substring(13), "")
+                    End If
+                Next
+                ' #NAME may follow rows already read.
+                For Each pr As E2_Preferiti In w_tb_E2_preferiti.Where(Function(f) f.IDBouquet = testa.IDBouquet)
+                    pr.BouquetName = testa.BouquetName
+                Next
+            Next
+        Next
     End Sub
+    #End Region
 
     Public Sub E2_to_Generic()
     End Sub
