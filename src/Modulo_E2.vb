@@ -165,11 +165,7 @@ Module Modulo_E2
                 Dim param As String = righe(i + 1).Trim
                 i += 1
                 If param.Length > 2 Then
-                    Dim p() As String = param.Substring(2).Split(":"c)
-                    Dim v(11) As Integer
-                    For k As Integer = 0 To 11
-                        v(k) = If(k < p.Length, NumE2(p(k), -1), -1)
-                    Next
+                    Dim v() As Integer = ParamE2(param)
                     tp.StandardDVB = param
                     tp.frequency = v(0)
                     Select Case param(0)
@@ -334,8 +330,251 @@ Module Modulo_E2
     End Sub
     #End Region
 
+    #Region "Enigma2 to Generici"
+    ''' <summary>
+    ''' Builds w_tb_ListaSatelliti, w_tb_ListaCanaliGenerali and w_tb_ListaPreferiti from the
+    ''' w_tb_E2_ lists. Satellites: one row per lamedb transponder (with TID/NID), then every
+    ''' satellites.xml transponder that no lamedb one matches (same position and polarization,
+    ''' frequency within 2 MHz), ordered by position and frequency, then an IPTV row (9999) when
+    ''' streams exist. Channels: the lamedb services in file order (ids from 1; a service whose
+    ''' transponder is missing is dropped), then one IPTV channel per distinct stream of the
+    ''' bouquets. Favourites: per bouquet a header row (idChannel -1, FavoriteType -1, CanaleName
+    ''' ""), then its entries in file order: markers (idChannel -1 and the marker text), services
+    ''' (FavoriteType 1) and streams (FavoriteType 4097); entries naming a missing service are
+    ''' dropped. TypeBouquet 0 = TV, 1 = radio.
+    ''' </summary>
     Public Sub E2_to_Generic()
+        w_tb_ListaSatelliti.Clear()
+        w_tb_ListaCanaliGenerali.Clear()
+        w_tb_ListaPreferiti.Clear()
+
+        Dim righeSat As New List(Of ListaSatelliti)
+        For Each tp As E2_Trasponder In w_tb_E2_Trasponder.Where(Function(f) f.satPos <> -1)
+            Dim ch As New ListaCanali
+            TuningDaTrasponder(tp, ch)
+            righeSat.Add(SatDaCanale(ch))
+        Next
+        For Each tb As E2_Satelliti In w_tb_E2_Satelliti
+            Dim s As E2_Satelliti = tb
+            If righeSat.Exists(Function(f) f.position = s.position And f.polarization = TestoE2(wtb_pol, s.polarization) And Math.Abs(f.frequency - s.frequency) <= 2000) Then Continue For
+            Dim tb_sat As New ListaSatelliti
+            tb_sat.SatName = s.SatName
+            tb_sat.position = s.position
+            tb_sat.frequency = s.frequency
+            tb_sat.symbol_rate = s.symbol_rate
+            tb_sat.polarization = TestoE2(wtb_pol, s.polarization)
+            tb_sat.fec_inner = TestoE2(wtb_E2_FEC, s.fec_inner)
+            tb_sat.inversion = TestoE2(wtb_Inversion, s.inversion)
+            tb_sat.modulation = TestoE2(wtb_Modulazione, s.modulation)
+            tb_sat.system = TestoE2(wtb_StandardTrasm, s.system)
+            tb_sat.pilot = TestoE2(wtb_Pilot, s.pilot)
+            tb_sat.rolloff = TestoE2(wtb_E2_RollOff, s.rolloff)
+            righeSat.Add(tb_sat)
+        Next
+        For Each tb_sat As ListaSatelliti In righeSat.OrderBy(Function(f) f.position).ThenBy(Function(f) f.frequency)
+            tb_sat.id = CUInt(w_tb_ListaSatelliti.Count)
+            Dim wPos As Integer = tb_sat.position
+            Dim wSat As E2_Satelliti = w_tb_E2_Satelliti.FirstOrDefault(Function(f) f.position = wPos)
+            tb_sat.flags = If(wSat Is Nothing, 0, wSat.flags)
+            w_tb_ListaSatelliti.Add(tb_sat)
+        Next
+
+        Dim tpPerChiave As New Dictionary(Of String, E2_Trasponder)
+        For Each tp As E2_Trasponder In w_tb_E2_Trasponder
+            If Not tpPerChiave.ContainsKey(ChiaveE2(tp.NameSpaces, tp.TID, tp.NID)) Then tpPerChiave.Add(ChiaveE2(tp.NameSpaces, tp.TID, tp.NID), tp)
+        Next
+
+        Dim chPerChiave As New Dictionary(Of String, ListaCanali)
+        Dim wTotali As Integer = 1
+        For Each sv As E2_Service In w_tb_E2_Service
+            Dim tp As E2_Trasponder = Nothing
+            If Not tpPerChiave.TryGetValue(ChiaveE2(sv.NameSpaces, sv.TID, sv.NID), tp) OrElse tp.satPos = -1 Then Continue For
+            Dim ch As New ListaCanali
+            ch.id = wTotali
+            TuningDaTrasponder(tp, ch)
+            ch.typeCanale = TipoCanaleE2(sv.Servicetype)
+            ch.NameSpaces = sv.NameSpaces
+            ch.NomeCanale = sv.NomeCanale
+            ch.Provider = sv.Provider
+            ch.SID = sv.SID
+            ch.VPID = sv.VideoPID
+            ch.PCRPID = sv.PCRPID
+            ch.AC3PID = sv.AC3PID
+            ch.PMTPID = -1
+            ch.VType = If(sv.VideoType = -1, "", TestoE2(wtb_TypeVideo, sv.VideoType))
+            ch.AudioChannel = sv.AudioChannel
+            ch.AC3Delay = sv.AC3Delay
+            ch.PCMDelay = sv.PCMDelay
+            ch.SubtitlePD = sv.SubtitlePID
+            ch.TeletextPID = sv.TeletextPID
+            ch.SFlags = sv.Flags
+            ch.ServiceNumber = sv.ServiceNumber
+            ch.Servicetype = sv.Servicetype
+            ' Audio lists end with ";" as in the other modules: PID 256 gives "256;".
+            ch.Audio_num = If(sv.AudioPID = -1, 0, 1)
+            ch.Audio_pid = sv.AudioPID.ToString & ";"
+            ch.Audio_type = If(sv.AudioPID = -1, ";", "MPEG;")
+            ch.Audio_Lang = ";"
+            ch.HD = sv.Servicetype = 17 Or sv.Servicetype = 25 Or sv.Servicetype = 31 Or sv.Servicetype = 32
+            ch.criptato = False
+            ch.dati = ch.typeCanale = 2
+            ch.blocked = sv.blocked
+            ch.lock = sv.lock
+            ch.newServ = sv.bNew
+            ch.radio = ch.typeCanale = 1
+            ch.skip = sv.bskip
+            ch.tunerA = ch.satPos = 8888
+            ch.tunerB = ch.satPos <> 8888
+            ch.TV = ch.typeCanale = 0
+            ch.bNoSDT = sv.bNoSDT
+            ch.bNoPMT = sv.bNoPMT
+            w_tb_ListaCanaliGenerali.Add(ch)
+            Dim chiave As String = ChiaveE2(sv.NameSpaces, sv.TID, sv.NID) & ":" & sv.SID.ToString
+            If Not chPerChiave.ContainsKey(chiave) Then chPerChiave.Add(chiave, ch)
+            wTotali += 1
+        Next
+
+        ' Streams exist only in the bouquets: one channel per address and name.
+        Dim chIPTV As New Dictionary(Of String, ListaCanali)
+        For Each pr As E2_Preferiti In w_tb_E2_preferiti.Where(Function(f) f.url <> "" And f.IdentService <> 7)
+            If chIPTV.ContainsKey(pr.url & vbTab & pr.Description) Then Continue For
+            Dim ch As New ListaCanali
+            ch.id = wTotali
+            ch.url = pr.url
+            ch.IPTV = True
+            ch.satPos = 9999
+            ch.SID = pr.SID
+            ch.NameSpaces = "00000000"
+            ch.NomeSatellite = wIPTV
+            ch.typeCanale = If(pr.ServiceType = 2, 1, 0)
+            ch.radio = False
+            ch.TV = True
+            ch.dati = False
+            ch.NomeCanale = pr.Description
+            ch.Servicetype = pr.FavoriteType
+            w_tb_ListaCanaliGenerali.Add(ch)
+            chIPTV.Add(pr.url & vbTab & pr.Description, ch)
+            wTotali += 1
+        Next
+        If chIPTV.Count > 0 Then
+            w_tb_ListaSatelliti.Add(New ListaSatelliti With {.id = CUInt(w_tb_ListaSatelliti.Count), .SatName = wIPTV, .position = 9999})
+        End If
+
+        Dim ID_bq As Integer = -1
+        Dim ID_pr As Integer = -1
+        For Each pr As E2_Preferiti In w_tb_E2_preferiti
+            Dim fav As New ListaPreferiti
+            Dim ch As ListaCanali = Nothing
+            fav.BouquetName = pr.BouquetName
+            fav.TypeBouquet = pr.TypeBouquet
+            fav.NomeSatellite = "-1"
+            If pr.IdentService = 7 Then
+                ID_bq += 1
+                fav.CanaleName = ""
+            ElseIf (pr.IdentService And 64) <> 0 Then
+                ' Marker: an empty text would read as a bouquet header.
+                fav.CanaleName = If(pr.Description = "", " ", pr.Description)
+            ElseIf pr.url <> "" Then
+                ch = chIPTV(pr.url & vbTab & pr.Description)
+                fav.FavoriteType = 4097
+            ElseIf chPerChiave.TryGetValue(ChiaveE2(pr.NameSpaces, pr.TID, pr.NID) & ":" & pr.SID.ToString, ch) Then
+                fav.FavoriteType = 1
+            Else
+                Continue For
+            End If
+            If ch IsNot Nothing Then
+                fav.idChannel = ch.id
+                fav.satPos = ch.satPos
+                fav.NomeSatellite = ch.NomeSatellite
+                fav.CanaleName = ch.NomeCanale
+                fav.SID = ch.SID
+            End If
+            ID_pr += 1
+            fav.IDBouquet = ID_bq
+            fav.IDPreferiti = ID_pr
+            w_tb_ListaPreferiti.Add(fav)
+        Next
     End Sub
+
+    ''' <summary>
+    ''' Tuning fields of a generic row from a transponder: satellite and cable frequency in kHz and
+    ''' symbol rate in symbols/s as in lamedb; DVB-T frequency (Hz in lamedb) in kHz.
+    ''' </summary>
+    Private Sub TuningDaTrasponder(ByVal tp As E2_Trasponder, ByVal ch As ListaCanali)
+        ch.satPos = tp.satPos
+        ch.NomeSatellite = NomeSatE2(tp.satPos)
+        ch.TID = tp.TID
+        ch.NID = tp.NID
+        ch.TrasponderFlag = tp.TrasponderFlag
+        ch.Inversion = TestoE2(wtb_Inversion, tp.Inversion)
+        Select Case tp.satPos
+            Case 8888
+                Dim v() As Integer = ParamE2(tp.StandardDVB)
+                ' Newer receivers write the bandwidth in Hz instead of its code.
+                If v(1) > 100 Then v(1) = Array.IndexOf({8000000, 7000000, 6000000, 0, 5000000, 1712000, 10000000}, v(1))
+                ch.frequency = tp.frequency \ 1000
+                ch.SymRate = 0
+                ch.BandWidth = TestoE2(wtb_E2_BandWidth, v(1))
+                ch.CodeRateHP = TestoE2(wtb_CodeRateHP, v(2))
+                ch.CodeRateLP = TestoE2(wtb_CodeRateLP, v(3))
+                ch.Modulation = TestoE2(wtb_E2_ModulazioneT, v(4))
+                ch.TrasmissionMode = TestoE2(wtb_TrasmissionMode, v(5))
+                ch.GuardInterval = TestoE2(wtb_GuardInterval, v(6))
+                ch.HierarchyInformation = TestoE2(wtb_HierarchyInfo, v(7))
+                ch.StandardTrasm = TestoE2(wtb_E2_SistemaT, tp.StandardTrasm)
+            Case 7777
+                ch.frequency = tp.frequency
+                ch.SymRate = tp.SymRate
+                ch.FEC = TestoE2(wtb_E2_FEC, tp.FEC)
+                ch.Modulation = TestoE2(wtb_E2_ModulazioneC, tp.Modulation)
+                ch.StandardTrasm = "DVB-C"
+                ch.MODD = tp.StandardTrasm
+            Case Else
+                ch.frequency = tp.frequency
+                ch.SymRate = tp.SymRate
+                ch.Polarization = TestoE2(wtb_pol, tp.Polarization)
+                ch.FEC = TestoE2(wtb_E2_FEC, tp.FEC)
+                ch.StandardTrasm = TestoE2(wtb_StandardTrasm, tp.StandardTrasm)
+                ch.Modulation = TestoE2(wtb_Modulazione, tp.Modulation)
+                ch.RollOff = TestoE2(wtb_E2_RollOff, tp.RollOff)
+                ch.pilot = TestoE2(wtb_Pilot, tp.pilot)
+        End Select
+    End Sub
+
+    Private Function SatDaCanale(ByVal ch As ListaCanali) As ListaSatelliti
+        Return New ListaSatelliti With {.SatName = ch.NomeSatellite, .position = ch.satPos, .frequency = ch.frequency, .symbol_rate = ch.SymRate,
+                                        .polarization = ch.Polarization, .fec_inner = ch.FEC, .inversion = ch.Inversion, .modulation = ch.Modulation,
+                                        .system = ch.StandardTrasm, .pilot = ch.pilot, .rolloff = ch.RollOff, .TID = ch.TID, .NID = ch.NID,
+                                        .BandWidth = ch.BandWidth, .CodeRateHP = ch.CodeRateHP, .CodeRateLP = ch.CodeRateLP, .TrasmissionMode = ch.TrasmissionMode,
+                                        .GuardInterval = ch.GuardInterval, .HierarchyInformation = ch.HierarchyInformation, .MODD = ch.MODD}
+    End Function
+
+    ''' <summary>Name from satellites.xml for the position, else "19.2E" / "30.0W"; DVB-T and DVB-C for 8888 and 7777.</summary>
+    Private Function NomeSatE2(ByVal pos As Integer) As String
+        If pos = 8888 Then Return wTerrestre
+        If pos = 7777 Then Return "DVB-C"
+        Dim wSat As E2_Satelliti = w_tb_E2_Satelliti.FirstOrDefault(Function(f) f.position = pos)
+        If wSat IsNot Nothing Then Return wSat.SatName
+        Return (Math.Abs(pos) / 10).ToString("0.0", Globalization.CultureInfo.InvariantCulture) & If(pos < 0, "W", "E")
+    End Function
+
+    ''' <summary>Service type: 2, 7, 10 radio (1); 3, 12-16 data (2); the rest TV (0).</summary>
+    Private Function TipoCanaleE2(ByVal tipo As Integer) As Integer
+        If tipo = 2 Or tipo = 7 Or tipo = 10 Then Return 1
+        If tipo = 3 Or (tipo >= 12 And tipo <= 16) Then Return 2
+        Return 0
+    End Function
+
+    ''' <summary>The twelve numbers after the letter of a lamedb parameter line; -1 where missing.</summary>
+    Private Function ParamE2(ByVal riga As String) As Integer()
+        Dim v(11) As Integer
+        Dim p() As String = If(riga.Length > 2, riga.Substring(2).Split(":"c), New String() {})
+        For k As Integer = 0 To 11
+            v(k) = If(k < p.Length, NumE2(p(k), -1), -1)
+        Next
+        Return v
+    End Function
+    #End Region
 
     Public Sub Generic_to_E2()
     End Sub
