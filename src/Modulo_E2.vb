@@ -576,8 +576,245 @@ Module Modulo_E2
     End Function
     #End Region
 
+    #Region "Generici to Enigma2"
+    ''' <summary>
+    ''' Builds the w_tb_E2_ lists from the generic lists. The save callers (FrmSalvaFile,
+    ''' frmSalvaFTP) empty every buffer with PulisciTabelleBuffer just before this call and do not
+    ''' copy tb_ into w_ for Enigma2, so the generic buffer is filled here from the tb_ lists, as the
+    ''' Neutrino callers do, and the conversion reads the w_tb_ lists as the other modules do.
+    ''' satellites.xml: the rows of w_tb_ListaSatelliti that are satellites (not 7777, 8888, 9999),
+    ''' by position and frequency. lamedb: one service per channel that is not IPTV, in list order,
+    ''' each on the transponder of its tuning data (see TrasponderE2); then the satellite rows with
+    ''' TID/NID whose transponder no channel uses. Bouquets: in order of first appearance of
+    ''' IDBouquet, each with its rows in list order; header rows (idChannel -1, CanaleName "") are
+    ''' skipped, markers (idChannel -1 with a name) become 1:64 entries, IPTV channels 4097 entries.
+    ''' </summary>
     Public Sub Generic_to_E2()
+        w_tb_ListaCanaliGenerali = New List(Of ListaCanali)(tb_ListaCanaliGenerali)
+        w_tb_ListaPreferiti = New List(Of ListaPreferiti)(tb_ListaPreferiti)
+        w_tb_ListaSatelliti = New List(Of ListaSatelliti)(tb_ListaSatelliti)
+        w_tb_E2_Satelliti.Clear()
+        w_tb_E2_Trasponder.Clear()
+        w_tb_E2_Service.Clear()
+        w_tb_E2_preferiti.Clear()
+
+        For Each tb_sat As ListaSatelliti In (From tb1 In w_tb_ListaSatelliti Where tb1.position <> 7777 And tb1.position <> 8888 And tb1.position <> 9999 Order By tb1.position, tb1.frequency)
+            Dim s As ListaSatelliti = tb_sat
+            Dim wPol As Integer = CodiceE2(wtb_pol, s.polarization, 0)
+            If s.frequency > 0 AndAlso w_tb_E2_Satelliti.Exists(Function(f) f.position = s.position And f.frequency = s.frequency And f.polarization = wPol) Then Continue For
+            Dim tb As New E2_Satelliti
+            tb.id = CUInt(w_tb_E2_Satelliti.Count)
+            tb.SatName = s.SatName
+            tb.flags = If(s.flags < 0, 0, s.flags)
+            tb.position = s.position
+            tb.frequency = s.frequency
+            tb.symbol_rate = s.symbol_rate
+            tb.polarization = wPol
+            tb.fec_inner = CodiceE2(wtb_E2_FEC, s.fec_inner, 0)
+            tb.inversion = CodiceE2(wtb_Inversion, s.inversion, 2)
+            tb.modulation = CodiceE2(wtb_Modulazione, s.modulation, 1)
+            tb.system = CodiceE2(wtb_StandardTrasm, s.system, 0)
+            tb.pilot = CodiceE2(wtb_Pilot, s.pilot, -1)
+            tb.rolloff = CodiceE2(wtb_E2_RollOff, s.rolloff, -1)
+            w_tb_E2_Satelliti.Add(tb)
+        Next
+
+        Dim tpPerChiave As New Dictionary(Of String, E2_Trasponder)
+        Dim servPerCanale As New Dictionary(Of Integer, E2_Service)
+        Dim chPerId As New Dictionary(Of Integer, ListaCanali)
+        For Each ch As ListaCanali In w_tb_ListaCanaliGenerali
+            If Not chPerId.ContainsKey(ch.id) Then chPerId.Add(ch.id, ch)
+            If ch.IPTV Or ch.satPos = 9999 Then Continue For
+            Dim tp As E2_Trasponder = TrasponderE2(ch, tpPerChiave)
+            Dim sv As New E2_Service
+            sv.id = CUInt(w_tb_E2_Service.Count + 1)
+            sv.SID = ch.SID
+            sv.NameSpaces = tp.NameSpaces
+            sv.TID = tp.TID
+            sv.NID = tp.NID
+            sv.Servicetype = TipoServizioE2(ch)
+            sv.ServiceNumber = If(ch.ServiceNumber < 0, 0, ch.ServiceNumber)
+            sv.NomeCanale = ch.NomeCanale.Replace(vbCr, " ").Replace(vbLf, " ")
+            sv.Provider = ch.Provider.Replace(vbCr, " ").Replace(vbLf, " ")
+            sv.lock = ch.lock
+            sv.blocked = ch.blocked
+            sv.bNoSDT = ch.bNoSDT
+            sv.bskip = ch.skip
+            sv.bNoPMT = ch.bNoPMT
+            sv.bNew = ch.newServ
+            ' The generic flags keep the bits that have no generic field; 1, 2, 4 and 64 follow the fields.
+            sv.Flags = (If(ch.SFlags < 0, 0, ch.SFlags) And Not 71) Or If(sv.bNoSDT, 1, 0) Or If(sv.bskip, 2, 0) Or If(sv.bNoPMT, 4, 0) Or If(sv.bNew, 64, 0)
+            ' PID 0 is the PAT, never a stream: the other formats use it for "none".
+            sv.VideoPID = If(ch.VPID > 0, ch.VPID, -1)
+            sv.AudioPID = If(ch.Audio_num <> 0, NumE2(Split(ch.Audio_pid, ";")(0), -1), -1)
+            If sv.AudioPID = 0 Then sv.AudioPID = -1
+            sv.TeletextPID = If(ch.TeletextPID > 0, ch.TeletextPID, -1)
+            sv.PCRPID = If(ch.PCRPID > 0, ch.PCRPID, -1)
+            sv.AC3PID = If(ch.AC3PID > 0, ch.AC3PID, -1)
+            sv.VideoType = If(ch.VType = "", -1, CodiceE2(wtb_TypeVideo, ch.VType, -1))
+            sv.AudioChannel = ch.AudioChannel
+            sv.AC3Delay = ch.AC3Delay
+            sv.PCMDelay = ch.PCMDelay
+            sv.SubtitlePID = If(ch.SubtitlePD > 0, ch.SubtitlePD, -1)
+            w_tb_E2_Service.Add(sv)
+            If Not servPerCanale.ContainsKey(ch.id) Then servPerCanale.Add(ch.id, sv)
+        Next
+
+        For Each tb_sat As ListaSatelliti In w_tb_ListaSatelliti.Where(Function(f) f.TID >= 0 And f.NID >= 0 And f.frequency > 0 And f.position <> 9999)
+            Dim ch As ListaCanali = CanaleDaSat(tb_sat)
+            Dim wFreq As Integer = If(ch.satPos = 8888, ch.frequency * 1000, ch.frequency)
+            Dim wToll As Integer = If(ch.satPos = 8888, 2000000, 2000)
+            If w_tb_E2_Trasponder.Exists(Function(f) f.satPos = ch.satPos And f.TID = ch.TID And f.NID = ch.NID And Math.Abs(f.frequency - wFreq) <= wToll) Then Continue For
+            TrasponderE2(ch, tpPerChiave)
+        Next
+
+        Dim ID_pr As Integer = -1
+        Dim nomiFile As New List(Of String)
+        For Each idB As Integer In w_tb_ListaPreferiti.Select(Function(f) f.IDBouquet).Distinct.ToList
+            Dim wIdB As Integer = idB
+            Dim righe As List(Of ListaPreferiti) = w_tb_ListaPreferiti.Where(Function(f) f.IDBouquet = wIdB).ToList
+            Dim wTipo As Integer = If(righe(0).TypeBouquet = 1, 1, 0)
+            ID_pr += 1
+            Dim testa As New E2_Preferiti With {.IDBouquet = idB, .IDPreferiti = ID_pr, .BouquetName = righe(0).BouquetName, .TypeBouquet = wTipo,
+                                                .FavoriteType = 1, .IdentService = 7, .ServiceType = wTipo + 1, .url = NomeFileBouquet(righe(0).BouquetName, wTipo, nomiFile)}
+            w_tb_E2_preferiti.Add(testa)
+            For Each fav As ListaPreferiti In righe
+                Dim ch As ListaCanali = Nothing
+                Dim pr As New E2_Preferiti With {.IDBouquet = idB, .BouquetName = testa.BouquetName, .TypeBouquet = wTipo, .FavoriteType = 1,
+                                                 .IdentService = 0, .ServiceType = 0, .SID = 0, .TID = 0, .NID = 0, .NameSpaces = "00000000"}
+                If fav.idChannel = -1 Then
+                    If fav.CanaleName = "" Then Continue For
+                    pr.IdentService = 64
+                    pr.Description = fav.CanaleName
+                ElseIf Not chPerId.TryGetValue(fav.idChannel, ch) Then
+                    Continue For
+                ElseIf ch.IPTV Or ch.satPos = 9999 Then
+                    pr.FavoriteType = If(ch.Servicetype >= 4097, ch.Servicetype, 4097)
+                    pr.ServiceType = If(ch.typeCanale = 1, 2, 1)
+                    pr.SID = If(ch.SID < 0, 0, ch.SID)
+                    pr.url = ch.url
+                    pr.Description = ch.NomeCanale
+                Else
+                    Dim sv As E2_Service = servPerCanale(ch.id)
+                    pr.ServiceType = sv.Servicetype
+                    pr.SID = sv.SID
+                    pr.TID = sv.TID
+                    pr.NID = sv.NID
+                    pr.NameSpaces = sv.NameSpaces
+                End If
+                ID_pr += 1
+                pr.IDPreferiti = ID_pr
+                w_tb_E2_preferiti.Add(pr)
+            Next
+        Next
     End Sub
+
+    ''' <summary>
+    ''' Transponder of a generic row, added to w_tb_E2_Trasponder the first time its key
+    ''' (namespace:TID:NID) is seen. A row without namespace gets the receiver's own: position
+    ''' &lt;&lt; 16 (west as 3600 - x), EEEE0000 for DVB-T, FFFF0000 for DVB-C; when that key already
+    ''' belongs to another frequency or polarization, the low 16 bits take the frequency in MHz and
+    ''' the polarization bit (sub-namespace), as the receiver does for TSID/ONID pairs that repeat.
+    ''' </summary>
+    Private Function TrasponderE2(ByVal ch As ListaCanali, ByVal tpPerChiave As Dictionary(Of String, E2_Trasponder)) As E2_Trasponder
+        Dim tp As New E2_Trasponder
+        tp.satPos = ch.satPos
+        tp.TID = If(ch.TID < 0, 0, ch.TID)
+        tp.NID = If(ch.NID < 0, 0, ch.NID)
+        tp.Inversion = CodiceE2(wtb_Inversion, ch.Inversion, 2)
+        tp.TrasponderFlag = If(ch.TrasponderFlag < 0, 0, ch.TrasponderFlag)
+        Select Case ch.satPos
+            Case 8888
+                ' Generic kHz, lamedb Hz.
+                tp.frequency = ch.frequency * 1000
+                tp.Modulation = CodiceE2(wtb_E2_ModulazioneT, ch.Modulation, 3)
+                tp.StandardTrasm = CodiceE2(wtb_E2_SistemaT, ch.StandardTrasm, 0)
+                tp.StandardDVB = String.Format("t {0}:{1}:{2}:{3}:{4}:{5}:{6}:{7}:{8}:{9}:{10}:0", tp.frequency, CodiceE2(wtb_E2_BandWidth, ch.BandWidth, 3),
+                                               CodiceE2(wtb_CodeRateHP, ch.CodeRateHP, 5), CodiceE2(wtb_CodeRateLP, ch.CodeRateLP, 5), tp.Modulation,
+                                               CodiceE2(wtb_TrasmissionMode, ch.TrasmissionMode, 2), CodiceE2(wtb_GuardInterval, ch.GuardInterval, 4),
+                                               CodiceE2(wtb_HierarchyInfo, ch.HierarchyInformation, 4), tp.Inversion, tp.TrasponderFlag, tp.StandardTrasm)
+            Case 7777
+                tp.frequency = ch.frequency
+                tp.SymRate = ch.SymRate
+                tp.FEC = CodiceE2(wtb_E2_FEC, ch.FEC, 0)
+                tp.Modulation = CodiceE2(wtb_E2_ModulazioneC, ch.Modulation, 0)
+                tp.StandardTrasm = If(ch.MODD < 0, 0, ch.MODD)
+                tp.StandardDVB = String.Format("c {0}:{1}:{2}:{3}:{4}:{5}:{6}", tp.frequency, tp.SymRate, tp.Inversion, tp.Modulation, tp.FEC, tp.TrasponderFlag, tp.StandardTrasm)
+            Case Else
+                tp.frequency = ch.frequency
+                tp.SymRate = ch.SymRate
+                tp.Polarization = CodiceE2(wtb_pol, ch.Polarization, 0)
+                tp.FEC = CodiceE2(wtb_E2_FEC, ch.FEC, 0)
+                tp.StandardTrasm = CodiceE2(wtb_StandardTrasm, ch.StandardTrasm, 0)
+                tp.Modulation = CodiceE2(wtb_Modulazione, ch.Modulation, 1)
+                tp.RollOff = CodiceE2(wtb_E2_RollOff, ch.RollOff, -1)
+                tp.pilot = CodiceE2(wtb_Pilot, ch.pilot, -1)
+                tp.StandardDVB = "s"
+        End Select
+        Dim wNS As String = NormNS(ch.NameSpaces)
+        Dim esistente As E2_Trasponder = Nothing
+        If wNS = "" Or wNS = "00000000" Then
+            Dim ns As UInteger
+            Select Case ch.satPos
+                Case 8888 : ns = &HEEEE0000UI
+                Case 7777 : ns = &HFFFF0000UI
+                Case Else : ns = CUInt((ch.satPos + 3600) Mod 3600) << 16
+            End Select
+            If tpPerChiave.TryGetValue(ChiaveE2(ns.ToString("x8"), tp.TID, tp.NID), esistente) AndAlso (esistente.frequency <> tp.frequency Or esistente.Polarization <> tp.Polarization) Then
+                ns = ns Or (CUInt(If(ch.satPos = 8888, tp.frequency \ 1000000, tp.frequency \ 1000)) And &H7FFFUI) Or If(tp.Polarization > 0 AndAlso (tp.Polarization And 1) = 1, &H8000UI, 0UI)
+            End If
+            wNS = ns.ToString("x8")
+        End If
+        If tpPerChiave.TryGetValue(ChiaveE2(wNS, tp.TID, tp.NID), esistente) Then Return esistente
+        tp.NameSpaces = wNS
+        tp.id = CUInt(w_tb_E2_Trasponder.Count)
+        w_tb_E2_Trasponder.Add(tp)
+        tpPerChiave.Add(ChiaveE2(wNS, tp.TID, tp.NID), tp)
+        Return tp
+    End Function
+
+    Private Function CanaleDaSat(ByVal s As ListaSatelliti) As ListaCanali
+        Return New ListaCanali With {.NomeSatellite = s.SatName, .satPos = s.position, .frequency = s.frequency, .SymRate = CInt(s.symbol_rate),
+                                     .Polarization = s.polarization, .FEC = s.fec_inner, .Inversion = s.inversion, .Modulation = s.modulation,
+                                     .StandardTrasm = s.system, .pilot = s.pilot, .RollOff = s.rolloff, .TID = s.TID, .NID = s.NID,
+                                     .BandWidth = s.BandWidth, .CodeRateHP = s.CodeRateHP, .CodeRateLP = s.CodeRateLP, .TrasmissionMode = s.TrasmissionMode,
+                                     .GuardInterval = s.GuardInterval, .HierarchyInformation = s.HierarchyInformation, .MODD = s.MODD}
+    End Function
+
+    ''' <summary>
+    ''' Service type written to lamedb: the generic one when it agrees with the channel kind, else
+    ''' 2 for radio, 3 for data, 25 for HD TV and 1 for TV (other formats keep 0/1 or their own codes).
+    ''' </summary>
+    Private Function TipoServizioE2(ByVal ch As ListaCanali) As Integer
+        Dim st As Integer = ch.Servicetype
+        If ch.typeCanale = 1 Then Return If(st > 0 AndAlso TipoCanaleE2(st) = 1, st, 2)
+        If ch.typeCanale = 2 Then Return If(st > 0 AndAlso TipoCanaleE2(st) = 2, st, 3)
+        Return If(st > 0 And st < 4097 AndAlso TipoCanaleE2(st) = 0, st, If(ch.HD, 25, 1))
+    End Function
+
+    ''' <summary>"userbouquet.&lt;name in a-z, 0-9 and _&gt;.tv" (or .radio), numbered when already used.</summary>
+    Private Function NomeFileBouquet(ByVal nome As String, ByVal tipo As Integer, ByVal usati As List(Of String)) As String
+        Dim base As String = ""
+        For Each c As Char In nome.ToLowerInvariant
+            If (c >= "a"c And c <= "z"c) Or (c >= "0"c And c <= "9"c) Then
+                base &= c
+            ElseIf Not base.EndsWith("_") Then
+                base &= "_"
+            End If
+        Next
+        base = base.Trim("_"c)
+        If base = "" Then base = "bouquet"
+        Dim est As String = If(tipo = 1, ".radio", ".tv")
+        Dim nomeFile As String = "userbouquet." & base & est
+        Dim n As Integer = 1
+        While usati.Contains(nomeFile)
+            n += 1
+            nomeFile = "userbouquet." & base & "_" & n.ToString & est
+        End While
+        usati.Add(nomeFile)
+        Return nomeFile
+    End Function
+    #End Region
 
     Public Sub WriteSatellitesXML(ByVal strFolder As String)
     End Sub
