@@ -816,16 +816,131 @@ Module Modulo_E2
     End Function
     #End Region
 
+    #Region "Scrittura file Enigma2"
+    ''' <summary>
+    ''' Writes satellites.xml from w_tb_E2_Satelliti: one sat element per run of rows with the same
+    ''' position (west negative), one transponder per row with a frequency. inversion is written only
+    ''' when not auto, pilot and rolloff only for DVB-S2.
+    ''' </summary>
     Public Sub WriteSatellitesXML(ByVal strFolder As String)
+        Dim xmlDoc As New XmlDocument()
+        xmlDoc.AppendChild(xmlDoc.CreateXmlDeclaration("1.0", "UTF-8", String.Empty))
+        Dim elRoot As XmlElement = xmlDoc.CreateElement("satellites")
+        xmlDoc.AppendChild(elRoot)
+        Dim elSat As XmlElement = Nothing
+        Dim wPos As Integer = 0
+        For Each s As E2_Satelliti In w_tb_E2_Satelliti
+            If elSat Is Nothing OrElse s.position <> wPos Then
+                elSat = xmlDoc.CreateElement("sat")
+                elRoot.AppendChild(elSat)
+                elSat.SetAttribute("name", s.SatName)
+                elSat.SetAttribute("flags", CStr(If(s.flags < 0, 0, s.flags)))
+                elSat.SetAttribute("position", CStr(s.position))
+                wPos = s.position
+            End If
+            If s.frequency <= 0 Then Continue For
+            Dim elTp As XmlElement = xmlDoc.CreateElement("transponder")
+            elSat.AppendChild(elTp)
+            elTp.SetAttribute("frequency", CStr(s.frequency))
+            elTp.SetAttribute("symbol_rate", CStr(s.symbol_rate))
+            elTp.SetAttribute("polarization", CStr(If(s.polarization < 0, 0, s.polarization)))
+            elTp.SetAttribute("fec_inner", CStr(If(s.fec_inner < 0, 0, s.fec_inner)))
+            If s.inversion = 0 Or s.inversion = 1 Then elTp.SetAttribute("inversion", CStr(s.inversion))
+            elTp.SetAttribute("system", CStr(If(s.system < 0, 0, s.system)))
+            elTp.SetAttribute("modulation", CStr(If(s.modulation < 0, 1, s.modulation)))
+            If s.system = 1 And s.rolloff >= 0 Then elTp.SetAttribute("rolloff", CStr(s.rolloff))
+            If s.system = 1 And s.pilot >= 0 Then elTp.SetAttribute("pilot", CStr(s.pilot))
+        Next
+        Dim impostazioni As New XmlWriterSettings With {.Indent = True, .IndentChars = vbTab, .NewLineChars = vbLf, .Encoding = CodificaE2}
+        Using xw As XmlWriter = XmlWriter.Create(strFolder & "satellites.xml", impostazioni)
+            xmlDoc.Save(xw)
+        End Using
     End Sub
 
+    ''' <summary>
+    ''' Writes lamedb in version 4 (both callers ask for "V4"): transponders from
+    ''' w_tb_E2_Trasponder (DVB-S from the fields, orbital position as 0-3599; DVB-T and DVB-C from
+    ''' their parameter line), services from w_tb_E2_Service with the cached PIDs (c:NNhhhh) and the
+    ''' flags (f:hex, left out when 0).
+    ''' </summary>
     Public Sub WriteLameDB(ByVal versione As String, ByVal strFolder As String)
+        Dim sb As New System.Text.StringBuilder
+        sb.Append("eDVB services /4/" & vbLf)
+        sb.Append("transponders" & vbLf)
+        For Each tp As E2_Trasponder In w_tb_E2_Trasponder
+            sb.Append(String.Format("{0}:{1:x4}:{2:x4}", tp.NameSpaces, tp.TID, tp.NID) & vbLf)
+            If tp.satPos = 8888 Or tp.satPos = 7777 Then
+                sb.Append(vbTab & tp.StandardDVB & vbLf)
+            Else
+                sb.Append(String.Format(vbTab & "s {0}:{1}:{2}:{3}:{4}:{5}:{6}", tp.frequency, tp.SymRate, If(tp.Polarization < 0, 0, tp.Polarization), If(tp.FEC < 0, 0, tp.FEC),
+                                        (tp.satPos + 3600) Mod 3600, If(tp.Inversion < 0, 2, tp.Inversion), If(tp.TrasponderFlag < 0, 0, tp.TrasponderFlag)))
+                If tp.StandardTrasm = 1 Then
+                    sb.Append(String.Format(":1:{0}:{1}:{2}", If(tp.Modulation < 0, 1, tp.Modulation), If(tp.RollOff < 0, 0, tp.RollOff), If(tp.pilot < 0, 2, tp.pilot)))
+                End If
+                sb.Append(vbLf)
+            End If
+            sb.Append("/" & vbLf)
+        Next
+        sb.Append("end" & vbLf)
+        sb.Append("services" & vbLf)
+        For Each sv As E2_Service In w_tb_E2_Service
+            sb.Append(String.Format("{0:x4}:{1}:{2:x4}:{3:x4}:{4}:{5}", sv.SID, sv.NameSpaces, sv.TID, sv.NID, sv.Servicetype, If(sv.ServiceNumber < 0, 0, sv.ServiceNumber)) & vbLf)
+            sb.Append(sv.NomeCanale & vbLf)
+            sb.Append("p:" & sv.Provider)
+            Dim cache() As Integer = {sv.VideoPID, sv.AudioPID, sv.TeletextPID, sv.PCRPID, sv.AC3PID, sv.VideoType, sv.AudioChannel, sv.AC3Delay, sv.PCMDelay, sv.SubtitlePID}
+            For k As Integer = 0 To cache.Length - 1
+                If cache(k) >= 0 Then sb.Append(",c:" & k.ToString("00") & cache(k).ToString("x4"))
+            Next
+            If sv.Flags <> 0 Then sb.Append(",f:" & sv.Flags.ToString("x"))
+            sb.Append(vbLf)
+        Next
+        sb.Append("end" & vbLf)
+        sb.Append("Have a lot of bugs!" & vbLf)
+        File.WriteAllText(strFolder & "lamedb", sb.ToString, CodificaE2)
     End Sub
 
+    ''' <summary>Writes blacklist: the reference of every service with lock set (empty file when none).</summary>
     Public Sub WriteBlacklist(ByVal strFolder As String)
+        Dim sb As New System.Text.StringBuilder
+        For Each sv As E2_Service In w_tb_E2_Service.Where(Function(f) f.lock)
+            sb.Append(RifServizioE2(1, 0, sv.Servicetype, sv.SID, sv.TID, sv.NID, sv.NameSpaces) & vbLf)
+        Next
+        File.WriteAllText(strFolder & "blacklist", sb.ToString, CodificaE2)
     End Sub
 
+    ''' <summary>
+    ''' Writes bouquets.tv and bouquets.radio (one "FROM BOUQUET" line per bouquet, in list order)
+    ''' and one userbouquet file per bouquet: "#NAME", then a "#SERVICE" reference per entry, stream
+    ''' address (":" as %3a) and name after it, and "#DESCRIPTION" for markers, streams and named
+    ''' entries.
+    ''' </summary>
     Public Sub WriteBouquets(ByVal strFolder As String)
+        For Each tipo As Integer In {0, 1}
+            Dim indice As New System.Text.StringBuilder
+            indice.Append("#NAME User - bouquets (" & If(tipo = 0, "TV", "Radio") & ")" & vbLf)
+            For Each testa As E2_Preferiti In w_tb_E2_preferiti.Where(Function(f) f.IdentService = 7 And f.TypeBouquet = tipo).ToList
+                indice.Append(String.Format("#SERVICE 1:7:{0}:0:0:0:0:0:0:0:FROM BOUQUET ""{1}"" ORDER BY bouquet", tipo + 1, testa.url) & vbLf)
+                Dim sb As New System.Text.StringBuilder
+                sb.Append("#NAME " & testa.BouquetName & vbLf)
+                Dim wIdB As Integer = testa.IDBouquet
+                For Each pr As E2_Preferiti In w_tb_E2_preferiti.Where(Function(f) f.IDBouquet = wIdB And f.IdentService <> 7)
+                    sb.Append("#SERVICE " & RifServizioE2(pr.FavoriteType, pr.IdentService, pr.ServiceType, pr.SID, pr.TID, pr.NID, pr.NameSpaces))
+                    If pr.url <> "" Then sb.Append(pr.url.Replace(":", "%3a") & ":" & pr.Description)
+                    sb.Append(vbLf)
+                    If pr.Description <> "" Or (pr.IdentService And 64) <> 0 Then sb.Append("#DESCRIPTION " & pr.Description & vbLf)
+                Next
+                File.WriteAllText(strFolder & testa.url, sb.ToString, CodificaE2)
+            Next
+            File.WriteAllText(strFolder & If(tipo = 0, "bouquets.tv", "bouquets.radio"), indice.ToString, CodificaE2)
+        Next
     End Sub
+
+    ''' <summary>Service reference "type:flags:stype:sid:tsid:onid:ns:0:0:0:" (hex upper case from stype on, as the receiver writes it).</summary>
+    Private Function RifServizioE2(ByVal tipo As Integer, ByVal flags As Integer, ByVal stype As Integer, ByVal sid As Integer, ByVal tid As Integer, ByVal nid As Integer, ByVal ns As String) As String
+        Dim wNS As UInteger = 0
+        UInteger.TryParse(ns, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, wNS)
+        Return String.Format("{0}:{1}:{2:X}:{3:X}:{4:X}:{5:X}:{6:X}:0:0:0:", tipo, flags, Math.Max(stype, 0), Math.Max(sid, 0), Math.Max(tid, 0), Math.Max(nid, 0), wNS)
+    End Function
+    #End Region
 
 End Module
