@@ -5,7 +5,7 @@ Imports System.Xml
 ''' Enigma2 format: satellites.xml, lamedb, blacklist, bouquets.tv/.radio and the userbouquet files,
 ''' read into the tb_E2_/w_tb_E2_ tables and converted to and from the generic tables.
 ''' </summary>
-Module Modulo_E2
+Public Module Modulo_E2
 
     Public tb_E2_Satelliti As New List(Of E2_Satelliti)
     Public tb_E2_Trasponder As New List(Of E2_Trasponder)
