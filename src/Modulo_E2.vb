@@ -356,7 +356,8 @@ Public Module Modulo_E2
         Next
         For Each tb As E2_Satelliti In w_tb_E2_Satelliti
             Dim s As E2_Satelliti = tb
-            If righeSat.Exists(Function(f) f.position = s.position And f.polarization = TestoE2(wtb_pol, s.polarization) And Math.Abs(f.frequency - s.frequency) <= 2000) Then Continue For
+            Dim wPol As String = TestoE2(wtb_pol, s.polarization)
+            If righeSat.Exists(Function(f) f.position = s.position And f.polarization = wPol And Math.Abs(f.frequency - s.frequency) <= 2000) Then Continue For
             Dim tb_sat As New ListaSatelliti
             tb_sat.SatName = s.SatName
             tb_sat.position = s.position
