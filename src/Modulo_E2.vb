@@ -17,7 +17,7 @@ Public Module Modulo_E2
     Public w_tb_E2_Service As New List(Of E2_Service)
     Public w_tb_E2_preferiti As New List(Of E2_Preferiti)
 
-    #Region "Tabelle di decodifica Enigma2"
+#Region "Tabelle di decodifica Enigma2"
     ' Codes of lamedb/satellites.xml that have no shared wtb_ table in Modulo_Generico: key = Enigma2
     ' integer, Descrizione = generic text, as the shared tables do.
     Private wtb_E2_FEC As tabellaDati() = TabellaE2("0", "AUTO", "1", "1/2", "2", "2/3", "3", "3/4", "4", "5/6", "5", "7/8", "6", "8/9", "7", "3/5", "8", "4/5", "9", "9/10", "10", "6/7", "15", "NONE")
@@ -76,9 +76,9 @@ Public Module Modulo_E2
     Private Function ChiaveE2(ByVal ns As String, ByVal tid As Integer, ByVal nid As Integer) As String
         Return ns & ":" & tid.ToString & ":" & nid.ToString
     End Function
-    #End Region
+#End Region
 
-    #Region "Lettura file Enigma2"
+#Region "Lettura file Enigma2"
     ''' <summary>
     ''' Reads satellites.xml (optional: nothing happens when the file is missing) into
     ''' w_tb_E2_Satelliti, one row per transponder; a sat without transponders gives one row with
@@ -328,9 +328,9 @@ Public Module Modulo_E2
             Next
         Next
     End Sub
-    #End Region
+#End Region
 
-    #Region "Enigma2 to Generici"
+#Region "Enigma2 to Generici"
     ''' <summary>
     ''' Builds w_tb_ListaSatelliti, w_tb_ListaCanaliGenerali and w_tb_ListaPreferiti from the
     ''' w_tb_E2_ lists. Satellites: one row per lamedb transponder (with TID/NID), then every
@@ -575,9 +575,9 @@ Public Module Modulo_E2
         Next
         Return v
     End Function
-    #End Region
+#End Region
 
-    #Region "Generici to Enigma2"
+#Region "Generici to Enigma2"
     ''' <summary>
     ''' Builds the w_tb_E2_ lists from the generic lists. The save callers (FrmSalvaFile,
     ''' frmSalvaFTP) empty every buffer with PulisciTabelleBuffer just before this call and do not
@@ -815,9 +815,9 @@ Public Module Modulo_E2
         usati.Add(nomeFile)
         Return nomeFile
     End Function
-    #End Region
+#End Region
 
-    #Region "Scrittura file Enigma2"
+#Region "Scrittura file Enigma2"
     ''' <summary>
     ''' Writes satellites.xml from w_tb_E2_Satelliti: one sat element per run of rows with the same
     ''' position (west negative), one transponder per row with a frequency. inversion is written only
@@ -942,6 +942,6 @@ Public Module Modulo_E2
         UInteger.TryParse(ns, Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, wNS)
         Return String.Format("{0}:{1}:{2:X}:{3:X}:{4:X}:{5:X}:{6:X}:0:0:0:", tipo, flags, Math.Max(stype, 0), Math.Max(sid, 0), Math.Max(tid, 0), Math.Max(nid, 0), wNS)
     End Function
-    #End Region
+#End Region
 
 End Module
