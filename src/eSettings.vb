@@ -55,8 +55,8 @@ Partial Public Class eSettings
         e.Text &= String.Format("{0,-10:D}{1,-8} {2,-10:D}{3,-8} {4,-10:D}{5,-8}", "SID:", sw.SID, "TID:", sw.TID, "NID:", sw.NID) & vbLf
         e.Text &= String.Format("{0,-10:D}{1,-8} {2,-10:D}{3,-8} {4,-10:D}{5,-8} {6,-10:D}{7,-8}", "vPID:", sw.VPID, "aPID:", sw.Audio_pid, "PCR:", sw.PCRPID, "PMT:", sw.PMTPID) & vbLf & vbLf
 
-        ' A bouquet entry matches only when service, transport stream, original network and
-        ' satellite position all agree.
+        ' A bouquet entry matches only when its service, channel id and satellite position all
+        ' agree.
         Dim lista As IEnumerable(Of ListaPreferiti) = From chso In tb_ListaPreferiti Where (chso.SID = sw.SID) And (chso.idChannel = sw.id) And (chso.satPos = sw.satPos)
 
         If lista Is Nothing Then Return
