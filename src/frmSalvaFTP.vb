@@ -23,7 +23,7 @@ Public Class frmSalvaFTP
         ' Binding the data source raises SelectedIndexChanged, so prof is already opened for the
         ' first profile before the default is selected.
         cbProfilo.DataSource = mys
-        cbProfilo.SelectedIndex = cbProfilo.FindStringExact(regKey.GetValue("Default").ToString())
+        cbProfilo.SelectedIndex = Math.Max(cbProfilo.SelectedIndex, cbProfilo.FindStringExact(regKey.GetValue("Default").ToString()))
 
         If mys.Length = 0 Then
             btSalva.Enabled = False

@@ -19,7 +19,7 @@ Public Class frmCaricaFTP
         Dim valori As String() = regKey.GetSubKeyNames()
 
         cbProfilo.DataSource = valori
-        cbProfilo.SelectedIndex = cbProfilo.FindStringExact(regKey.GetValue("Default").ToString())
+        cbProfilo.SelectedIndex = Math.Max(cbProfilo.SelectedIndex, cbProfilo.FindStringExact(regKey.GetValue("Default").ToString()))
 
         ' With no profiles there is nothing to load, so the load button stays disabled and prof
         ' stays unset.

@@ -212,8 +212,9 @@ Public Class ReceiverTests
         AddHandler txt.TextChanged, Sub() log = txt.Text
         frm.Show()
         Dim cb = CType(frm.Controls.Find("cbProfilo", True)(0), ComboBox)
-        ' The default profile is preselected (Mono's registry gives subkey names in lower case).
-        Assert.Equal(Registry.CurrentUser.OpenSubKey("eSettings+").GetValue("Default").ToString, CStr(cb.SelectedItem), ignoreCase:=True)
+        ' The default profile is preselected (Mono's registry gives subkey names in lower case), or
+        ' the first one when the default names no profile.
+        Assert.Equal(Math.Max(0, cb.FindStringExact(Registry.CurrentUser.OpenSubKey("eSettings+").GetValue("Default").ToString)), cb.SelectedIndex)
         cb.SelectedItem = r.Nome(profilo)
         RispondiDialoghi(Sub() CType(frm.Controls.Find("btSalva", True)(0), Button).PerformClick(),
                          Sub(f)
