@@ -89,7 +89,7 @@ Public Class frmAggiornaAppl
     End Sub
 
     Private Sub btChiudi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btChiudi.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Public Sub ImpostaLingua()

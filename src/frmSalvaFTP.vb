@@ -49,7 +49,7 @@ Public Class frmSalvaFTP
     Private Sub btChiudi_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btChiudi.Click
         Me.Cursor = Cursors.Default
         Me.Tag = "OFF"
-        Dispose()
+        Close()
     End Sub
 
     Public Sub New()
@@ -260,7 +260,7 @@ Public Class frmSalvaFTP
                 t.Close()
 
                 Me.Cursor = Cursors.Default
-                Dispose()
+                Close()
                 Exit Sub
 
             Case Decoder.NeutrinoHD_API4
@@ -443,7 +443,7 @@ Public Class frmSalvaFTP
                 t.Close()
 
                 Me.Cursor = Cursors.Default
-                Dispose()
+                Close()
                 Exit Sub
 
         End Select

@@ -71,7 +71,7 @@ Public Class frmCaricaFTP
         Cursor = Cursors.Default
         ' "OFF" tells the caller that nothing was loaded.
         Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Public Sub New()
@@ -299,7 +299,7 @@ Public Class frmCaricaFTP
 
             ' Tag tells the caller which format was loaded. btChiudi_Click sets "OFF" instead.
             Tag = SettingType.Enigma2
-            Dispose()
+            Close()
         End If
 
         If prof.GetValue("CodSettings") = SettingType.NeutrinoAPI4 Then
@@ -418,7 +418,7 @@ Public Class frmCaricaFTP
 
             Tag = SettingType.NeutrinoAPI4
 
-            Dispose()
+            Close()
         End If
 
     End Sub
