@@ -147,7 +147,7 @@ Public Module Modulo_Generico
                 nomeProfilo = If(chiave.profDefault = "", prof.Profilo, chiave.profDefault)
                 regKey.SetValue("Default", nomeProfilo)
             End If
-            If Array.IndexOf(regKey.GetSubKeyNames, nomeProfilo) = -1 Then
+            If regKey.OpenSubKey(nomeProfilo) Is Nothing Then
                 Dim subk As RegistryKey = regKey.CreateSubKey(nomeProfilo)
                 subk.SetValue("idProfilo", prof.idProfilo)
                 subk.SetValue("Profilo", nomeProfilo)
