@@ -13,7 +13,7 @@ Public Class frmConfigura
 
         ' The systems are listed as in frmSalvaFile, so the index chosen here is the one that
         ' frmSalvaFile, frmCaricaFTP and frmSalvaFTP read back from Settings and CodSettings.
-        Dim w_tb_TipoSistema = (From tbapp1 In wtb_TipoSistema Where Not tbapp1.key = 5)
+        Dim w_tb_TipoSistema = (From tbapp1 In wtb_TipoSistema)
         Me.cbSettings.DisplayMember = "key"
         Me.cbSettings.ValueMember = "value"
         For Each wRow As tabellaDati In w_tb_TipoSistema

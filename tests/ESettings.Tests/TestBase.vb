@@ -10,6 +10,13 @@ Public Module TestBase
 
     Public Sub AvviaProgramma()
         If avviato Then Return
+        ' The program reads its data files beside Application.StartupPath, which under the test
+        ' host is the host's folder: they are put there as the program's setup puts them beside it.
+        For Each modello In {"*.lng", "pref_*.abs", "readme.txt"}
+            For Each file In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, modello)
+                IO.File.Copy(file, Path.Combine(Application.StartupPath, Path.GetFileName(file)), True)
+            Next
+        Next
         Dim chiave As Microsoft.Win32.RegistryKey = Nothing
         InizializzaRegistro(chiave)
         s_Lingua = "English"
