@@ -203,8 +203,6 @@ Public Class frmConfigura
         prof.SetValue("Indirizzo", CStr(wProf.indirizzo))
         prof.SetValue("User", CStr(wProf.user))
         prof.SetValue("Password", CStr(wProf.password))
-        ' frmSalvaFTP reads it also as "password" for Telnet; Mono's registry tells the two apart.
-        prof.SetValue("password", CStr(wProf.password))
         prof.SetValue("PortaFTP", CInt(wProf.portaFTP))
         prof.SetValue("PortaTelnet", CInt(wProf.portaTelnet))
         prof.SetValue("FTPPassivo", CStr(wProf.ftpPassivo))

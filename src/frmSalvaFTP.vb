@@ -245,9 +245,9 @@ Public Class frmSalvaFTP
                 msg025 = Replace(msg025, ".", "%2E")
                 msg025 = Replace(msg025, " ", "%20")
 
-                ' Registry value names are case-insensitive, so "password" reads the same value as
-                ' "Password" above. A non-numeric PortaTelnet makes the CType conversion throw.
-                t.Connect(prof.GetValue("Indirizzo").ToString, CType(prof.GetValue("PortaTelnet").ToString, Integer), prof.GetValue("User").ToString, prof.GetValue("password").ToString, mess)
+                ' "Password" is the value the FTP login above reads. A non-numeric PortaTelnet makes
+                ' the CType conversion throw.
+                t.Connect(prof.GetValue("Indirizzo").ToString, CType(prof.GetValue("PortaTelnet").ToString, Integer), prof.GetValue("User").ToString, prof.GetValue("Password").ToString, mess)
                 DisplayInfo("** restart decoder **")
                 Dim s As String = "wget -O /dev/null -q " & QuotaShell("http://localhost/web/message?text=" + msg025 + "&type=2&timeout=5")
                 t.TelnetWrite(s)
@@ -256,7 +256,7 @@ Public Class frmSalvaFTP
                 System.Threading.Thread.Sleep(6000)
                 ' Credentials go inside the URL. QuotaShell keeps any quote in them from breaking
                 ' the command line.
-                t.TelnetWrite("wget -O /dev/null -q " & QuotaShell("http://" + prof.GetValue("User").ToString + ":" + prof.GetValue("password").ToString + "@localhost/web/powerstate?newstate=3"))
+                t.TelnetWrite("wget -O /dev/null -q " & QuotaShell("http://" + prof.GetValue("User").ToString + ":" + prof.GetValue("Password").ToString + "@localhost/web/powerstate?newstate=3"))
                 t.Close()
 
                 Me.Cursor = Cursors.Default
@@ -431,7 +431,7 @@ Public Class frmSalvaFTP
                 msg025 = Replace(msg025, ".", "%2E")
                 msg025 = Replace(msg025, " ", "%20")
 
-                t.Connect(prof.GetValue("Indirizzo").ToString, CType(prof.GetValue("PortaTelnet").ToString, Integer), prof.GetValue("User").ToString, prof.GetValue("password").ToString, mess)
+                t.Connect(prof.GetValue("Indirizzo").ToString, CType(prof.GetValue("PortaTelnet").ToString, Integer), prof.GetValue("User").ToString, prof.GetValue("Password").ToString, mess)
                 DisplayInfo("** restart decoder **")
                 Dim s As String = "wget -q -O /dev/null " & QuotaShell("http://localhost/control/message?popup=" + msg025)
                 t.TelnetWrite(s)

@@ -29,7 +29,6 @@ Public Class ConfiguraTests
             Assert.Equal("127.0.0.1", p.GetValue("Indirizzo").ToString)
             Assert.Equal("utente", p.GetValue("User").ToString)
             Assert.Equal("segreta", p.GetValue("Password").ToString)
-            Assert.Equal("segreta", p.GetValue("password").ToString)
             Assert.Equal(2121, CInt(p.GetValue("PortaFTP")))
             Assert.Equal(2323, CType(p.GetValue("PortaTelnet").ToString, Integer))
             Assert.False(CBool(p.GetValue("FTPPassivo")))

@@ -143,7 +143,7 @@ end
         Using k = Registry.CurrentUser.CreateSubKey("eSettings+\" & Nome(nomeProf))
             k.SetValue("Indirizzo", indirizzo) : k.SetValue("User", "root")
             ' Both names, as frmConfigura writes them: Mono's registry tells value names apart by case.
-            k.SetValue("Password", "root") : k.SetValue("password", "root")
+            k.SetValue("Password", "root")
             k.SetValue("PortaFTP", porta) : k.SetValue("PortaTelnet", PortaTelnet) : k.SetValue("FTPPassivo", "True")
             k.SetValue("Dir1", dir1) : k.SetValue("Dir2", dir2)
             k.SetValue("Settings", codSettings) : k.SetValue("CodSettings", codSettings)
