@@ -206,10 +206,10 @@ Partial Public Class eSettings
 
                 ' -- ottiene il nuovo Indice a seconda del tipo di Drop:  "Sopra, Sotto, a Metà del canale rilasciato" --
                 If DropSink.DropTargetLocation <> DropTargetLocation.BelowItem Then  ' verifica che il drop non sia stato effettuato sotto la voce
-                    Indice = tb_ListaPreferiti.FindIndex(Function(x) x.idbouquet = idb)   'trova l'indice della voce sulla quale effettuare il drop
+                    Indice = tb_ListaPreferiti.FindIndex(Function(x) x.idbouquet = DropSink.TargetModel.idbouquet)   'trova l'indice della voce sulla quale effettuare il drop
                     tb_ListaPreferiti.InsertRange(Indice, item_copiato)                 ' esegui l'inserimento dei canali trovati
                 Else    ' SE è stato effettuato un drop SOTTO la voce   !!!
-                    Indice = tb_ListaPreferiti.FindLastIndex(Function(x) x.idbouquet = idb) + 1 + j
+                    Indice = tb_ListaPreferiti.FindLastIndex(Function(x) x.idbouquet = DropSink.TargetModel.idbouquet) + 1 + j
                     j += 1
                     tb_ListaPreferiti.InsertRange(Indice, item_copiato)                 ' esegui l'inserimento dei canali trovati
                 End If

@@ -82,7 +82,7 @@ Partial Public Class eSettings
                 ' after it.
                 If e.DropTargetLocation <> DropTargetLocation.BelowItem Then
                     If e.DropTargetLocation = DropTargetLocation.Background Then
-                        pos = tb_ListaPreferiti.FindIndex(Function(c) c.IDBouquet = t_idbouquet) + sender.items.count + 1
+                        pos = tb_ListaPreferiti.FindIndex(Function(c) c.IDBouquet = t_idbouquet) + sender.items.count
                     Else
                         t_idPreferiti = e.TargetModel.idpreferiti
                         pos = tb_ListaPreferiti.FindIndex(Function(c) c.IDPreferiti = t_idPreferiti)
@@ -131,8 +131,9 @@ Partial Public Class eSettings
     Private Sub cbSatelliti_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbsatelliti.SelectedIndexChanged, cbTipo.SelectedIndexChanged
         ' Both combos share this handler, and it does nothing until each one has a selection.
         If cbsatelliti.SelectedItem Is Nothing Or cbTipo.SelectedItem Is Nothing Then Exit Sub
-        ' 999 in either combo turns that filter off. Type 1 is non-IPTV radio, 2 is non-IPTV TV,
-        ' and 3 is IPTV. Only the queries without a satellite filter sort by name.
+        ' 999 in either combo turns that filter off. The types are the wtb_TipoCanale keys: 0 is
+        ' non-IPTV TV, 1 is non-IPTV radio, 2 is data; 3 is IPTV. Only the queries without a
+        ' satellite filter sort by name.
         If cbTipo.SelectedItem.value = 999 Then
             If cbsatelliti.SelectedItem.value = 999 Then
                 ' This is a deferred query, so the combo selections are read each time it is
@@ -148,14 +149,14 @@ Partial Public Class eSettings
         Else
             If cbsatelliti.SelectedItem.value = 999 Then
                 listaCanaliGriglia = (From t As ListaCanali In tb_ListaCanaliGenerali
-                    Where (cbTipo.SelectedItem.value = 1 And t.IPTV = False And t.radio = True) Or (cbTipo.SelectedItem.value = 2 And t.IPTV = False And t.radio = False) _
-                    Or (cbTipo.SelectedItem.value = 3 And t.IPTV = True)
+                    Where (cbTipo.SelectedItem.value = 1 And t.IPTV = False And t.radio = True) Or (cbTipo.SelectedItem.value = 0 And t.IPTV = False And t.radio = False) _
+                    Or (cbTipo.SelectedItem.value = 3 And t.IPTV = True) Or (cbTipo.SelectedItem.value = 2 And t.dati = True)
                     Order By t.NomeCanale
                                      Select t)
             Else
                 listaCanaliGriglia = (From t As ListaCanali In tb_ListaCanaliGenerali
-                                     Where ((cbTipo.SelectedItem.value = 1 And t.IPTV = False And t.radio = True) Or (cbTipo.SelectedItem.value = 2 And t.IPTV = False And t.radio = False) _
-                                    Or (cbTipo.SelectedItem.value = 3 And t.IPTV = True)) And (CType(t.satPos, Integer) = cbsatelliti.SelectedItem.value)
+                                     Where ((cbTipo.SelectedItem.value = 1 And t.IPTV = False And t.radio = True) Or (cbTipo.SelectedItem.value = 0 And t.IPTV = False And t.radio = False) _
+                                    Or (cbTipo.SelectedItem.value = 3 And t.IPTV = True) Or (cbTipo.SelectedItem.value = 2 And t.dati = True)) And (CType(t.satPos, Integer) = cbsatelliti.SelectedItem.value)
                                      Select t)
             End If
         End If
@@ -193,7 +194,7 @@ Partial Public Class eSettings
                     Group Join l As ListaCanali In tb_ListaCanaliGenerali On l.id Equals b.idChannel Into cj = Group
                     Where (b.TypeBouquet = idb.typebouquet AndAlso b.IDBouquet = idb.idBouquet)
                     From f In cj.DefaultIfEmpty(New ListaCanali)
-                    Select New With {.IDPreferiti = b.IDPreferiti, .ChannelName = b.CanaleName, .sat = f.NomeSatellite, .FavoriteType = b.FavoriteType, f.SID,
+                    Select New With {.IDPreferiti = b.IDPreferiti, b.IDBouquet, .ChannelName = b.CanaleName, .sat = f.NomeSatellite, .FavoriteType = b.FavoriteType, f.SID,
                                      b.idChannel, f.dati, f.criptato, f.radio, b.satPos, f.HD, f.IPTV, f.Servicetype, f.lock, f.skip, .NomeCanale = b.CanaleName, f.typeCanale}
                     Distinct
 

@@ -10,7 +10,7 @@ Public Class frmStatistiche
                        Group tb1 By gr1 = tb1.satPos, tb1.NomeSatellite Into NumCanaliTotali = Group
                        Select NomeSatellite = If(NumCanaliTotali(0).satPos = 8888, "DVB-T", NumCanaliTotali(0).NomeSatellite),
                               tot_canaleTV = NumCanaliTotali.Count(Function(f) f.TV),
-                              tot_canaleTVcod = NumCanaliTotali.Count(Function(f) f.criptato),
+                              tot_canaleTVcod = NumCanaliTotali.Count(Function(f) f.TV And f.criptato),
                               tot_canaleTVhd = NumCanaliTotali.Count(Function(f) f.HD),
                               tot_canaleRADIO = NumCanaliTotali.Count(Function(f) f.radio),
                               tot_canaleRADIOcod = NumCanaliTotali.Count(Function(f) f.radio And f.criptato),

@@ -1,0 +1,310 @@
+Imports System.Reflection
+Imports BrightIdeasSoftware
+
+''' <summary>
+''' The main window shown with a sample list (three satellites, TV, radio, data and IPTV channels,
+''' two bouquets with a marker), its handlers called by name, its modal dialogs answered by a timer.
+''' </summary>
+Public Module CanaliJobsBase
+    Private ReadOnly risposte As New Queue(Of Func(Of Boolean))
+    Private orologio As Timer
+
+    Public Function Canale(id As Integer, pos As Integer, sat As String, nome As String, tipo As Integer) As ListaCanali
+        Return New ListaCanali With {.id = id, .satPos = pos, .NomeSatellite = sat, .NomeCanale = nome, .SID = 100 + id, .TID = 1, .NID = 1,
+            .typeCanale = tipo, .TV = (tipo = 0), .radio = (tipo = 1), .dati = (tipo = 2), .frequency = 11766, .Polarization = "H",
+            .SymRate = 27500, .FEC = "3/4", .VType = "MPEG2", .Audio_pid = "101;", .Audio_type = "MPEG;", .Audio_Lang = "ita;", .Audio_num = 1}
+    End Function
+
+    Public Function Preferito(idp As Integer, idb As Integer, bouquet As String, tipoB As Integer, c As ListaCanali, Optional marker As String = Nothing) As ListaPreferiti
+        Dim p As New ListaPreferiti With {.IDPreferiti = idp, .IDBouquet = idb, .BouquetName = bouquet, .TypeBouquet = tipoB, .CanaleName = ""}
+        If c IsNot Nothing Then
+            p.idChannel = c.id : p.CanaleName = c.NomeCanale : p.satPos = c.satPos : p.NomeSatellite = c.NomeSatellite : p.SID = c.SID
+            p.FavoriteType = If(c.IPTV, 4097, 1)
+        ElseIf marker IsNot Nothing Then
+            p.CanaleName = marker
+        End If
+        Return p
+    End Function
+
+    ''' <summary>Fills the tables with the sample list, shows the main form and loads it as the loaders do.</summary>
+    Public Function ApriConLista() As eSettings
+        AvviaProgramma()
+        s_Setting_Corrente = 0
+        tb_ListaSatelliti = New List(Of ListaSatelliti) From {
+            New ListaSatelliti With {.id = 0, .SatName = "Astra", .position = 192, .frequency = 11766, .TID = 1, .NID = 1},
+            New ListaSatelliti With {.id = 1, .SatName = "Astra", .position = 192, .frequency = 11954, .TID = 2, .NID = 1},
+            New ListaSatelliti With {.id = 2, .SatName = "Hotbird", .position = 130, .frequency = 10992, .TID = 3, .NID = 318},
+            New ListaSatelliti With {.id = 3, .SatName = "IPTV", .position = 9999}}
+        Dim c = {Canale(1, 192, "Astra", "Rai 1", 0), Canale(2, 192, "Astra", "Sky HD", 0), Canale(3, 192, "Astra", "Radio Uno", 1),
+                 Canale(4, 130, "Hotbird", "Tre", 0), Canale(5, 130, "Hotbird", "Radio Cod", 1), Canale(6, 130, "Hotbird", "Meteo Dati", 2),
+                 Canale(7, 9999, "IPTV", "Web TV", 0)}
+        c(1).HD = True : c(1).criptato = True : c(3).criptato = True : c(4).criptato = True
+        c(6).IPTV = True : c(6).url = "http://127.0.0.1/web.ts" : c(6).Servicetype = &H1001
+        tb_ListaCanaliGenerali = c.ToList
+        tb_ListaPreferiti = New List(Of ListaPreferiti) From {
+            Preferito(1, 1, "Preferiti TV", 0, Nothing), Preferito(2, 1, "Preferiti TV", 0, c(0)), Preferito(3, 1, "Preferiti TV", 0, Nothing, "--- Sport ---"),
+            Preferito(4, 1, "Preferiti TV", 0, c(3)), Preferito(5, 1, "Preferiti TV", 0, c(6)),
+            Preferito(6, 2, "Radio", 1, Nothing), Preferito(7, 2, "Radio", 1, c(2)), Preferito(8, 2, "Radio", 1, c(4))}
+        ' The update check at start finds no server and says so: close that message.
+        Rispondi(Of frmMessageBox)(Sub(m) Clicca(m, "btChiudi"))
+        Dim f As New eSettings
+        f.Show()
+        Application.DoEvents()
+        risposte.Clear()
+        f.CaricaGrigliaCanali()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>Queues an answer for the next open dialog of type T; a timer runs it once the dialog shows.</summary>
+    Public Sub Rispondi(Of T As Form)(azione As Action(Of T), Optional tipo As String = Nothing)
+        risposte.Enqueue(Function()
+                             Dim d = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = If(tipo, GetType(T).Name))
+                             If d Is Nothing Then Return False
+                             azione(d)
+                             Return True
+                         End Function)
+        If orologio Is Nothing Then
+            orologio = New Timer With {.Interval = 50}
+            AddHandler orologio.Tick, AddressOf orologio_Tick
+        End If
+        orologio.Start()
+    End Sub
+
+    Private Sub orologio_Tick(sender As Object, e As EventArgs)
+        If risposte.Count = 0 Then orologio.Stop() : Return
+        orologio.Stop()
+        If risposte.Peek()() Then risposte.Dequeue()
+        orologio.Start()
+    End Sub
+
+    ''' <summary>A non-public member (field or method result) of a form, read by name.</summary>
+    Public Function Campo(o As Object, nome As String) As Object
+        Const tutti = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+        Dim p = o.GetType().GetProperty(nome, tutti)
+        If p IsNot Nothing Then Return p.GetValue(o)
+        Return o.GetType().GetField(nome, tutti).GetValue(o)
+    End Function
+
+    Public Sub Clicca(o As Form, bottone As String)
+        CType(Campo(o, bottone), Button).PerformClick()
+    End Sub
+
+    ''' <summary>Calls the form's own event handler by name, as its menu item or control would.</summary>
+    Public Sub Esegui(o As Object, handler As String, Optional sender As Object = Nothing, Optional e As EventArgs = Nothing)
+        o.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, {If(sender, o), If(e, EventArgs.Empty)})
+        Application.DoEvents()
+    End Sub
+
+    Public Function Lista(f As eSettings, nome As String) As ObjectListView
+        Return CType(Campo(f, nome), ObjectListView)
+    End Function
+
+    ''' <summary>Selects rows of a list by their objects' property value, as a click would.</summary>
+    Public Sub Seleziona(olv As ObjectListView, ParamArray indici() As Integer)
+        olv.SelectedIndex = -1
+        For Each i In indici
+            olv.Items(i).Selected = True
+        Next
+        Application.DoEvents()
+    End Sub
+
+    Public Function Nomi(olv As ObjectListView) As String()
+        Return olv.Objects.Cast(Of Object).Select(Function(o) CStr(If(TryCast(o, ListaCanali)?.NomeCanale, o.ChannelName))).ToArray
+    End Function
+End Module
+
+Public Class CanaliJobsTests
+
+    ''' <summary>Answers the next frmMessageBox with SI or NO and keeps its text.</summary>
+    Private Shared Sub RispondiMessaggio(testi As List(Of String), si As Boolean)
+        Rispondi(Of frmMessageBox)(Sub(m)
+                                       testi.Add(m.Testo)
+                                       Clicca(m, If(si, "btSalva", "btChiudi"))
+                                   End Sub)
+    End Sub
+
+    Private Shared Function Canale(nome As String) As ListaCanali
+        Return tb_ListaCanaliGenerali.Find(Function(c) c.NomeCanale = nome)
+    End Function
+
+    Private Shared Function Riga(olv As ObjectListView, nome As String) As Integer
+        Return Array.IndexOf(Nomi(olv), nome)
+    End Function
+
+    <Fact>
+    Public Sub Job08_Statistiche_per_satellite()
+        Using f = ApriConLista()
+            Dim righe As New List(Of Object)
+            Dim icone As New List(Of Object)
+            Rispondi(Of frmStatistiche)(Sub(s)
+                                            Dim olv = CType(Campo(s, "ObjectListView1"), ObjectListView)
+                                            righe.AddRange(olv.Objects.Cast(Of Object))
+                                            icone.AddRange(righe.Select(Function(r) CType(Campo(s, "OlvNomeSatellite"), OLVColumn).GetImage(r)))
+                                            Clicca(s, "btChiudi")
+                                        End Sub)
+            Esegui(f, "MenuStrip1_Strumenti_Statistica_Click")
+            Dim testo = righe.Select(Function(r) String.Join(",", r.NomeSatellite, r.tot_canaleTV, r.tot_canaleTVcod, r.tot_canaleTVhd,
+                                                             r.tot_canaleRADIO, r.tot_canaleRADIOcod, r.tot_canaleDATI, r.tot_canale)).ToArray
+            Assert.Equal({"Hotbird,1,1,0,1,1,1,3", "Astra,2,1,1,1,0,0,3", "IPTV,1,0,0,0,0,0,1"}, testo)
+            Assert.Equal({2, 2, 5}, icone.Cast(Of Integer).ToArray)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job16_Filtro_per_satellite_e_tipo()
+        Using f = ApriConLista()
+            Dim sat = CType(Campo(f, "cbsatelliti"), ComboBox)
+            Dim tipo = CType(Campo(f, "cbTipo"), ComboBox)
+            Dim canali = Lista(f, "OlvListaCanali")
+            Assert.Equal({"Meteo Dati", "Radio Cod", "Radio Uno", "Rai 1", "Sky HD", "Tre", "Web TV"}, Nomi(canali))
+            sat.SelectedIndex = 1 ' Hotbird (130)
+            Assert.Equal({"Tre", "Radio Cod", "Meteo Dati"}, Nomi(canali))
+            Assert.Equal("3", CType(Campo(f, "tss_Tot_Canali_in_lista"), ToolStripItem).Text)
+            sat.SelectedIndex = 0
+            tipo.SelectedIndex = 2 ' Radio
+            Assert.Equal({"Radio Cod", "Radio Uno"}, Nomi(canali))
+            tipo.SelectedIndex = 3 ' Dati
+            Assert.Equal({"Meteo Dati"}, Nomi(canali))
+            sat.SelectedIndex = 2 ' Astra (192)
+            tipo.SelectedIndex = 1 ' TV
+            Assert.Equal({"Rai 1", "Sky HD"}, Nomi(canali))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job17_Bouquet_preferiti_e_suggerimento()
+        Using f = ApriConLista()
+            Dim bouquet = Lista(f, "olvListaBouquet")
+            Dim pref = Lista(f, "olvListaPreferiti")
+            Assert.Equal({"Preferiti TV", "Radio"}, bouquet.Objects.Cast(Of Object).Select(Function(b) CStr(b.BouquetName)).ToArray)
+            Assert.Equal({"", "Rai 1", "--- Sport ---", "Tre", "Web TV"}, Nomi(pref))
+            ' The marker row is red, the channel rows show their satellite and status.
+            Assert.Equal(Drawing.Color.Red, pref.Items(2).ForeColor)
+            Assert.Equal("Astra", pref.Items(1).SubItems(2).Text)
+            Dim stato = CType(Campo(f, "olvPrefStatus"), OLVColumn)
+            Assert.Equal(512, stato.GetValue(pref.GetItem(3).RowObject))
+
+            bouquet.SelectedIndex = 1
+            Application.DoEvents()
+            Assert.Equal({"", "Radio Uno", "Radio Cod"}, Nomi(pref))
+            Assert.Equal("2", CType(Campo(f, "tss_Tot_Bouquet"), ToolStripItem).Text)
+
+            ' A click on empty space keeps the bouquet selected.
+            Dim clic As New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
+            Esegui(f, "olvListaBouquet_MouseDown", bouquet, clic)
+            bouquet.SelectedIndex = -1
+            Esegui(f, "olvListaBouquet_MouseUp", bouquet, clic)
+            Assert.Equal(1, bouquet.SelectedIndex)
+
+            ' Right click: only a marker can be renamed.
+            Dim modifica = CType(Campo(f, "cmsListaPreferiti_ModificaMarker"), ToolStripItem)
+            bouquet.SelectedIndex = 0
+            Application.DoEvents()
+            Seleziona(pref, 2)
+            Esegui(f, "olvListaPreferiti_CellRightClick", pref, New CellRightClickEventArgs With {.Item = pref.GetItem(2)})
+            Assert.True(modifica.Enabled)
+            Esegui(f, "olvListaPreferiti_CellRightClick", pref, New CellRightClickEventArgs With {.Item = pref.GetItem(1)})
+            Assert.False(modifica.Enabled)
+
+            ' Tooltip of a channel: tuning data and the bouquets holding it.
+            Dim canali = Lista(f, "OlvListaCanali")
+            Dim t As New ToolTipShowingEventArgs With {.RowIndex = Riga(canali, "Tre"), .ColumnIndex = 0}
+            Esegui(f, "olv_CellToolTipShowing", canali, t)
+            Assert.Equal("Tre", t.Title)
+            Assert.Contains("Satellite : Hotbird", t.Text)
+            Assert.Matches("freq:11766 +pol:H +Sym:27500 +FEC:3/4", t.Text)
+            Assert.Contains("Present in Bouquets : " & vbLf & New String("-"c, 60) & vbLf & "Preferiti TV (TV)" & vbLf, t.Text)
+            t = New ToolTipShowingEventArgs With {.RowIndex = Riga(canali, "Radio Uno"), .ColumnIndex = 0}
+            Esegui(f, "olv_CellToolTipShowing", canali, t)
+            Assert.Contains("Radio (Radio)", t.Text)
+            Assert.DoesNotContain("Preferiti TV", t.Text)
+        End Using
+    End Sub
+
+    Private Shared Function Rilascia(olv As ObjectListView, sorgente As ObjectListView, indice As Integer, dove As DropTargetLocation, canDrop As Boolean) As ModelDropEventArgs
+        Dim e As New ModelDropEventArgs With {.SourceListView = sorgente, .SourceModels = sorgente.SelectedObjects, .DropTargetIndex = indice,
+            .DropTargetLocation = dove, .TargetModel = If(indice >= 0, olv.GetItem(indice).RowObject, Nothing), .Effect = DragDropEffects.Move}
+        If canDrop Then olv.OnModelCanDrop(e) Else olv.OnModelDropped(e)
+        Application.DoEvents()
+        Return e
+    End Function
+
+    Private Shared Function Tabella() As String()
+        Return tb_ListaPreferiti.Select(Function(p) p.IDBouquet & ":" & If(p.CanaleName = "", "*", p.CanaleName)).ToArray
+    End Function
+
+    <Fact>
+    Public Sub Job18_Trascina_bouquet_preferiti_e_canali()
+        Using f = ApriConLista()
+            Dim bouquet = Lista(f, "olvListaBouquet")
+            Dim pref = Lista(f, "olvListaPreferiti")
+            Dim canali = Lista(f, "OlvListaCanali")
+
+            ' Refusals: channels onto the bouquets, bouquets onto the favourites.
+            Seleziona(canali, Riga(canali, "Sky HD"))
+            Dim r = Rilascia(bouquet, canali, 0, DropTargetLocation.AboveItem, True)
+            Assert.Equal(DragDropEffects.None, r.Effect)
+            Assert.Contains(msg003, r.InfoMessage)
+            r = Rilascia(pref, bouquet, 1, DropTargetLocation.AboveItem, True)
+            Assert.Equal(DragDropEffects.None, r.Effect)
+            Assert.Contains(msg003, r.InfoMessage)
+
+            ' Reorder bouquets: Radio above Preferiti TV.
+            Seleziona(bouquet, 1)
+            Rilascia(bouquet, bouquet, 0, DropTargetLocation.AboveItem, False)
+            Assert.Equal({"2:*", "2:Radio Uno", "2:Radio Cod", "1:*", "1:Rai 1", "1:--- Sport ---", "1:Tre", "1:Web TV"}, Tabella())
+            Assert.Equal({"Radio", "Preferiti TV"}, bouquet.Objects.Cast(Of Object).Select(Function(b) CStr(b.BouquetName)).ToArray)
+            ' and back below it.
+            Seleziona(bouquet, 0)
+            Rilascia(bouquet, bouquet, 1, DropTargetLocation.BelowItem, False)
+            Assert.Equal({"1:*", "1:Rai 1", "1:--- Sport ---", "1:Tre", "1:Web TV", "2:*", "2:Radio Uno", "2:Radio Cod"}, Tabella())
+
+            ' Reorder favourites: Tre and Web TV above Rai 1, then Tre below the marker.
+            bouquet.SelectedIndex = 0
+            Application.DoEvents()
+            Seleziona(pref, 3, 4)
+            Rilascia(pref, pref, 1, DropTargetLocation.AboveItem, False)
+            Assert.Equal({"", "Tre", "Web TV", "Rai 1", "--- Sport ---"}, Nomi(pref))
+            Seleziona(pref, 1)
+            Rilascia(pref, pref, 4, DropTargetLocation.BelowItem, False)
+            Assert.Equal({"", "Web TV", "Rai 1", "--- Sport ---", "Tre"}, Nomi(pref))
+
+            ' Add channels: two below the marker, one on the background, one into a bouquet with no favourite selected.
+            Seleziona(canali, Riga(canali, "Sky HD"), Riga(canali, "Radio Uno"))
+            Seleziona(pref, 3)
+            r = Rilascia(pref, canali, 3, DropTargetLocation.BelowItem, True)
+            Assert.NotEqual(DragDropEffects.None, r.Effect)
+            Rilascia(pref, canali, 3, DropTargetLocation.BelowItem, False)
+            Assert.Equal({"", "Web TV", "Rai 1", "--- Sport ---", "Radio Uno", "Sky HD", "Tre"}, Nomi(pref))
+            Seleziona(canali, Riga(canali, "Web TV"))
+            Seleziona(pref, 1)
+            Rilascia(pref, canali, -1, DropTargetLocation.Background, False)
+            Assert.Equal("Web TV", Nomi(pref).Last)
+            Dim nuovo = tb_ListaPreferiti.Last(Function(p) p.IDBouquet = 1)
+            Assert.Equal(4097, nuovo.FavoriteType)
+            Assert.Equal(7, tb_ListaPreferiti.FindIndex(Function(p) p Is nuovo))
+            bouquet.SelectedIndex = 1
+            Application.DoEvents()
+            pref.SelectedIndex = -1
+            Seleziona(canali, Riga(canali, "Tre"))
+            Rilascia(pref, canali, -1, DropTargetLocation.Background, False)
+            Assert.Equal({"", "Radio Uno", "Radio Cod", "Tre"}, Nomi(pref))
+            Assert.Equal(1, tb_ListaPreferiti.Last.FavoriteType)
+            Assert.Equal(tb_ListaPreferiti.Count, tb_ListaPreferiti.Select(Function(p) p.IDPreferiti).Distinct.Count)
+
+            ' With setting 7 a channel already in a favourite list is refused with its name.
+            s_Setting_Corrente = 7
+            Seleziona(canali, Riga(canali, "Rai 1"), Riga(canali, "Radio Cod"))
+            r = Rilascia(pref, canali, 1, DropTargetLocation.AboveItem, True)
+            Assert.Equal(DragDropEffects.None, r.Effect)
+            Assert.Contains(Replace(msg005, "XXX", "Radio Cod" & vbLf & "Rai 1" & vbLf), r.InfoMessage)
+            s_Setting_Corrente = 0
+            ' No bouquet selected: channels are refused.
+            bouquet.SelectedIndex = -1
+            Application.DoEvents()
+            r = Rilascia(pref, canali, -1, DropTargetLocation.Background, True)
+            Assert.Contains(msg003, r.InfoMessage)
+        End Using
+    End Sub
+End Class
