@@ -51,7 +51,7 @@ Public Class frmCancellaSatellite
                 End If
             Next
 
-            Me.Dispose()
+            Me.Close()
             Me.Tag = "ON"
             Me.Cursor = Cursors.WaitCursor
         End If
@@ -73,7 +73,7 @@ Public Class frmCancellaSatellite
     Private Sub btChiudi_Click(sender As Object, e As EventArgs) Handles btChiudi.Click
         ' Tag "OFF" marks that nothing was deleted, and "ON" marks that a deletion ran.
         Me.Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Public Sub New()

@@ -119,7 +119,7 @@ Public Class frmInputPidAudioMultiBox
 
     Private Sub btChiudi_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btChiudi.Click
         Me.Tag = Nothing
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btSalva_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btSalva.Click
@@ -152,7 +152,7 @@ Public Class frmInputPidAudioMultiBox
 
             End If
         Next
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 

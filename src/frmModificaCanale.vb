@@ -196,7 +196,7 @@ Public Class frmModificaCanale
 
 
     ''' <summary>
-    ''' Unsaved edits prompt with msg016. A positive answer saves before the form is disposed.
+    ''' Unsaved edits prompt with msg016. A positive answer saves before the form is closed.
     ''' </summary>
     Private Sub btChiudi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btChiudi.Click
 
@@ -215,7 +215,7 @@ Public Class frmModificaCanale
         Me.Cursor = Cursors.Default
         Me.Tag = "OFF"
 
-        Me.Dispose()
+        Me.Close()
 
     End Sub
 

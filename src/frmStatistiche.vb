@@ -47,7 +47,7 @@ Public Class frmStatistiche
     Private Sub btChiudi_Click(sender As System.Object, e As System.EventArgs) Handles btChiudi.Click
         Me.Cursor = Cursors.Default
         Me.Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
     ''' <summary>
     ''' Indexes follow the key order of ImageList1: 4 is DDT, 5 is IPTV, 2 is SAT. The "DVB-T" text

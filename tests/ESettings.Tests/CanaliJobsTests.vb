@@ -6,8 +6,8 @@ Imports BrightIdeasSoftware
 ''' two bouquets with a marker), its handlers called by name, its modal dialogs answered by a timer.
 ''' </summary>
 Public Module CanaliJobsBase
-    Private ReadOnly risposte As New Queue(Of Func(Of Boolean))
-    Private orologio As Timer
+    Private ReadOnly risposte As New Queue(Of Timer)
+    Private ReadOnly risposti As New List(Of Form)
 
     Public Function Canale(id As Integer, pos As Integer, sat As String, nome As String, tipo As Integer) As ListaCanali
         Return New ListaCanali With {.id = id, .satPos = pos, .NomeSatellite = sat, .NomeCanale = nome, .SID = 100 + id, .TID = 1, .NID = 1,
@@ -45,36 +45,39 @@ Public Module CanaliJobsBase
             Preferito(1, 1, "Preferiti TV", 0, Nothing), Preferito(2, 1, "Preferiti TV", 0, c(0)), Preferito(3, 1, "Preferiti TV", 0, Nothing, "--- Sport ---"),
             Preferito(4, 1, "Preferiti TV", 0, c(3)), Preferito(5, 1, "Preferiti TV", 0, c(6)),
             Preferito(6, 2, "Radio", 1, Nothing), Preferito(7, 2, "Radio", 1, c(2)), Preferito(8, 2, "Radio", 1, c(4))}
+        risposti.Clear()
         ' The update check at start finds no server and says so: close that message.
         Rispondi(Of frmMessageBox)(Sub(m) Clicca(m, "btChiudi"))
         Dim f As New eSettings
         f.Show()
         Application.DoEvents()
-        risposte.Clear()
+        While risposte.Count > 0
+            risposte.Dequeue().Dispose()
+        End While
         f.CaricaGrigliaCanali()
         Application.DoEvents()
         Return f
     End Function
 
-    ''' <summary>Queues an answer for the next open dialog of type T; a timer runs it once the dialog shows.</summary>
+    ''' <summary>Queues an answer for the next open dialog of type T (or of the named type): a timer of
+    ''' its own runs it once the dialog shows, so the dialogs that the answer opens get answered too.</summary>
     Public Sub Rispondi(Of T As Form)(azione As Action(Of T), Optional tipo As String = Nothing)
-        risposte.Enqueue(Function()
-                             Dim d = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = If(tipo, GetType(T).Name))
-                             If d Is Nothing Then Return False
-                             azione(d)
-                             Return True
-                         End Function)
-        If orologio Is Nothing Then
-            orologio = New Timer With {.Interval = 50}
-            AddHandler orologio.Tick, AddressOf orologio_Tick
-        End If
-        orologio.Start()
-    End Sub
-
-    Private Sub orologio_Tick(sender As Object, e As EventArgs)
-        If risposte.Count = 0 Then orologio.Stop() : Return
-        orologio.Stop()
-        If risposte.Peek()() Then risposte.Dequeue()
+        Dim orologio As New Timer With {.Interval = 50}
+        risposte.Enqueue(orologio)
+        AddHandler orologio.Tick, Sub()
+                                      If risposte.Count = 0 OrElse risposte.Peek() IsNot orologio Then Return
+                                      Dim d = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Visible AndAlso Not risposti.Contains(x) AndAlso x.GetType().Name = If(tipo, GetType(T).Name))
+                                      If d Is Nothing Then Return
+                                      orologio.Dispose()
+                                      risposte.Dequeue()
+                                      risposti.Add(d)
+                                      Try
+                                          azione(d)
+                                      Catch ex As Exception
+                                          ' A failed answer closes its dialog, so the test goes on to its asserts.
+                                          d.Close()
+                                      End Try
+                                  End Sub
         orologio.Start()
     End Sub
 
@@ -100,13 +103,25 @@ Public Module CanaliJobsBase
         Return CType(Campo(f, nome), ObjectListView)
     End Function
 
-    ''' <summary>Selects rows of a list by their objects' property value, as a click would.</summary>
+    ''' <summary>Selects rows of a list by index, as a click would.</summary>
     Public Sub Seleziona(olv As ObjectListView, ParamArray indici() As Integer)
         olv.SelectedIndex = -1
         For Each i In indici
             olv.Items(i).Selected = True
         Next
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>Edits one cell through the list's own editor: the test sets the editor, the list writes the value.</summary>
+    Public Sub ModificaCella(olv As ObjectListView, riga As Integer, colonna As Integer, imposta As Action(Of Control))
+        olv.StartCellEdit(olv.GetItem(riga), colonna)
+        imposta(olv.Controls.Cast(Of Control).Last)
+        olv.FinishCellEdit()
+    End Sub
+
+    Public Sub ScegliVoce(c As Control, testo As String)
+        Dim cb = CType(c, ComboBox)
+        cb.SelectedIndex = cb.Items.Cast(Of DictionaryEntry).ToList.FindIndex(Function(d) CStr(d.Key) = testo)
     End Sub
 
     Public Function Nomi(olv As ObjectListView) As String()
@@ -148,6 +163,7 @@ Public Class CanaliJobsTests
                                                              r.tot_canaleRADIO, r.tot_canaleRADIOcod, r.tot_canaleDATI, r.tot_canale)).ToArray
             Assert.Equal({"Hotbird,1,1,0,1,1,1,3", "Astra,2,1,1,1,0,0,3", "IPTV,1,0,0,0,0,0,1"}, testo)
             Assert.Equal({2, 2, 5}, icone.Cast(Of Integer).ToArray)
+            Assert.True(f.Enabled)
         End Using
     End Sub
 
@@ -305,6 +321,162 @@ Public Class CanaliJobsTests
             Application.DoEvents()
             r = Rilascia(pref, canali, -1, DropTargetLocation.Background, True)
             Assert.Contains(msg003, r.InfoMessage)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job19_Modifica_canale_e_pid_audio()
+        Using f = ApriConLista()
+            Dim canali = Lista(f, "OlvListaCanali")
+            Dim messaggi As New List(Of String)
+            Dim servizio As String = "", audio As String = "", abilitata As Boolean
+            Seleziona(canali, Riga(canali, "Tre"))
+            Rispondi(Of frmModificaCanale)(
+                Sub(m)
+                    Dim olv = CType(Campo(m, "olvListaField"), ObjectListView)
+                    ModificaCella(olv, 1, 2, Sub(c) c.Text = "Tre HD")
+                    ModificaCella(olv, 21, 2, Sub(c) CType(c, CheckBox).Checked = True)
+                    servizio = olv.Items(36).SubItems(2).Text
+                    ModificaCella(olv, 0, 2, Sub(c) ScegliVoce(c, "Radio"))
+                    ' The audio cell opens the audio dialog: one row added, refused without language and type, then completed.
+                    Rispondi(Of frmInputPidAudioMultiBox)(
+                        Sub(a)
+                            Dim righe = CType(Campo(a, "olvListaField"), ObjectListView)
+                            Esegui(a, "cmsControlloPidAudio_Inserisci_Click")
+                            ModificaCella(righe, 1, 1, Sub(c) CType(c, NumericUpDown).Value = 102)
+                            RispondiMessaggio(messaggi, False)
+                            Clicca(a, "btSalva")
+                            ModificaCella(righe, 1, 3, Sub(c) ScegliVoce(c, "AC3"))
+                            ModificaCella(righe, 1, 2, Sub(c) ScegliVoce(c, "eng"))
+                            Clicca(a, "btSalva")
+                        End Sub)
+                    ModificaCella(olv, 18, 2, Sub(c) audio = c.Text)
+                    abilitata = m.Enabled
+                    Clicca(m, "btSalva")
+                    Clicca(m, "btChiudi")
+                End Sub)
+            Esegui(f, "cmsListaCanali_ModificaCanale_Click")
+            Assert.Equal({msg002}, messaggi)
+            Assert.Equal("25", servizio)
+            Assert.Equal("101;102;", audio)
+            Assert.True(abilitata)
+            Dim tre = Canale("Tre HD")
+            Assert.Equal({"1", "True", "False", "False", "2", "101;102;", "MPEG;AC3;", "ita;eng;", "2"},
+                         {tre.typeCanale, tre.radio, tre.TV, tre.HD, tre.Servicetype, tre.Audio_pid, tre.Audio_type, tre.Audio_Lang, tre.Audio_num}.Select(Function(v) v.ToString).ToArray)
+            Assert.Contains("Tre HD", Nomi(canali))
+            Assert.True(f.Enabled)
+
+            ' Closing with unsaved changes asks msg016; yes saves them.
+            Seleziona(canali, Riga(canali, "Rai 1"))
+            Rispondi(Of frmModificaCanale)(
+                Sub(m)
+                    ModificaCella(CType(Campo(m, "olvListaField"), ObjectListView), 2, 2, Sub(c) c.Text = "RAI")
+                    RispondiMessaggio(messaggi, True)
+                    Clicca(m, "btChiudi")
+                End Sub)
+            Esegui(f, "cmsListaCanali_ModificaCanale_Click")
+            Assert.Equal(msg016, messaggi.Last)
+            Assert.Equal("RAI", Canale("Rai 1").Provider)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job20_Cancella_canali()
+        Using f = ApriConLista()
+            Dim canali = Lista(f, "OlvListaCanali")
+            Dim messaggi As New List(Of String)
+            Seleziona(canali, Riga(canali, "Tre"))
+            RispondiMessaggio(messaggi, False)
+            Esegui(f, "cmsListaCanali_CancellaCanale_Click")
+            Assert.Equal({msg006}, messaggi)
+            Assert.NotNull(Canale("Tre"))
+
+            Seleziona(canali, Riga(canali, "Rai 1"), Riga(canali, "Radio Uno"))
+            RispondiMessaggio(messaggi, True)
+            RispondiMessaggio(messaggi, False)
+            Esegui(f, "cmsListaCanali_CancellaCanale_Click")
+            Assert.Equal({msg006, msg006, Replace(msg007, "XXX", "2")}, messaggi)
+            Assert.Equal({"Meteo Dati", "Radio Cod", "Sky HD", "Tre", "Web TV"}, Nomi(canali))
+            Assert.DoesNotContain(tb_ListaPreferiti, Function(p) p.idChannel = 1 Or p.idChannel = 3)
+            Assert.Equal(6, tb_ListaPreferiti.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job21_Cancella_satelliti()
+        Using f = ApriConLista()
+            Dim messaggi As New List(Of String)
+            Dim elenco As String() = Nothing
+            Rispondi(Of frmCancellaSatellite)(
+                Sub(d)
+                    Dim lv = CType(Campo(d, "lvSatelliti"), ListView)
+                    elenco = lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray
+                    lv.Items.Cast(Of ListViewItem).Single(Function(i) i.Text.EndsWith(" - Hotbird")).Checked = True
+                    RispondiMessaggio(messaggi, True)
+                    Clicca(d, "btSalva")
+                End Sub)
+            Esegui(f, "cmsListaCanali_CancellaSatellite_Click")
+            Assert.Equal(2, elenco.Length)
+            Assert.Equal({msg048}, messaggi)
+            Assert.Equal({"Astra", "Astra", "IPTV"}, tb_ListaSatelliti.Select(Function(x) x.SatName).ToArray)
+            Assert.Equal({"Meteo Dati", "Radio Cod", "Tre"}.Length, 7 - tb_ListaCanaliGenerali.Count)
+            Assert.DoesNotContain(tb_ListaPreferiti, Function(p) p.satPos = 130)
+            Assert.Equal({"Astra", "IPTV"}, CType(Campo(f, "cbsatelliti"), ComboBox).Items.Cast(Of DictionaryEntry).Skip(1).Select(Function(d) CStr(d.Key)).ToArray)
+            Assert.True(f.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job22_24_Blocca_nascondi_criptato_da_canali_e_preferiti()
+        Using f = ApriConLista()
+            Dim canali = Lista(f, "OlvListaCanali")
+            Dim pref = Lista(f, "olvListaPreferiti")
+            Dim stato = CType(Campo(f, "olvPrefStatus"), OLVColumn)
+            For Each caso In {New With {.Voce = "Blocca", .Campo = "lock", .Bit = 16}, New With {.Voce = "Nascondi", .Campo = "skip", .Bit = 32},
+                              New With {.Voce = "Criptato", .Campo = "criptato", .Bit = 512}}
+                Dim valore = Function(nome As String) CBool(CallByName(Canale(nome), caso.Campo, CallType.Get))
+                Seleziona(canali, Riga(canali, "Rai 1"), Riga(canali, "Radio Uno"))
+                Esegui(f, "cmsListaCanali_" & caso.Voce & "_Attiva_Click")
+                Assert.True(valore("Rai 1") And valore("Radio Uno"), caso.Voce)
+                Seleziona(canali, Riga(canali, "Radio Uno"))
+                Esegui(f, "cmsListaCanali_" & caso.Voce & "_Disattiva_Click")
+                Assert.False(valore("Radio Uno"), caso.Voce)
+                Assert.True(valore("Rai 1"), caso.Voce)
+                If caso.Voce = "Criptato" Then Continue For
+                ' From the favourites: Web TV of the first bouquet.
+                Seleziona(pref, 4)
+                Esegui(f, "cmsListaPreferiti_" & caso.Voce & "_Attiva_Click")
+                Assert.True(valore("Web TV"), caso.Voce)
+                Assert.Equal(caso.Bit, CInt(stato.GetValue(pref.GetItem(4).RowObject)))
+                Seleziona(pref, 4)
+                Esegui(f, "cmsListaPreferiti_" & caso.Voce & "_Disattiva_Click")
+                Assert.False(valore("Web TV"), caso.Voce)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Job25_Esporta_canali()
+        Using f = ApriConLista()
+            Dim file = CartellaTemp("export") & "canali.xls"
+            Dim messaggi As New List(Of String)
+            ' The save dialog (Mono's own form): file name typed, Save pressed.
+            Rispondi(Of Form)(Sub(d)
+                                  d.Controls.OfType(Of ComboBox).Single(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("*.xls")).Text = file
+                                  d.Controls.OfType(Of Button).Single(Function(b) b.Text = "Save").PerformClick()
+                              End Sub, "DialogForm")
+            RispondiMessaggio(messaggi, False)
+            Esegui(f, "cmsListaCanali_EsportaDati_Click")
+            Assert.Equal({msg033}, messaggi)
+            Dim righe = IO.File.ReadAllLines(file)
+            Assert.Equal("eSettings+ - list channel ", righe(0))
+            Assert.Equal(2 + 7, righe.Length)
+            Assert.StartsWith("typeCanale;NameSpaces ;NomeCanale ;", righe(1))
+            Assert.All(righe.Skip(1), Sub(r) Assert.Equal(60, r.Count(Function(ch) ch = ";"c)))
+            Assert.StartsWith("TV;;Tre;;Hotbird;1;1;104;11766;27500;H;'3/4;130;", righe(5))
+            Assert.Contains(";101 - ;MPEG - ;ita - ;False;True;False;", righe(5))
+            Assert.StartsWith("DATA;;Meteo Dati;", righe(7))
+            Assert.EndsWith(";http://127.0.0.1/web.ts;", righe(8))
         End Using
     End Sub
 End Class
