@@ -32,13 +32,13 @@ Partial Public Class eSettings
 
             Dim bouquetId = vsource.idbouquet
 
-            ' Flattening the joined group makes this an inner join. A favourite is written once
-            ' per channel whose id matches its idChannel, and not at all if none matches.
+            ' Bouquet header and marker rows (idChannel -1) have no channel and are written with
+            ' their favourite fields only; a favourite whose channel is missing is left out.
             Dim KekoList = From tb_pref In tb_ListaPreferiti _
                            Where tb_pref.IDBouquet = bouquetId _
                            Group Join tb_channel In tb_ListaCanaliGenerali On tb_pref.idChannel Equals tb_channel.id Into tb_ChanGroup = Group _
                            Distinct _
-                           From tb_chan In tb_ChanGroup
+                           From tb_chan In tb_ChanGroup.DefaultIfEmpty() Where tb_chan IsNot Nothing OrElse tb_pref.idChannel = -1
 
 
             Dim sTmp As String = ""
@@ -426,8 +426,8 @@ Partial Public Class eSettings
         StatusStrip1.Items(7).Visible = False
 
         tsFiltro_Testo.Text = ""
-        ' Clearing the model filter shows all rows again.
-        OlvListaCanali.ModelFilter = Nothing
+        ' Clearing the filter TimedFilter set shows all rows again.
+        OlvListaCanali.AdditionalFilter = Nothing
     End Sub
 
     Private Sub tsCerca_CercaGIU_Click(sender As Object, e As System.EventArgs) Handles tsCerca_CercaGIU.Click

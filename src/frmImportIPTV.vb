@@ -147,7 +147,7 @@ Public Class frmImportIPTV
             tb_ListaCanaliGenerali.Add(ablock)
         Next
 
-        If olvListaCanaliIPTV.CheckedObjects.Count > 0 AndAlso (From tb1 In tb_ListaSatelliti Where tb1.position = 4097).Count = 0 Then
+        If olvListaCanaliIPTV.CheckedObjects.Count > 0 AndAlso (From tb1 In tb_ListaSatelliti Where tb1.position = 9999).Count = 0 Then
             Dim nuovoSat As New ListaSatelliti
 
             If tb_ListaSatelliti.Count = 0 Then
