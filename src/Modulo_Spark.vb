@@ -490,14 +490,14 @@ Module Modulo_Spark
                 xmlProg.SetAttribute("video_pid", If(prog.video_pid = 0, 8191, prog.video_pid))
                 xmlProg.SetAttribute("audio_pid", If(prog.audio_pid = 0, 8191, prog.audio_pid))
                 xmlProg.SetAttribute("pcr_pid", If(prog.pcr_pid = 0, 8191, prog.pcr_pid))
-                xmlProg.SetAttribute("block", IIf(prog.block = -1, 1, 0))
-                xmlProg.SetAttribute("bskip", IIf(prog.bskip = -1, 1, 0))
+                xmlProg.SetAttribute("block", prog.block)
+                xmlProg.SetAttribute("bskip", prog.bskip)
                 xmlProg.SetAttribute("audio_lang", prog.audio_lang)
                 xmlProg.SetAttribute("audio_type", prog.audio_type)
                 xmlProg.SetAttribute("video_type", prog.video_type)
                 xmlProg.SetAttribute("provider", prog.provider)
                 xmlProg.SetAttribute("encrypt", IIf(prog.encrypt = "", "NULL", prog.encrypt))
-                xmlProg.SetAttribute("hd", IIf(prog.hd = -1, 1, 0))
+                xmlProg.SetAttribute("hd", prog.hd)
                 xmlProg.SetAttribute("name", prog.name)
             End If
         Next
