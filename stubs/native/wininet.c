@@ -429,10 +429,42 @@ int InternetFindNextFileA(intptr_t hFind, WIN32_FIND_DATAA *data) {
     return finish(1, 0);
 }
 
-/* The program asks this at every start before its update check: always "connected by LAN". */
+/* Text of value NAME in Mono's registry file of HKCU\eSettings+ (values.xml), or "" */
+static void reg_value(const char *xml, const char *name, char *out, size_t n) {
+    char key[64];
+    const char *p, *q;
+    out[0] = 0;
+    snprintf(key, sizeof key, "name=\"%s\"", name);
+    if (!(p = strstr(xml, key)) || !(p = strchr(p, '>')) || p[-1] == '/' || !(q = strchr(++p, '<'))) return;
+    snprintf(out, n, "%.*s", (int)(q - p), p);
+}
+
+/* Asked at every start before the update check and before the PID import. Here the Internet is
+ * the web stand-in, reached as the program's proxy: with Proxy="True" in HKCU\eSettings+ the
+ * machine counts as connected only while urlProxy:portProxy accepts a connection; otherwise it is
+ * always "connected by LAN". */
 int InternetGetConnectedState(int *flags, int reserved) {
+    char path[1024], xml[8192] = "", proxy[16], url[256], port[16], target[300];
+    const char *dir = getenv("MONO_REGISTRY_PATH"), *home = getenv("HOME");
+    int connected = 1;
+    FILE *f;
     (void)reserved;
-    if (flags) *flags = 0x02; /* INTERNET_CONNECTION_LAN */
+    if (dir) snprintf(path, sizeof path, "%s/CurrentUser/esettings+/values.xml", dir);
+    else snprintf(path, sizeof path, "%s/.mono/registry/CurrentUser/esettings+/values.xml", home ? home : "");
+    if ((f = fopen(path, "r"))) { xml[fread(xml, 1, sizeof xml - 1, f)] = 0; fclose(f); }
+    reg_value(xml, "Proxy", proxy, sizeof proxy);
+    if (strcasecmp(proxy, "True") == 0) {
+        CURL *c = curl_easy_init();
+        reg_value(xml, "urlProxy", url, sizeof url);
+        reg_value(xml, "portProxy", port, sizeof port);
+        snprintf(target, sizeof target, "http://%s:%s/", url, port);
+        curl_easy_setopt(c, CURLOPT_URL, target);
+        curl_easy_setopt(c, CURLOPT_CONNECT_ONLY, 1L);
+        curl_easy_setopt(c, CURLOPT_CONNECTTIMEOUT, 3L);
+        connected = curl_easy_perform(c) == CURLE_OK;
+        curl_easy_cleanup(c);
+    }
+    if (flags) *flags = connected ? 0x02 : 0; /* INTERNET_CONNECTION_LAN */
     errno = 0;
-    return 1;
+    return connected;
 }
