@@ -255,7 +255,7 @@ Module Modulo_NeutrinoHD
 
     Public Sub ReaduBouquetsNeutrino(wpath As String)
 
-        Dim xmlr As New XmlTextReader(wpath & "UBouquets.xml")
+        Dim xmlr As New XmlTextReader(wpath & "ubouquets.xml")
         xmlr.WhitespaceHandling = WhitespaceHandling.None
         xmlr.XmlResolver = Nothing
         Dim bouquet_name As String = String.Empty
@@ -305,7 +305,7 @@ Module Modulo_NeutrinoHD
 
     Public Sub ReadBouquetsNeutrino(wpath As String)
 
-        Dim xmlr As New XmlTextReader(wpath & "Bouquets.xml")
+        Dim xmlr As New XmlTextReader(wpath & "bouquets.xml")
         xmlr.WhitespaceHandling = WhitespaceHandling.None
         xmlr.XmlResolver = Nothing
         Dim bouquet_name As String = String.Empty

@@ -139,7 +139,7 @@ Public Class frmCaricaFile
                 richiesti = {"sat.xml", "tv_prog.xml"}
             Case SettingType.NeutrinoHD, SettingType.NeutrinoAPI4
                 ' Spelled as the readers open them.
-                richiesti = {"services.xml", "Bouquets.xml", "UBouquets.xml"}
+                richiesti = {"services.xml", "bouquets.xml", "ubouquets.xml"}
             Case SettingType.ALi3612, SettingType.ALi3516
                 If Not IO.File.Exists(percorso) Then
                     MessaggioFileErrato()
