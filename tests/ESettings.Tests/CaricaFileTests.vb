@@ -180,10 +180,10 @@ end
  </sat>
 </zapit>
 ")
-        ' Names as the readers open them (Bouquets.xml, UBouquets.xml).
-        Scrivi(c, "Bouquets.xml", "<?xml version='1.0' encoding='UTF-8'?><zapit>
+        ' Names as the readers open them (bouquets.xml, ubouquets.xml).
+        Scrivi(c, "bouquets.xml", "<?xml version='1.0' encoding='UTF-8'?><zapit>
 <Bouquet name='RAI' hidden='0' locked='0'><S i='0001' n='Rai 1' t='3e80' on='013e' s='130' frq='11766'/></Bouquet></zapit>")
-        Scrivi(c, "UBouquets.xml", "<?xml version='1.0' encoding='UTF-8'?><zapit>
+        Scrivi(c, "ubouquets.xml", "<?xml version='1.0' encoding='UTF-8'?><zapit>
 <Bouquet name='Preferiti' hidden='0' locked='0'>
  <S i='0001' n='Rai 1' t='3e80' on='013e' s='130' frq='11766'/>
  <S i='0003' n='Das Erste' t='0401' on='0001' s='192' frq='11494'/>
@@ -291,8 +291,8 @@ end
         Dim c = CartellaTemp("buffer")
         Scrivi(c, "services.xml", "<zapit api='4'><sat name='Hot Bird' position='130' diseqc='0' uncommited='0'>
 <TS id='3e80' on='013e' frq='11766000' inv='2' sr='27500000' fec='3' pol='0'><S i='0001' n='Rai 1' t='1' num='1'/></TS></sat></zapit>")
-        Scrivi(c, "Bouquets.xml", "<zapit/>")
-        Scrivi(c, "UBouquets.xml", "<zapit/>")
+        Scrivi(c, "bouquets.xml", "<zapit/>")
+        Scrivi(c, "ubouquets.xml", "<zapit/>")
         tb_ListaCanaliGenerali = New List(Of ListaCanali) From {New ListaCanali With {.NomeCanale = "Corrente"}}
         Dim nome = nomefileAperto
         Assert.True(Carica(SettingType.NeutrinoHD, c, soloBuffer:=True))

@@ -29,7 +29,7 @@ Public Class SalvaFileTests
                 .satPos = t(0), .frequency = t(2), .SymRate = t(3), .Polarization = t(4), .FEC = t(5), .TID = t(6), .NID = t(7), .SID = c(3),
                 .Inversion = "AUTO", .StandardTrasm = "DVB-S", .Modulation = "QPSK", .pilot = "OFF", .RollOff = "", .TrasponderFlag = 0,
                 .VPID = If(radio, -1, 160), .PCRPID = If(radio, 170, 160), .PMTPID = 100 + CInt(c(0)), .VType = If(radio, "", "MPEG2"),
-                .Servicetype = If(radio, 2, 1), .TV = Not radio, .radio = radio, .Audio_num = 1, .Audio_pid = "170;", .Audio_type = "MPEG;",
+                .Servicetype = If(radio, 2, 1), .typeCanale = If(radio, 1, 0), .TV = Not radio, .radio = radio, .Audio_num = 1, .Audio_pid = "170;", .Audio_type = "MPEG;",
                 .Audio_Lang = "ita;", .ServiceNumber = 0, .tunerA = True, .tunerB = True, .lock = (c(0) = "2" Or c(0) = "4")})
         Next
         Dim idp As Integer = 0
