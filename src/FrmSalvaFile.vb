@@ -161,7 +161,7 @@ Public Class frmSalvaFile
     ''' </summary>
     Private Sub btChiudi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btChiudi.Click
         Me.Tag = Nothing
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -231,7 +231,7 @@ Public Class frmSalvaFile
             Me.Cursor = Cursors.Default
             btSalva.Enabled = True
 
-            Me.Dispose()
+            Me.Close()
             Exit Sub
         End If
 
@@ -250,7 +250,7 @@ Public Class frmSalvaFile
             If Not Adeguamento_ALi3612() Then
                 Me.Tag = Nothing
                 Me.Cursor = Cursors.Default
-                Me.Dispose()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -290,12 +290,12 @@ Public Class frmSalvaFile
                 btSalva.Enabled = True
                 Me.Tag = SettingType.ALi3612
 
-                Me.Dispose()
+                Me.Close()
                 Exit Sub
             Else
                 Me.Tag = Nothing
             End If
-            Me.Dispose()
+            Me.Close()
             Exit Sub
         End If
 
@@ -315,7 +315,7 @@ Public Class frmSalvaFile
             If Not Adeguamento_ALi3612() Then
                 Me.Tag = Nothing
                 Me.Cursor = Cursors.Default
-                Me.Dispose()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -350,12 +350,12 @@ Public Class frmSalvaFile
                 btSalva.Enabled = True
                 Me.Tag = SettingType.ALi3516
 
-                Me.Dispose()
+                Me.Close()
                 Exit Sub
             Else
                 Me.Tag = Nothing
             End If
-            Me.Dispose()
+            Me.Close()
             Exit Sub
         End If
 
@@ -373,7 +373,7 @@ Public Class frmSalvaFile
             If Not Adeguamento_Spark() Then
                 Me.Tag = Nothing
                 Me.Cursor = Cursors.Default
-                Me.Dispose()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -429,7 +429,7 @@ Public Class frmSalvaFile
 
             Me.Cursor = Cursors.Default
             btSalva.Enabled = True
-            Me.Dispose()
+            Me.Close()
             Exit Sub
         End If
 
@@ -447,7 +447,7 @@ Public Class frmSalvaFile
             If Not Adeguamento_Spark() Then
                 Me.Tag = Nothing
                 Me.Cursor = Cursors.Default
-                Me.Dispose()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -502,7 +502,7 @@ Public Class frmSalvaFile
 
             Me.Cursor = Cursors.Default
             btSalva.Enabled = True
-            Me.Dispose()
+            Me.Close()
             Exit Sub
         End If
         If cbSettings.SelectedIndex = SettingType.NeutrinoHD Then
@@ -563,7 +563,7 @@ Public Class frmSalvaFile
 
             Me.Cursor = Cursors.Default
             btSalva.Enabled = True
-            Me.Dispose()
+            Me.Close()
             Exit Sub
         End If
     End Sub

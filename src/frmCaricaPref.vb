@@ -131,7 +131,7 @@ Public Class frmCaricaPref
             buffer_setting = wbuffer
             Me.Cursor = Cursors.Default
             Me.Tag = "OFF"
-            Me.Dispose()
+            Me.Close()
 
 
         End If
@@ -162,7 +162,7 @@ Public Class frmCaricaPref
         buffer_setting = ""
         Me.Cursor = Cursors.Default
         Me.Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
    

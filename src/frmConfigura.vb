@@ -250,7 +250,7 @@ Public Class frmConfigura
 
     Private Sub btChiudi_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btChiudi.Click
         Me.Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
 End Class

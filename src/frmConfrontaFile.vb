@@ -49,7 +49,7 @@ Public Class frmConfrontaFile
 
     Private Sub btChiudi_Click(sender As Object, e As EventArgs) Handles btChiudi.Click
         Me.Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Public Sub New()

@@ -51,7 +51,7 @@ Public Class frmImportInternet
 
         Me.Cursor = Cursors.Default
         Me.Tag = "ON"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -100,7 +100,7 @@ Public Class frmImportInternet
 
     Private Sub btChiudi_Click(sender As Object, e As EventArgs) Handles btChiudi.Click
         Me.Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Public Sub New()

@@ -29,12 +29,12 @@ Public Class frmInputMultiBox
         Else
             valore = valore_new
         End If
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btChiudi_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btChiudi.Click
         Me.Tag = Nothing
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Public Sub ImpostaLingua()

@@ -34,7 +34,7 @@ Public Class frmModifcaSatellite
 
         Me.Cursor = Cursors.Default
         Me.Tag = "ON"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>
@@ -60,7 +60,7 @@ Public Class frmModifcaSatellite
     Private Sub btChiudi_Click(sender As Object, e As EventArgs) Handles btChiudi.Click
         ' Tag "OFF" marks that nothing was saved.
         Me.Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Public Sub New()
