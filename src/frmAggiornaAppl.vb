@@ -79,7 +79,7 @@ Public Class frmAggiornaAppl
 
     Public Sub ext_ExtractionFinished()
         Me.Cursor = Cursors.Default
-        Process.Start(Path.GetTempPath & "eSettings+\AutoUpdate.exe", Application.StartupPath)
+        Process.Start(Path.GetTempPath & "eSettings+/AutoUpdate.exe", Application.StartupPath)
         End
     End Sub
 
@@ -89,7 +89,7 @@ Public Class frmAggiornaAppl
     End Sub
 
     Private Sub btChiudi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btChiudi.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Public Sub ImpostaLingua()

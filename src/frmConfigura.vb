@@ -13,7 +13,7 @@ Public Class frmConfigura
 
         ' The systems are listed as in frmSalvaFile, so the index chosen here is the one that
         ' frmSalvaFile, frmCaricaFTP and frmSalvaFTP read back from Settings and CodSettings.
-        Dim w_tb_TipoSistema = (From tbapp1 In wtb_TipoSistema Where Not tbapp1.key = 5)
+        Dim w_tb_TipoSistema = (From tbapp1 In wtb_TipoSistema)
         Me.cbSettings.DisplayMember = "key"
         Me.cbSettings.ValueMember = "value"
         For Each wRow As tabellaDati In w_tb_TipoSistema
@@ -203,8 +203,6 @@ Public Class frmConfigura
         prof.SetValue("Indirizzo", CStr(wProf.indirizzo))
         prof.SetValue("User", CStr(wProf.user))
         prof.SetValue("Password", CStr(wProf.password))
-        ' frmSalvaFTP reads it also as "password" for Telnet; Mono's registry tells the two apart.
-        prof.SetValue("password", CStr(wProf.password))
         prof.SetValue("PortaFTP", CInt(wProf.portaFTP))
         prof.SetValue("PortaTelnet", CInt(wProf.portaTelnet))
         prof.SetValue("FTPPassivo", CStr(wProf.ftpPassivo))
@@ -252,7 +250,7 @@ Public Class frmConfigura
 
     Private Sub btChiudi_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btChiudi.Click
         Me.Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
 End Class

@@ -23,7 +23,7 @@ Public Class frmSalvaFTP
         ' Binding the data source raises SelectedIndexChanged, so prof is already opened for the
         ' first profile before the default is selected.
         cbProfilo.DataSource = mys
-        cbProfilo.SelectedItem = regKey.GetValue("Default").ToString()
+        cbProfilo.SelectedIndex = Math.Max(cbProfilo.SelectedIndex, cbProfilo.FindStringExact(regKey.GetValue("Default").ToString()))
 
         If mys.Length = 0 Then
             btSalva.Enabled = False
@@ -49,7 +49,7 @@ Public Class frmSalvaFTP
     Private Sub btChiudi_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btChiudi.Click
         Me.Cursor = Cursors.Default
         Me.Tag = "OFF"
-        Dispose()
+        Close()
     End Sub
 
     Public Sub New()
@@ -245,9 +245,9 @@ Public Class frmSalvaFTP
                 msg025 = Replace(msg025, ".", "%2E")
                 msg025 = Replace(msg025, " ", "%20")
 
-                ' Registry value names are case-insensitive, so "password" reads the same value as
-                ' "Password" above. A non-numeric PortaTelnet makes the CType conversion throw.
-                t.Connect(prof.GetValue("Indirizzo").ToString, CType(prof.GetValue("PortaTelnet").ToString, Integer), prof.GetValue("User").ToString, prof.GetValue("password").ToString, mess)
+                ' "Password" is the value the FTP login above reads. A non-numeric PortaTelnet makes
+                ' the CType conversion throw.
+                t.Connect(prof.GetValue("Indirizzo").ToString, CType(prof.GetValue("PortaTelnet").ToString, Integer), prof.GetValue("User").ToString, prof.GetValue("Password").ToString, mess)
                 DisplayInfo("** restart decoder **")
                 Dim s As String = "wget -O /dev/null -q " & QuotaShell("http://localhost/web/message?text=" + msg025 + "&type=2&timeout=5")
                 t.TelnetWrite(s)
@@ -256,11 +256,11 @@ Public Class frmSalvaFTP
                 System.Threading.Thread.Sleep(6000)
                 ' Credentials go inside the URL. QuotaShell keeps any quote in them from breaking
                 ' the command line.
-                t.TelnetWrite("wget -O /dev/null -q " & QuotaShell("http://" + prof.GetValue("User").ToString + ":" + prof.GetValue("password").ToString + "@localhost/web/powerstate?newstate=3"))
+                t.TelnetWrite("wget -O /dev/null -q " & QuotaShell("http://" + prof.GetValue("User").ToString + ":" + prof.GetValue("Password").ToString + "@localhost/web/powerstate?newstate=3"))
                 t.Close()
 
                 Me.Cursor = Cursors.Default
-                Dispose()
+                Close()
                 Exit Sub
 
             Case Decoder.NeutrinoHD_API4
@@ -431,7 +431,7 @@ Public Class frmSalvaFTP
                 msg025 = Replace(msg025, ".", "%2E")
                 msg025 = Replace(msg025, " ", "%20")
 
-                t.Connect(prof.GetValue("Indirizzo").ToString, CType(prof.GetValue("PortaTelnet").ToString, Integer), prof.GetValue("User").ToString, prof.GetValue("password").ToString, mess)
+                t.Connect(prof.GetValue("Indirizzo").ToString, CType(prof.GetValue("PortaTelnet").ToString, Integer), prof.GetValue("User").ToString, prof.GetValue("Password").ToString, mess)
                 DisplayInfo("** restart decoder **")
                 Dim s As String = "wget -q -O /dev/null " & QuotaShell("http://localhost/control/message?popup=" + msg025)
                 t.TelnetWrite(s)
@@ -443,7 +443,7 @@ Public Class frmSalvaFTP
                 t.Close()
 
                 Me.Cursor = Cursors.Default
-                Dispose()
+                Close()
                 Exit Sub
 
         End Select
