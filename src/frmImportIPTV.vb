@@ -166,12 +166,12 @@ Public Class frmImportIPTV
         btApplica.Enabled = False
 
         Me.Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btChiudi_Click(sender As Object, e As EventArgs) Handles btChiudi.Click
         Me.Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub olvListaCanaliIPTV_ItemChecked(sender As Object, e As ItemCheckedEventArgs) Handles olvListaCanaliIPTV.ItemChecked

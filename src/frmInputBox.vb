@@ -7,12 +7,12 @@ Public Class frmInputBox
             Exit Sub
         End If
         Me.Tag = txtInput.Text
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btChiudi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btChiudi.Click
         Me.Tag = Nothing
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Sub ImpostaLingua()

@@ -53,12 +53,12 @@ Public Class frmInputIPTV
         End If
         btApplica.Enabled = False
         Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Private Sub btChiudi_Click(sender As System.Object, e As System.EventArgs) Handles btChiudi.Click
         Tag = "OFF"
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     Public Sub New()

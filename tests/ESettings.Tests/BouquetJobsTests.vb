@@ -41,13 +41,8 @@ Public Module BouquetJobsBase
         tb_ListaPreferiti = New List(Of ListaPreferiti) From {
             Pref(1, 1, "Preferiti", 0), Pref(1, 2, "Preferiti", 0, rai1), Pref(1, 3, "Preferiti", 0, marker:="News"), Pref(1, 4, "Preferiti", 0, das),
             Pref(2, 5, "Radio", 1), Pref(2, 6, "Radio", 1, radio)}
-        ' xunit runs a shadow copy of the exe: the native stand-ins must sit beside that copy.
-        Dim copia = Path.GetDirectoryName(GetType(eSettings).Assembly.Location)
-        For Each so In Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory, "*.so")
-            If Not File.Exists(Path.Combine(copia, Path.GetFileName(so))) Then File.Copy(so, Path.Combine(copia, Path.GetFileName(so)))
-        Next
         Dim f As New eSettings
-        ' Start-up messages (update check, language file) are answered and left aside.
+        ' Start-up messages (the update check) are answered and left aside.
         ConDialoghi(Sub()
                         f.Show()
                         Application.DoEvents()
@@ -72,7 +67,10 @@ Public Module BouquetJobsBase
         End Try
         ' Not after a dialog's own handler: under Mono, DoEvents after a modal form disposed
         ' itself keeps its ShowDialog from returning.
-        If TypeOf f Is eSettings Then Application.DoEvents()
+        If TypeOf f Is eSettings Then
+            Application.DoEvents()
+            Assert.True(DirectCast(f, Form).Enabled, "main window left disabled after " & gestore)
+        End If
     End Sub
 
     ''' <summary>Selects rows of a list and lets its SelectionChanged run.</summary>
@@ -128,8 +126,7 @@ Public Module BouquetJobsBase
                     Messaggi.Add(DirectCast(d, frmMessageBox).Testo)
                     risposta = Sub(m) Ctl(m, If(Ctl(m, "btSalva").Visible, "btSalva", "btChiudi")).PerformClick()
                 ElseIf d.GetType().Name = "MessageBoxForm" Then
-                    ' MsgBox (Mono's own form), e.g. Form1_Load's language warning when the test
-                    ' host's startup folder holds no .lng file.
+                    ' A MsgBox (Mono's own form).
                     Messaggi.Add("MsgBox")
                     risposta = Sub(m) m.Close()
                 ElseIf Coda.Count > 0 Then
