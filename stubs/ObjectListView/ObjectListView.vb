@@ -251,6 +251,8 @@ Namespace BrightIdeasSoftware
             Dim o As Object = it.RowObject
             For c As Integer = 0 To Math.Max(cols.Count, 1) - 1
                 Dim testo As String = If(c < cols.Count AndAlso cols(c) IsNot Nothing, cols(c).GetStringValue(o), "")
+                ' A cell holds no more than one image here, so a flag column names its set flags' images.
+                If c < cols.Count AndAlso cols(c) IsNot Nothing AndAlso TypeOf cols(c).Renderer Is FlagRenderer Then testo = String.Join(" ", DirectCast(cols(c).Renderer, FlagRenderer).GetImages(cols(c).GetValue(o)))
                 If c = 0 Then
                     it.Text = testo
                 ElseIf c < it.SubItems.Count Then
