@@ -175,7 +175,7 @@ Public Module BouquetJobsBase
     End Function
 
     ''' <summary>Favourites rows of a bouquet, in table order, as "name" (markers and headers by CanaleName).</summary>
-    Public Function Membri_(idb As Integer) As String()
+    Public Function RigheBouquet(idb As Integer) As String()
         Return tb_ListaPreferiti.Where(Function(p) p.IDBouquet = idb).Select(Function(p) p.CanaleName).ToArray()
     End Function
 End Module
@@ -388,7 +388,7 @@ Public Class BouquetJobsTests
             Dim pref = Ctl(f, "olvListaPreferiti")
             Seleziona(pref, 3)
             ConDialoghi(Sub() Esegui(f, "cmsListaPreferiti_InserisciMarker_Click"), Testo("Sport"))
-            Assert.Equal({"", "Rai 1", "News", "Sport", "Das Erste"}, Membri_(1))
+            Assert.Equal({"", "Rai 1", "News", "Sport", "Das Erste"}, RigheBouquet(1))
             Dim m = tb_ListaPreferiti(3)
             Assert.Equal("1/7/-1/0/Preferiti", String.Join("/", m.IDBouquet, m.IDPreferiti, m.idChannel, m.TypeBouquet, m.BouquetName))
 
@@ -400,7 +400,7 @@ Public Class BouquetJobsTests
                     Testo("Sport HD")(d)
                 End Sub)
             Assert.Equal("Sport", proposto)
-            Assert.Equal({"", "Rai 1", "News", "Sport HD", "Das Erste"}, Membri_(1))
+            Assert.Equal({"", "Rai 1", "News", "Sport HD", "Das Erste"}, RigheBouquet(1))
         End Using
     End Sub
 
@@ -410,8 +410,8 @@ Public Class BouquetJobsTests
             Seleziona(Ctl(f, "olvListaPreferiti"), 1, 3)
             Dim msg = ConDialoghi(Sub() Esegui(f, "cmsListaPreferiti_CancellaPreferiti_Click"))
             Assert.Equal({msg014}, msg.ToArray)
-            Assert.Equal({"", "News"}, Membri_(1))
-            Assert.Equal({"", "Radio Eins"}, Membri_(2))
+            Assert.Equal({"", "News"}, RigheBouquet(1))
+            Assert.Equal({"", "Radio Eins"}, RigheBouquet(2))
         End Using
     End Sub
 
@@ -424,8 +424,8 @@ Public Class BouquetJobsTests
             Seleziona(bq, 1)
             Seleziona(pref, 1)
             Esegui(f, "cmsListaPreferiti_Incolla_Click")
-            Assert.Equal({"", "Rai 1", "News", "Das Erste"}, Membri_(1))
-            Assert.Equal({"", "Radio Eins", "Rai 1"}, Membri_(2))
+            Assert.Equal({"", "Rai 1", "News", "Das Erste"}, RigheBouquet(1))
+            Assert.Equal({"", "Radio Eins", "Rai 1"}, RigheBouquet(2))
             Dim copia = tb_ListaPreferiti.Last
             Assert.Equal("7/1/Radio/1/130", String.Join("/", copia.IDPreferiti, copia.idChannel, copia.BouquetName, copia.TypeBouquet, copia.satPos))
 
@@ -435,8 +435,8 @@ Public Class BouquetJobsTests
             Seleziona(bq, 1)
             Seleziona(pref, 0)
             Esegui(f, "cmsListaPreferiti_Incolla_Click")
-            Assert.Equal({"", "Rai 1", "News"}, Membri_(1))
-            Assert.Equal({"", "Das Erste", "Radio Eins", "Rai 1"}, Membri_(2))
+            Assert.Equal({"", "Rai 1", "News"}, RigheBouquet(1))
+            Assert.Equal({"", "Das Erste", "Radio Eins", "Rai 1"}, RigheBouquet(2))
             Assert.Equal(3, tb_ListaPreferiti.Single(Function(p) p.IDBouquet = 2 AndAlso p.CanaleName = "Das Erste").idChannel)
         End Using
     End Sub
