@@ -762,7 +762,7 @@ Module Modulo_Spark
                     .Audio_pid = qq.tb_CH.audio_pid.ToString & ";"
 
                     Dim wtmp As tabellaDati = wtb_Spark_TypeAudio.FirstOrDefault(Function(f) f.key = qq.tb_CH.audio_type)
-                    .Audio_type = If(wtmp Is Nothing, "", wtmp.Descrizione)
+                    .Audio_type = If(wtmp Is Nothing, "", wtmp.Descrizione) & ";"
                     .Audio_Lang = If(qq.tb_CH.audio_lang = "NULL", "", qq.tb_CH.audio_lang) & ";"
                     .HD = If(qq.tb_CH.hd = 1, True, False)
                     ' Any encrypt value other than "NULL", in any case, counts as encrypted. This

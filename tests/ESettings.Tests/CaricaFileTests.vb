@@ -154,6 +154,9 @@ end
         Assert.Empty(messaggi)
         Verifica("130,192,282", canaliAttesi, bouquetAttesi)
         Assert.True(tb_ListaCanaliGenerali.First(Function(x) x.NomeCanale = "Radio Eins").radio)
+        ' the audio lists are ";"-terminated like the other formats', so type, PID and language stay paired
+        Dim rai = tb_ListaCanaliGenerali.First(Function(x) x.NomeCanale = "Rai 1")
+        Assert.Equal(Split(rai.Audio_pid, ";").Length, Split(rai.Audio_type, ";").Length)
     End Sub
 
     <Fact>
