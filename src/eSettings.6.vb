@@ -67,7 +67,7 @@ Partial Public Class eSettings
             Dim pos_inserimento As Integer
             If oggetto_bersaglio Is Nothing Then
                 idp = bersaglio.idBouquet
-                pos_inserimento = tb_ListaPreferiti.FindIndex(Function(c) c.IDPreferiti = idp) + 1 + contatore
+                pos_inserimento = tb_ListaPreferiti.FindIndex(Function(c) c.IDBouquet = idp) + 1 + contatore
             Else
                 idpref = oggetto_bersaglio.idpreferiti
                 pos_inserimento = tb_ListaPreferiti.FindIndex(Function(c) c.IDPreferiti = idpref) + 1 + contatore

@@ -438,6 +438,15 @@ Public Class BouquetJobsTests
             Assert.Equal({"", "Rai 1", "News"}, RigheBouquet(1))
             Assert.Equal({"", "Das Erste", "Radio Eins", "Rai 1"}, RigheBouquet(2))
             Assert.Equal(3, tb_ListaPreferiti.Single(Function(p) p.IDBouquet = 2 AndAlso p.CanaleName = "Das Erste").idChannel)
+
+            ' with no favourite selected the pasted row goes right after the bouquet's header
+            Seleziona(bq, 0)
+            Seleziona(pref, 1)
+            Esegui(f, "cmsListaPreferiti_Copia_Click")
+            Seleziona(bq, 1)
+            Seleziona(pref, -1)
+            Esegui(f, "cmsListaPreferiti_Incolla_Click")
+            Assert.Equal({"", "Rai 1", "Das Erste", "Radio Eins", "Rai 1"}, RigheBouquet(2))
         End Using
     End Sub
 End Class
