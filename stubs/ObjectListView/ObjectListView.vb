@@ -413,12 +413,12 @@ Namespace BrightIdeasSoftware
             Dim col As Integer = If(PrimarySortColumn IsNot Nothing, Math.Max(0, Columns.IndexOf(PrimarySortColumn)), 0)
             If text Is Nothing Then text = ""
             Dim passo As Integer = If(direction = SearchDirectionHint.Up, -1, 1)
-            Dim i As Integer = start
-            While i >= 0 AndAlso i < Items.Count
+            ' From start to the end in the given direction, then round from the other end.
+            For n As Integer = 0 To Items.Count - 1
+                Dim i As Integer = ((start + n * passo) Mod Items.Count + Items.Count) Mod Items.Count
                 Dim it As ListViewItem = Items(i)
                 If col < it.SubItems.Count AndAlso it.SubItems(col).Text.StartsWith(text, StringComparison.CurrentCultureIgnoreCase) Then Return i
-                i += passo
-            End While
+            Next
             Return -1
         End Function
 #End Region

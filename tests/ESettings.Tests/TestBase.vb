@@ -10,6 +10,9 @@ Public Module TestBase
 
     Public Sub AvviaProgramma()
         If avviato Then Return
+        ' Mono's file dialogs start from the folder and names they remembered (~/.mono/mwf_config); a
+        ' remembered folder that no longer exists keeps their Save button from answering.
+        IO.File.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), ".mono", "mwf_config"))
         ' The program reads its data files beside Application.StartupPath, which under the test
         ' host is the host's folder: they are put there as the program's setup puts them beside it.
         For Each modello In {"*.lng", "pref_*.abs", "readme.txt"}
