@@ -94,7 +94,7 @@ Public Module CanaliJobsBase
     End Sub
 
     ''' <summary>Calls the form's own event handler by name, as its menu item or control would.</summary>
-    Public Sub Esegui(o As Object, handler As String, Optional sender As Object = Nothing, Optional e As EventArgs = Nothing)
+    Public Sub Chiama(o As Object, handler As String, Optional sender As Object = Nothing, Optional e As EventArgs = Nothing)
         o.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(o, {If(sender, o), If(e, EventArgs.Empty)})
         Application.DoEvents()
     End Sub
@@ -104,7 +104,7 @@ Public Module CanaliJobsBase
     End Function
 
     ''' <summary>Selects rows of a list by index, as a click would.</summary>
-    Public Sub Seleziona(olv As ObjectListView, ParamArray indici() As Integer)
+    Public Sub SelezionaRighe(olv As ObjectListView, ParamArray indici() As Integer)
         olv.SelectedIndex = -1
         For Each i In indici
             olv.Items(i).Selected = True
@@ -158,7 +158,7 @@ Public Class CanaliJobsTests
                                             icone.AddRange(righe.Select(Function(r) CType(Campo(s, "OlvNomeSatellite"), OLVColumn).GetImage(r)))
                                             Clicca(s, "btChiudi")
                                         End Sub)
-            Esegui(f, "MenuStrip1_Strumenti_Statistica_Click")
+            Chiama(f, "MenuStrip1_Strumenti_Statistica_Click")
             Dim testo = righe.Select(Function(r) String.Join(",", r.NomeSatellite, r.tot_canaleTV, r.tot_canaleTVcod, r.tot_canaleTVhd,
                                                              r.tot_canaleRADIO, r.tot_canaleRADIOcod, r.tot_canaleDATI, r.tot_canale)).ToArray
             Assert.Equal({"Hotbird,1,1,0,1,1,1,3", "Astra,2,1,1,1,0,0,3", "IPTV,1,0,0,0,0,0,1"}, testo)
@@ -208,31 +208,31 @@ Public Class CanaliJobsTests
 
             ' A click on empty space keeps the bouquet selected.
             Dim clic As New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
-            Esegui(f, "olvListaBouquet_MouseDown", bouquet, clic)
+            Chiama(f, "olvListaBouquet_MouseDown", bouquet, clic)
             bouquet.SelectedIndex = -1
-            Esegui(f, "olvListaBouquet_MouseUp", bouquet, clic)
+            Chiama(f, "olvListaBouquet_MouseUp", bouquet, clic)
             Assert.Equal(1, bouquet.SelectedIndex)
 
             ' Right click: only a marker can be renamed.
             Dim modifica = CType(Campo(f, "cmsListaPreferiti_ModificaMarker"), ToolStripItem)
             bouquet.SelectedIndex = 0
             Application.DoEvents()
-            Seleziona(pref, 2)
-            Esegui(f, "olvListaPreferiti_CellRightClick", pref, New CellRightClickEventArgs With {.Item = pref.GetItem(2)})
+            SelezionaRighe(pref, 2)
+            Chiama(f, "olvListaPreferiti_CellRightClick", pref, New CellRightClickEventArgs With {.Item = pref.GetItem(2)})
             Assert.True(modifica.Enabled)
-            Esegui(f, "olvListaPreferiti_CellRightClick", pref, New CellRightClickEventArgs With {.Item = pref.GetItem(1)})
+            Chiama(f, "olvListaPreferiti_CellRightClick", pref, New CellRightClickEventArgs With {.Item = pref.GetItem(1)})
             Assert.False(modifica.Enabled)
 
             ' Tooltip of a channel: tuning data and the bouquets holding it.
             Dim canali = Lista(f, "OlvListaCanali")
             Dim t As New ToolTipShowingEventArgs With {.RowIndex = Riga(canali, "Tre"), .ColumnIndex = 0}
-            Esegui(f, "olv_CellToolTipShowing", canali, t)
+            Chiama(f, "olv_CellToolTipShowing", canali, t)
             Assert.Equal("Tre", t.Title)
             Assert.Contains("Satellite : Hotbird", t.Text)
             Assert.Matches("freq:11766 +pol:H +Sym:27500 +FEC:3/4", t.Text)
             Assert.Contains("Present in Bouquets : " & vbLf & New String("-"c, 60) & vbLf & "Preferiti TV (TV)" & vbLf, t.Text)
             t = New ToolTipShowingEventArgs With {.RowIndex = Riga(canali, "Radio Uno"), .ColumnIndex = 0}
-            Esegui(f, "olv_CellToolTipShowing", canali, t)
+            Chiama(f, "olv_CellToolTipShowing", canali, t)
             Assert.Contains("Radio (Radio)", t.Text)
             Assert.DoesNotContain("Preferiti TV", t.Text)
         End Using
@@ -258,7 +258,7 @@ Public Class CanaliJobsTests
             Dim canali = Lista(f, "OlvListaCanali")
 
             ' Refusals: channels onto the bouquets, bouquets onto the favourites.
-            Seleziona(canali, Riga(canali, "Sky HD"))
+            SelezionaRighe(canali, Riga(canali, "Sky HD"))
             Dim r = Rilascia(bouquet, canali, 0, DropTargetLocation.AboveItem, True)
             Assert.Equal(DragDropEffects.None, r.Effect)
             Assert.Contains(msg003, r.InfoMessage)
@@ -267,34 +267,34 @@ Public Class CanaliJobsTests
             Assert.Contains(msg003, r.InfoMessage)
 
             ' Reorder bouquets: Radio above Preferiti TV.
-            Seleziona(bouquet, 1)
+            SelezionaRighe(bouquet, 1)
             Rilascia(bouquet, bouquet, 0, DropTargetLocation.AboveItem, False)
             Assert.Equal({"2:*", "2:Radio Uno", "2:Radio Cod", "1:*", "1:Rai 1", "1:--- Sport ---", "1:Tre", "1:Web TV"}, Tabella())
             Assert.Equal({"Radio", "Preferiti TV"}, bouquet.Objects.Cast(Of Object).Select(Function(b) CStr(b.BouquetName)).ToArray)
             ' and back below it.
-            Seleziona(bouquet, 0)
+            SelezionaRighe(bouquet, 0)
             Rilascia(bouquet, bouquet, 1, DropTargetLocation.BelowItem, False)
             Assert.Equal({"1:*", "1:Rai 1", "1:--- Sport ---", "1:Tre", "1:Web TV", "2:*", "2:Radio Uno", "2:Radio Cod"}, Tabella())
 
             ' Reorder favourites: Tre and Web TV above Rai 1, then Tre below the marker.
             bouquet.SelectedIndex = 0
             Application.DoEvents()
-            Seleziona(pref, 3, 4)
+            SelezionaRighe(pref, 3, 4)
             Rilascia(pref, pref, 1, DropTargetLocation.AboveItem, False)
             Assert.Equal({"", "Tre", "Web TV", "Rai 1", "--- Sport ---"}, Nomi(pref))
-            Seleziona(pref, 1)
+            SelezionaRighe(pref, 1)
             Rilascia(pref, pref, 4, DropTargetLocation.BelowItem, False)
             Assert.Equal({"", "Web TV", "Rai 1", "--- Sport ---", "Tre"}, Nomi(pref))
 
             ' Add channels: two below the marker, one on the background, one into a bouquet with no favourite selected.
-            Seleziona(canali, Riga(canali, "Sky HD"), Riga(canali, "Radio Uno"))
-            Seleziona(pref, 3)
+            SelezionaRighe(canali, Riga(canali, "Sky HD"), Riga(canali, "Radio Uno"))
+            SelezionaRighe(pref, 3)
             r = Rilascia(pref, canali, 3, DropTargetLocation.BelowItem, True)
             Assert.NotEqual(DragDropEffects.None, r.Effect)
             Rilascia(pref, canali, 3, DropTargetLocation.BelowItem, False)
             Assert.Equal({"", "Web TV", "Rai 1", "--- Sport ---", "Radio Uno", "Sky HD", "Tre"}, Nomi(pref))
-            Seleziona(canali, Riga(canali, "Web TV"))
-            Seleziona(pref, 1)
+            SelezionaRighe(canali, Riga(canali, "Web TV"))
+            SelezionaRighe(pref, 1)
             Rilascia(pref, canali, -1, DropTargetLocation.Background, False)
             Assert.Equal("Web TV", Nomi(pref).Last)
             Dim nuovo = tb_ListaPreferiti.Last(Function(p) p.IDBouquet = 1)
@@ -303,7 +303,7 @@ Public Class CanaliJobsTests
             bouquet.SelectedIndex = 1
             Application.DoEvents()
             pref.SelectedIndex = -1
-            Seleziona(canali, Riga(canali, "Tre"))
+            SelezionaRighe(canali, Riga(canali, "Tre"))
             Rilascia(pref, canali, -1, DropTargetLocation.Background, False)
             Assert.Equal({"", "Radio Uno", "Radio Cod", "Tre"}, Nomi(pref))
             Assert.Equal(1, tb_ListaPreferiti.Last.FavoriteType)
@@ -311,7 +311,7 @@ Public Class CanaliJobsTests
 
             ' With setting 7 a channel already in a favourite list is refused with its name.
             s_Setting_Corrente = 7
-            Seleziona(canali, Riga(canali, "Rai 1"), Riga(canali, "Radio Cod"))
+            SelezionaRighe(canali, Riga(canali, "Rai 1"), Riga(canali, "Radio Cod"))
             r = Rilascia(pref, canali, 1, DropTargetLocation.AboveItem, True)
             Assert.Equal(DragDropEffects.None, r.Effect)
             Assert.Contains(Replace(msg005, "XXX", "Radio Cod" & vbLf & "Rai 1" & vbLf), r.InfoMessage)
@@ -330,7 +330,7 @@ Public Class CanaliJobsTests
             Dim canali = Lista(f, "OlvListaCanali")
             Dim messaggi As New List(Of String)
             Dim servizio As String = "", audio As String = "", abilitata As Boolean
-            Seleziona(canali, Riga(canali, "Tre"))
+            SelezionaRighe(canali, Riga(canali, "Tre"))
             Rispondi(Of frmModificaCanale)(
                 Sub(m)
                     Dim olv = CType(Campo(m, "olvListaField"), ObjectListView)
@@ -342,7 +342,7 @@ Public Class CanaliJobsTests
                     Rispondi(Of frmInputPidAudioMultiBox)(
                         Sub(a)
                             Dim righe = CType(Campo(a, "olvListaField"), ObjectListView)
-                            Esegui(a, "cmsControlloPidAudio_Inserisci_Click")
+                            Chiama(a, "cmsControlloPidAudio_Inserisci_Click")
                             ModificaCella(righe, 1, 1, Sub(c) CType(c, NumericUpDown).Value = 102)
                             RispondiMessaggio(messaggi, False)
                             Clicca(a, "btSalva")
@@ -355,7 +355,7 @@ Public Class CanaliJobsTests
                     Clicca(m, "btSalva")
                     Clicca(m, "btChiudi")
                 End Sub)
-            Esegui(f, "cmsListaCanali_ModificaCanale_Click")
+            Chiama(f, "cmsListaCanali_ModificaCanale_Click")
             Assert.Equal({msg002}, messaggi)
             Assert.Equal("25", servizio)
             Assert.Equal("101;102;", audio)
@@ -367,14 +367,14 @@ Public Class CanaliJobsTests
             Assert.True(f.Enabled)
 
             ' Closing with unsaved changes asks msg016; yes saves them.
-            Seleziona(canali, Riga(canali, "Rai 1"))
+            SelezionaRighe(canali, Riga(canali, "Rai 1"))
             Rispondi(Of frmModificaCanale)(
                 Sub(m)
                     ModificaCella(CType(Campo(m, "olvListaField"), ObjectListView), 2, 2, Sub(c) c.Text = "RAI")
                     RispondiMessaggio(messaggi, True)
                     Clicca(m, "btChiudi")
                 End Sub)
-            Esegui(f, "cmsListaCanali_ModificaCanale_Click")
+            Chiama(f, "cmsListaCanali_ModificaCanale_Click")
             Assert.Equal(msg016, messaggi.Last)
             Assert.Equal("RAI", Canale("Rai 1").Provider)
         End Using
@@ -385,16 +385,16 @@ Public Class CanaliJobsTests
         Using f = ApriConLista()
             Dim canali = Lista(f, "OlvListaCanali")
             Dim messaggi As New List(Of String)
-            Seleziona(canali, Riga(canali, "Tre"))
+            SelezionaRighe(canali, Riga(canali, "Tre"))
             RispondiMessaggio(messaggi, False)
-            Esegui(f, "cmsListaCanali_CancellaCanale_Click")
+            Chiama(f, "cmsListaCanali_CancellaCanale_Click")
             Assert.Equal({msg006}, messaggi)
             Assert.NotNull(Canale("Tre"))
 
-            Seleziona(canali, Riga(canali, "Rai 1"), Riga(canali, "Radio Uno"))
+            SelezionaRighe(canali, Riga(canali, "Rai 1"), Riga(canali, "Radio Uno"))
             RispondiMessaggio(messaggi, True)
             RispondiMessaggio(messaggi, False)
-            Esegui(f, "cmsListaCanali_CancellaCanale_Click")
+            Chiama(f, "cmsListaCanali_CancellaCanale_Click")
             Assert.Equal({msg006, msg006, Replace(msg007, "XXX", "2")}, messaggi)
             Assert.Equal({"Meteo Dati", "Radio Cod", "Sky HD", "Tre", "Web TV"}, Nomi(canali))
             Assert.DoesNotContain(tb_ListaPreferiti, Function(p) p.idChannel = 1 Or p.idChannel = 3)
@@ -415,7 +415,7 @@ Public Class CanaliJobsTests
                     RispondiMessaggio(messaggi, True)
                     Clicca(d, "btSalva")
                 End Sub)
-            Esegui(f, "cmsListaCanali_CancellaSatellite_Click")
+            Chiama(f, "cmsListaCanali_CancellaSatellite_Click")
             Assert.Equal(2, elenco.Length)
             Assert.Equal({msg048}, messaggi)
             Assert.Equal({"Astra", "Astra", "IPTV"}, tb_ListaSatelliti.Select(Function(x) x.SatName).ToArray)
@@ -435,21 +435,21 @@ Public Class CanaliJobsTests
             For Each caso In {New With {.Voce = "Blocca", .Campo = "lock", .Bit = 16}, New With {.Voce = "Nascondi", .Campo = "skip", .Bit = 32},
                               New With {.Voce = "Criptato", .Campo = "criptato", .Bit = 512}}
                 Dim valore = Function(nome As String) CBool(CallByName(Canale(nome), caso.Campo, CallType.Get))
-                Seleziona(canali, Riga(canali, "Rai 1"), Riga(canali, "Radio Uno"))
-                Esegui(f, "cmsListaCanali_" & caso.Voce & "_Attiva_Click")
+                SelezionaRighe(canali, Riga(canali, "Rai 1"), Riga(canali, "Radio Uno"))
+                Chiama(f, "cmsListaCanali_" & caso.Voce & "_Attiva_Click")
                 Assert.True(valore("Rai 1") And valore("Radio Uno"), caso.Voce)
-                Seleziona(canali, Riga(canali, "Radio Uno"))
-                Esegui(f, "cmsListaCanali_" & caso.Voce & "_Disattiva_Click")
+                SelezionaRighe(canali, Riga(canali, "Radio Uno"))
+                Chiama(f, "cmsListaCanali_" & caso.Voce & "_Disattiva_Click")
                 Assert.False(valore("Radio Uno"), caso.Voce)
                 Assert.True(valore("Rai 1"), caso.Voce)
                 If caso.Voce = "Criptato" Then Continue For
                 ' From the favourites: Web TV of the first bouquet.
-                Seleziona(pref, 4)
-                Esegui(f, "cmsListaPreferiti_" & caso.Voce & "_Attiva_Click")
+                SelezionaRighe(pref, 4)
+                Chiama(f, "cmsListaPreferiti_" & caso.Voce & "_Attiva_Click")
                 Assert.True(valore("Web TV"), caso.Voce)
                 Assert.Equal(caso.Bit, CInt(stato.GetValue(pref.GetItem(4).RowObject)))
-                Seleziona(pref, 4)
-                Esegui(f, "cmsListaPreferiti_" & caso.Voce & "_Disattiva_Click")
+                SelezionaRighe(pref, 4)
+                Chiama(f, "cmsListaPreferiti_" & caso.Voce & "_Disattiva_Click")
                 Assert.False(valore("Web TV"), caso.Voce)
             Next
         End Using
@@ -466,7 +466,7 @@ Public Class CanaliJobsTests
                                   d.Controls.OfType(Of Button).Single(Function(b) b.Text = "Save").PerformClick()
                               End Sub, "DialogForm")
             RispondiMessaggio(messaggi, False)
-            Esegui(f, "cmsListaCanali_EsportaDati_Click")
+            Chiama(f, "cmsListaCanali_EsportaDati_Click")
             Assert.Equal({msg033}, messaggi)
             Dim righe = IO.File.ReadAllLines(file)
             Assert.Equal("eSettings+ - list channel ", righe(0))
