@@ -1137,6 +1137,7 @@ Partial Class eSettings
         'tsCerca_Testo
         '
         Me.tsCerca_Testo.Name = "tsCerca_Testo"
+        Me.tsCerca_Testo.Control.MinimumSize = New System.Drawing.Size(140, 0)
         Me.tsCerca_Testo.Size = New System.Drawing.Size(140, 21)
         '
         'tsCerca_CercaGIU
@@ -1175,6 +1176,7 @@ Partial Class eSettings
         'tsFiltro_Testo
         '
         Me.tsFiltro_Testo.Name = "tsFiltro_Testo"
+        Me.tsFiltro_Testo.Control.MinimumSize = New System.Drawing.Size(140, 0)
         Me.tsFiltro_Testo.Size = New System.Drawing.Size(140, 21)
         '
         'tsFiltro_Filtro
