@@ -52,12 +52,6 @@ Public Module BouquetJobsBase
         Return f
     End Function
 
-    ''' <summary>A control or field of a form, by name.</summary>
-    Public Function Ctl(f As Object, nome As String) As Object
-        Dim p = f.GetType().GetProperty(nome, Membri)
-        Return If(p IsNot Nothing, p.GetValue(f), f.GetType().GetField(nome, Membri).GetValue(f))
-    End Function
-
     ''' <summary>Runs an event handler of the form (sender: the given control, or the form).</summary>
     Public Sub Esegui(f As Object, gestore As String, Optional sender As Object = Nothing)
         Try

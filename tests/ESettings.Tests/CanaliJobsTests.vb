@@ -81,16 +81,8 @@ Public Module CanaliJobsBase
         orologio.Start()
     End Sub
 
-    ''' <summary>A non-public member (field or method result) of a form, read by name.</summary>
-    Public Function Campo(o As Object, nome As String) As Object
-        Const tutti = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
-        Dim p = o.GetType().GetProperty(nome, tutti)
-        If p IsNot Nothing Then Return p.GetValue(o)
-        Return o.GetType().GetField(nome, tutti).GetValue(o)
-    End Function
-
     Public Sub Clicca(o As Form, bottone As String)
-        CType(Campo(o, bottone), Button).PerformClick()
+        CType(Ctl(o, bottone), Button).PerformClick()
     End Sub
 
     ''' <summary>Calls the form's own event handler by name, as its menu item or control would.</summary>
@@ -100,7 +92,7 @@ Public Module CanaliJobsBase
     End Sub
 
     Public Function Lista(f As eSettings, nome As String) As ObjectListView
-        Return CType(Campo(f, nome), ObjectListView)
+        Return CType(Ctl(f, nome), ObjectListView)
     End Function
 
     ''' <summary>Selects rows of a list by index, as a click would.</summary>
@@ -153,9 +145,9 @@ Public Class CanaliJobsTests
             Dim righe As New List(Of Object)
             Dim icone As New List(Of Object)
             Rispondi(Of frmStatistiche)(Sub(s)
-                                            Dim olv = CType(Campo(s, "ObjectListView1"), ObjectListView)
+                                            Dim olv = CType(Ctl(s, "ObjectListView1"), ObjectListView)
                                             righe.AddRange(olv.Objects.Cast(Of Object))
-                                            icone.AddRange(righe.Select(Function(r) CType(Campo(s, "OlvNomeSatellite"), OLVColumn).GetImage(r)))
+                                            icone.AddRange(righe.Select(Function(r) CType(Ctl(s, "OlvNomeSatellite"), OLVColumn).GetImage(r)))
                                             Clicca(s, "btChiudi")
                                         End Sub)
             Chiama(f, "MenuStrip1_Strumenti_Statistica_Click")
@@ -170,13 +162,13 @@ Public Class CanaliJobsTests
     <Fact>
     Public Sub Job16_Filtro_per_satellite_e_tipo()
         Using f = ApriConLista()
-            Dim sat = CType(Campo(f, "cbsatelliti"), ComboBox)
-            Dim tipo = CType(Campo(f, "cbTipo"), ComboBox)
+            Dim sat = CType(Ctl(f, "cbsatelliti"), ComboBox)
+            Dim tipo = CType(Ctl(f, "cbTipo"), ComboBox)
             Dim canali = Lista(f, "OlvListaCanali")
             Assert.Equal({"Meteo Dati", "Radio Cod", "Radio Uno", "Rai 1", "Sky HD", "Tre", "Web TV"}, Nomi(canali))
             sat.SelectedIndex = 1 ' Hotbird (130)
             Assert.Equal({"Tre", "Radio Cod", "Meteo Dati"}, Nomi(canali))
-            Assert.Equal("3", CType(Campo(f, "tss_Tot_Canali_in_lista"), ToolStripItem).Text)
+            Assert.Equal("3", CType(Ctl(f, "tss_Tot_Canali_in_lista"), ToolStripItem).Text)
             sat.SelectedIndex = 0
             tipo.SelectedIndex = 2 ' Radio
             Assert.Equal({"Radio Cod", "Radio Uno"}, Nomi(canali))
@@ -198,13 +190,13 @@ Public Class CanaliJobsTests
             ' The marker row is red, the channel rows show their satellite and status.
             Assert.Equal(Drawing.Color.Red, pref.Items(2).ForeColor)
             Assert.Equal("Astra", pref.Items(1).SubItems(2).Text)
-            Dim stato = CType(Campo(f, "olvPrefStatus"), OLVColumn)
+            Dim stato = CType(Ctl(f, "olvPrefStatus"), OLVColumn)
             Assert.Equal(512, stato.GetValue(pref.GetItem(3).RowObject))
 
             bouquet.SelectedIndex = 1
             Application.DoEvents()
             Assert.Equal({"", "Radio Uno", "Radio Cod"}, Nomi(pref))
-            Assert.Equal("2", CType(Campo(f, "tss_Tot_Bouquet"), ToolStripItem).Text)
+            Assert.Equal("2", CType(Ctl(f, "tss_Tot_Bouquet"), ToolStripItem).Text)
 
             ' A click on empty space keeps the bouquet selected.
             Dim clic As New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
@@ -214,7 +206,7 @@ Public Class CanaliJobsTests
             Assert.Equal(1, bouquet.SelectedIndex)
 
             ' Right click: only a marker can be renamed.
-            Dim modifica = CType(Campo(f, "cmsListaPreferiti_ModificaMarker"), ToolStripItem)
+            Dim modifica = CType(Ctl(f, "cmsListaPreferiti_ModificaMarker"), ToolStripItem)
             bouquet.SelectedIndex = 0
             Application.DoEvents()
             SelezionaRighe(pref, 2)
@@ -333,7 +325,7 @@ Public Class CanaliJobsTests
             SelezionaRighe(canali, Riga(canali, "Tre"))
             Rispondi(Of frmModificaCanale)(
                 Sub(m)
-                    Dim olv = CType(Campo(m, "olvListaField"), ObjectListView)
+                    Dim olv = CType(Ctl(m, "olvListaField"), ObjectListView)
                     ModificaCella(olv, 1, 2, Sub(c) c.Text = "Tre HD")
                     ModificaCella(olv, 21, 2, Sub(c) CType(c, CheckBox).Checked = True)
                     servizio = olv.Items(36).SubItems(2).Text
@@ -341,7 +333,7 @@ Public Class CanaliJobsTests
                     ' The audio cell opens the audio dialog: one row added, refused without language and type, then completed.
                     Rispondi(Of frmInputPidAudioMultiBox)(
                         Sub(a)
-                            Dim righe = CType(Campo(a, "olvListaField"), ObjectListView)
+                            Dim righe = CType(Ctl(a, "olvListaField"), ObjectListView)
                             Chiama(a, "cmsControlloPidAudio_Inserisci_Click")
                             ModificaCella(righe, 1, 1, Sub(c) CType(c, NumericUpDown).Value = 102)
                             RispondiMessaggio(messaggi, False)
@@ -370,7 +362,7 @@ Public Class CanaliJobsTests
             SelezionaRighe(canali, Riga(canali, "Rai 1"))
             Rispondi(Of frmModificaCanale)(
                 Sub(m)
-                    ModificaCella(CType(Campo(m, "olvListaField"), ObjectListView), 2, 2, Sub(c) c.Text = "RAI")
+                    ModificaCella(CType(Ctl(m, "olvListaField"), ObjectListView), 2, 2, Sub(c) c.Text = "RAI")
                     RispondiMessaggio(messaggi, True)
                     Clicca(m, "btChiudi")
                 End Sub)
@@ -409,7 +401,7 @@ Public Class CanaliJobsTests
             Dim elenco As String() = Nothing
             Rispondi(Of frmCancellaSatellite)(
                 Sub(d)
-                    Dim lv = CType(Campo(d, "lvSatelliti"), ListView)
+                    Dim lv = CType(Ctl(d, "lvSatelliti"), ListView)
                     elenco = lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray
                     lv.Items.Cast(Of ListViewItem).Single(Function(i) i.Text.EndsWith(" - Hotbird")).Checked = True
                     RispondiMessaggio(messaggi, True)
@@ -421,7 +413,7 @@ Public Class CanaliJobsTests
             Assert.Equal({"Astra", "Astra", "IPTV"}, tb_ListaSatelliti.Select(Function(x) x.SatName).ToArray)
             Assert.Equal({"Meteo Dati", "Radio Cod", "Tre"}.Length, 7 - tb_ListaCanaliGenerali.Count)
             Assert.DoesNotContain(tb_ListaPreferiti, Function(p) p.satPos = 130)
-            Assert.Equal({"Astra", "IPTV"}, CType(Campo(f, "cbsatelliti"), ComboBox).Items.Cast(Of DictionaryEntry).Skip(1).Select(Function(d) CStr(d.Key)).ToArray)
+            Assert.Equal({"Astra", "IPTV"}, CType(Ctl(f, "cbsatelliti"), ComboBox).Items.Cast(Of DictionaryEntry).Skip(1).Select(Function(d) CStr(d.Key)).ToArray)
             Assert.True(f.Enabled)
         End Using
     End Sub
@@ -431,7 +423,7 @@ Public Class CanaliJobsTests
         Using f = ApriConLista()
             Dim canali = Lista(f, "OlvListaCanali")
             Dim pref = Lista(f, "olvListaPreferiti")
-            Dim stato = CType(Campo(f, "olvPrefStatus"), OLVColumn)
+            Dim stato = CType(Ctl(f, "olvPrefStatus"), OLVColumn)
             For Each caso In {New With {.Voce = "Blocca", .Campo = "lock", .Bit = 16}, New With {.Voce = "Nascondi", .Campo = "skip", .Bit = 32},
                               New With {.Voce = "Criptato", .Campo = "criptato", .Bit = 512}}
                 Dim valore = Function(nome As String) CBool(CallByName(Canale(nome), caso.Campo, CallType.Get))

@@ -51,13 +51,6 @@ Public Class SalvaFileTests
     End Sub
 
     ' ---- riflessione sui membri Friend dei form ----
-    Private Shared Function Membro(o As Object, nome As String) As Object
-        Dim t = o.GetType()
-        Dim p = t.GetProperty(nome, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
-        If p IsNot Nothing Then Return p.GetValue(o)
-        Return t.GetField(nome, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(o)
-    End Function
-
     Private Shared Sub Clic(o As Object, metodo As String)
         o.GetType().GetMethod(metodo, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(o, {Nothing, EventArgs.Empty})
     End Sub
@@ -81,10 +74,10 @@ Public Class SalvaFileTests
         Dim f As New frmSalvaFile
         f.Show()
         Application.DoEvents()
-        Dim tv As TreeView = Membro(f, "TreeView1")
+        Dim tv As TreeView = Ctl(f, "TreeView1")
         tv.Nodes.Clear()
         tv.SelectedNode = tv.Nodes.Add(cartella.TrimEnd(Path.DirectorySeparatorChar))
-        CType(Membro(f, "cbSettings"), ComboBox).SelectedIndex = formato
+        CType(Ctl(f, "cbSettings"), ComboBox).SelectedIndex = formato
         Dim timer As New Timer With {.Interval = 150}
         AddHandler timer.Tick,
             Sub()
@@ -93,14 +86,14 @@ Public Class SalvaFileTests
                     If TypeOf aperto Is frmMessageBox Then
                         risposti.Add(aperto)
                         messaggi.Add(CType(aperto, frmMessageBox).Testo)
-                        Dim metodo = If(rispostaLimiti AndAlso CType(Membro(aperto, "btSalva"), Button).Visible, "btSalva_Click", "btChiudi_Click")
+                        Dim metodo = If(rispostaLimiti AndAlso CType(Ctl(aperto, "btSalva"), Button).Visible, "btSalva_Click", "btChiudi_Click")
                         aperto.BeginInvoke(Sub() Clic(aperto, metodo))
                     ElseIf TypeOf aperto Is frmAggiornaPID Then
                         risposti.Add(aperto)
                         aperto.BeginInvoke(Sub() Clic(aperto, If(importaPID, "btSalva_Click", "btChiudi_Click")))
                     ElseIf TypeOf aperto Is frmCaricaFile Then
                         risposti.Add(aperto)
-                        CType(Membro(aperto, "txtPercorso"), TextBox).Text = backup
+                        CType(Ctl(aperto, "txtPercorso"), TextBox).Text = backup
                         aperto.BeginInvoke(Sub() Clic(aperto, "btSalva_Click"))
                     End If
                 Next

@@ -27,6 +27,13 @@ Public Module TestBase
         avviato = True
     End Sub
 
+    ''' <summary>A control or field of a form (or any object), by name, public or not.</summary>
+    Public Function Ctl(f As Object, nome As String) As Object
+        Const membri = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
+        Dim p = f.GetType().GetProperty(nome, membri)
+        Return If(p IsNot Nothing, p.GetValue(f), f.GetType().GetField(nome, membri).GetValue(f))
+    End Function
+
     Public Function CartellaTemp(nome As String) As String
         Dim p = Path.Combine(Path.GetTempPath(), "esettings-tests", nome & "-" & Guid.NewGuid().ToString("N").Substring(0, 6))
         Directory.CreateDirectory(p)
