@@ -18,7 +18,6 @@ Public Module Modulo_Generico
     ' Variabili globali
     Public s_Lingua As String = ""
     Public s_Setting_Corrente As Byte = 0
-    Public gs_tipoSistema As String = ""
     Public nomefileAperto As String = ""
     Public myProxy As New System.Net.WebProxy
     Public wPath As String = ""
@@ -337,19 +336,27 @@ Public Module Modulo_Generico
     ''' Scarica l'XML (List(Of importDati) serializzata) e lo deserializza; lista vuota su errore.
     ''' </summary>
     Public Function deserializeXML(ByVal url As String) As List(Of importDati)
+        Return ScaricaListaXML(Of importDati)(url)
+    End Function
+
+    ''' <summary>
+    ''' Scarica, attraverso il proxy del programma, una List(Of T) serializzata in XML e la
+    ''' deserializza; lista vuota su errore.
+    ''' </summary>
+    Public Function ScaricaListaXML(Of T)(ByVal url As String) As List(Of T)
         Try
             Using client As New System.Net.WebClient
                 If myProxy IsNot Nothing AndAlso myProxy.Address IsNot Nothing Then client.Proxy = myProxy
                 Dim dati() As Byte = client.DownloadData(url)
                 Using flusso As New MemoryStream(dati)
-                    Dim xs As New System.Xml.Serialization.XmlSerializer(GetType(List(Of importDati)))
-                    Dim lista As List(Of importDati) = CType(xs.Deserialize(flusso), List(Of importDati))
+                    Dim xs As New System.Xml.Serialization.XmlSerializer(GetType(List(Of T)))
+                    Dim lista As List(Of T) = CType(xs.Deserialize(flusso), List(Of T))
                     If lista IsNot Nothing Then Return lista
                 End Using
             End Using
         Catch ex As Exception
         End Try
-        Return New List(Of importDati)
+        Return New List(Of T)
     End Function
 
     ''' <summary>

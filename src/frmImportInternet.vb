@@ -26,14 +26,7 @@ Public Class frmImportInternet
     ''' Reads the satellites that can be downloaded; an empty list when the file cannot be had.
     ''' </summary>
     Public Function CaricaElenco() As List(Of FileImport)
-        Try
-            Dim wc As New Net.WebClient
-            If myProxy IsNot Nothing AndAlso myProxy.Address IsNot Nothing Then wc.Proxy = myProxy
-            Dim xs As New Xml.Serialization.XmlSerializer(GetType(List(Of FileImport)))
-            Return xs.Deserialize(New IO.MemoryStream(wc.DownloadData(host & "listaSat_NEW.xml")))
-        Catch ex As Exception
-            Return New List(Of FileImport)
-        End Try
+        Return ScaricaListaXML(Of FileImport)(host & "listaSat_NEW.xml")
     End Function
 
     Private Sub btApplica_Click(sender As Object, e As EventArgs) Handles btApplica.Click
