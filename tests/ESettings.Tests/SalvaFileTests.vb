@@ -64,12 +64,9 @@ Public Class SalvaFileTests
     Private Function Salva(formato As SettingType, cartella As String, Optional backup As String = "",
                            Optional rispostaLimiti As Boolean = True, Optional importaPID As Boolean = False) As Object
         ' The messages the main form's ImpostaLingua loads at start.
-        ' (CercaTraduzione looks beside Application.StartupPath, the test host's folder here.)
-        For Each riga In File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "English.lng"))
-            If riga.StartsWith("msg024=") Then msg024 = riga.Substring(7)
-            If riga.StartsWith("msg031=") Then msg031 = riga.Substring(7)
-            If riga.StartsWith("msg032=") Then msg032 = riga.Substring(7)
-        Next
+        msg024 = CercaTraduzione("msg024", s_Lingua)
+        msg031 = CercaTraduzione("msg031", s_Lingua)
+        msg032 = CercaTraduzione("msg032", s_Lingua)
         Dim risposti As New HashSet(Of Form)
         Dim f As New frmSalvaFile
         f.Show()
@@ -211,11 +208,6 @@ Public Class SalvaFileTests
         CreaLista()
         Dim cartella = CartellaTemp("ali")
         Dim backup = CreaBackupALi(CartellaTemp("ali-backup"), 1)
-        ' WriteFileABS reads the template from Application.StartupPath, which under the test host
-        ' is the host's folder: the template shipped beside the exe goes there too.
-        For Each modello In {"pref_7f0000.abs", "pref_FF0000.abs"}
-            If Not File.Exists(Path.Combine(Application.StartupPath, modello)) Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, modello), Path.Combine(Application.StartupPath, modello))
-        Next
         Dim tag = Salva(SettingType.ALi3612, cartella, backup)
         Assert.Equal(SettingType.ALi3612, CType(tag, SettingType))
         Dim scritti = Directory.GetFiles(cartella, "*.abs")
