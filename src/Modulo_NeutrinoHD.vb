@@ -862,8 +862,9 @@ Module Modulo_NeutrinoHD
         w_tb_ListaCanaliGenerali.Clear()
         ' Services are joined to provider bouquets on SID, TID, NID, and position against the
         ' bouquet's "s" value. Take(1) keeps only the first matching bouquet, so a service listed
-        ' in several bouquets still gives one channel, named after the first. A service in no
-        ' bouquet gets an empty provider and lock False.
+        ' in several bouquets still gives one channel, named after the first, less the "[19.2E] "
+        ' that Generic_to_NeutrinoHD puts before it. A service in no bouquet gets an empty provider
+        ' and lock False.
         For Each no_servizio In (From tb1 In w_tb_NeutrinoHD_Services _
                                  Group Join tb2 In w_tb_NeutrinoHD_Bouquets _
                                  On tb1.SID Equals tb2.SID And tb1.TID Equals tb2.TID And tb1.NID Equals tb2.NID And tb1.position Equals tb2.idBrodcaster _
@@ -871,7 +872,7 @@ Module Modulo_NeutrinoHD
                                  Distinct _
                                  From tb3 In tbList.DefaultIfEmpty.Take(1) _
                                  Select tb_ch = tb1, _
-                                        providerName = If(tb3 Is Nothing, "", tb3.name), _
+                                        providerName = If(tb3 Is Nothing, "", Text.RegularExpressions.Regex.Replace(tb3.name, "^\[[^\]]*\] ", "")), _
                                         lock = If(tb3 Is Nothing, False, tb3.lock))
 
             Dim tb_ListaCanali As New ListaCanali

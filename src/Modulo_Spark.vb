@@ -665,7 +665,7 @@ Module Modulo_Spark
                         .polarization = tb_a.tb_TP.polarization
                         .fec_inner = tb_a.tb_TP.fec
                         .inversion = wtb_Inversion.First(Function(f) f.key = 2).Descrizione
-                        .modulation = tb_a.tb_TP.modulation_mode
+                        .modulation = If(wtb_Spark_Modulazione.FirstOrDefault(Function(f) f.key = tb_a.tb_TP.modulation_mode)?.Descrizione, tb_a.tb_TP.modulation_mode)
                         ' This is a plain string comparison. A FEC that sorts after "7/8", such as
                         ' "9/10", "8/9" or "AUTO", picks key 1 for system and pilot and key 3 for
                         ' roll-off. "3/4" or "7/8" itself picks 0, 0 and -1.
@@ -756,7 +756,8 @@ Module Modulo_Spark
                     .TeletextPID = -1
                     .SFlags = -1
                     .ServiceNumber = 0
-                    .Servicetype = qq.tb_CH.service_type
+                    ' Spark's 0 TV / 1 radio becomes the DVB service type the other readers store.
+                    .Servicetype = If(qq.tb_CH.service_type = 1, 2, If(qq.tb_CH.hd = 1, 25, 1))
                     .Genere = -1
                     .Audio_num = 1
                     .Audio_pid = qq.tb_CH.audio_pid.ToString & ";"

@@ -101,6 +101,12 @@ Public Class frmCaricaFile
         Application.DoEvents()
     End Sub
 
+    Private Sub RipristinaBuffer(prima As Object())
+        w_tb_ListaCanaliGenerali = prima(0)
+        w_tb_ListaPreferiti = prima(1)
+        w_tb_ListaSatelliti = prima(2)
+    End Sub
+
     Private Sub MessaggioFileErrato()
         Dim messaggio As New frmMessageBox("Display", 5, msg034)
         messaggio.ShowDialog()
@@ -160,6 +166,8 @@ Public Class frmCaricaFile
         tsProgressBar1.Value = 0
         Dim esito As Boolean = True
 
+        ' The generic buffer lists as they stand, put back when the input is refused.
+        Dim prima As Object() = {New List(Of ListaCanali)(w_tb_ListaCanaliGenerali), New List(Of ListaPreferiti)(w_tb_ListaPreferiti), New List(Of ListaSatelliti)(w_tb_ListaSatelliti)}
         PulisciTabelleBuffer()
 
         Try
@@ -219,6 +227,7 @@ Public Class frmCaricaFile
                     If Not readALi(percorso, formato) Then
                         Cursor = Cursors.Default
                         btSalva.Enabled = True
+                        RipristinaBuffer(prima)
                         Return False
                     End If
                     Passo("Covert to generic")
@@ -232,6 +241,7 @@ Public Class frmCaricaFile
         btSalva.Enabled = True
 
         If Not esito Then
+            RipristinaBuffer(prima)
             MessaggioFileErrato()
             Return False
         End If

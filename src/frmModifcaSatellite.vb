@@ -50,6 +50,8 @@ Public Class frmModifcaSatellite
         For Each tb In tb_ListaCanaliGenerali.Where(Function(f) f.satPos = pos And f.NomeSatellite = nomeVecchio)
             tb.NomeSatellite = nomeNuovo
             tb.satPos = posNuova
+            ' The Enigma2 writer derives the namespace of a moved channel from its new position.
+            If posNuova <> pos Then tb.NameSpaces = ""
         Next
         For Each tb In tb_ListaPreferiti.Where(Function(f) f.satPos = pos And f.NomeSatellite = nomeVecchio)
             tb.NomeSatellite = nomeNuovo

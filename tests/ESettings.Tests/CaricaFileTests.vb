@@ -351,6 +351,8 @@ end
         Dim altroAli = CartellaTemp("ali") & "dump.abs"
         File.WriteAllBytes(altroAli, DumpALi("M3516 1.0"))
         tb_ListaCanaliGenerali = New List(Of ListaCanali) From {New ListaCanali With {.NomeCanale = "Corrente"}}
+        w_tb_ListaCanaliGenerali = New List(Of ListaCanali)(tb_ListaCanaliGenerali)
+        w_tb_ListaSatelliti = New List(Of ListaSatelliti) From {New ListaSatelliti With {.id = 7, .SatName = "Corrente"}}
 
         Dim prove = {(SettingType.Enigma2, vuota, msg034), (SettingType.Spark, vuota, msg034), (SettingType.NeutrinoHD, vuota, msg034),
                      (SettingType.Spark2, rotta, msg034), (SettingType.ALi3612, vuota & "manca.abs", msg034),
@@ -361,5 +363,8 @@ end
             Assert.Equal({p.Item3}, messaggi)
         Next
         Assert.Equal("Corrente", tb_ListaCanaliGenerali.Single().NomeCanale)
+        ' The buffer lists too, which frmInputIPTV reads.
+        Assert.Equal("Corrente", w_tb_ListaCanaliGenerali.Single().NomeCanale)
+        Assert.Equal(7UI, w_tb_ListaSatelliti.Single().id)
     End Sub
 End Class

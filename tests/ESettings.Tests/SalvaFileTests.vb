@@ -143,6 +143,7 @@ Public Class SalvaFileTests
     Public Sub Spark_RoundTrip()
         AvviaProgramma()
         CreaLista()
+        tb_ListaSatelliti(2).modulation = "8PSK"
         Dim cartella = CartellaTemp("spark")
         Salva(SettingType.Spark, cartella)
         For Each nome In {"sat.xml", "sat_t.xml", "tv_prog.xml", "radio_prog.xml", "tv_fav.xml", "radio_fav.xml"}
@@ -150,6 +151,9 @@ Public Class SalvaFileTests
         Next
         Rileggi(SettingType.Spark, cartella)
         StessaLista()
+        ' The reader gives the modulation's name and the DVB service type, as the other readers do.
+        Assert.Equal({"QPSK", "QPSK", "8PSK"}, w_tb_ListaSatelliti.Select(Function(s) s.modulation))
+        Assert.All(w_tb_ListaCanaliGenerali, Sub(c) Assert.Equal(If(c.radio, 2, 1), c.Servicetype))
         Assert.Contains(messaggi, Function(m) m.Contains("Spark"))
     End Sub
 
@@ -164,6 +168,8 @@ Public Class SalvaFileTests
         Next
         Rileggi(SettingType.NeutrinoHD, cartella)
         StessaLista()
+        ' The provider bouquet "[13.0E] Prov" gives back the provider alone.
+        Assert.All(w_tb_ListaCanaliGenerali, Sub(c) Assert.Equal("Prov", c.Provider))
     End Sub
 
     <Fact>

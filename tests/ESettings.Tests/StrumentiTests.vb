@@ -27,10 +27,16 @@ Public Class StrumentiTests
         tb_ListaPreferiti = New List(Of ListaPreferiti) From {
             New ListaPreferiti With {.IDBouquet = 1, .idChannel = 10, .satPos = 192, .NomeSatellite = "Astra", .SID = 10},
             New ListaPreferiti With {.IDBouquet = 1, .idChannel = 12, .satPos = 130, .NomeSatellite = "Hotbird", .SID = 12}}
+        tb_ListaCanaliGenerali(0).NameSpaces = "00c00000"
+        tb_ListaCanaliGenerali(2).NameSpaces = "00820000"
 
         Using f As New frmModifcaSatellite
             f.Rinomina(192, "Astra", "Astra 1N", 191)
         End Using
+        ' The Enigma2 writer gives the moved channel the namespace of its new position (191 = &HBF).
+        PulisciTabelleBuffer()
+        Generic_to_E2()
+        Assert.Equal({"00bf0000", "00bf0000", "00820000"}, w_tb_E2_Service.OrderBy(Function(s) s.SID).Select(Function(s) s.NameSpaces))
 
         Assert.Equal({"Astra 1N", "Astra 1N", "Hotbird"}, tb_ListaSatelliti.Select(Function(s) s.SatName).ToArray)
         Assert.Equal({191, 191, 130}, tb_ListaSatelliti.Select(Function(s) s.position).ToArray)
