@@ -15,7 +15,7 @@ Public Class frmSalvaFile
         Dim subNode As TreeNode
         Try
             'if there isn't a matching dir, leave this method
-            dir = New IO.DirectoryInfo(node.FullPath)
+            dir = New IO.DirectoryInfo(Cartella(node))
             'add sub-directories to the selected node
             For Each subDir In dir.GetDirectories
                 ' Image index 0 is the "folder" image in ImageList1; drive roots use index 1,
@@ -32,6 +32,16 @@ Public Class frmSalvaFile
             MessageBox.Show(ex.Message.ToString)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The folder a node stands for. FullPath joins the node texts with the tree's "\" after the
+    ''' drive's name, which already ends in a separator ("C:\", "/" under Mono): the doubled
+    ''' separator is made one, so "C:\\Temp" gives "C:\Temp" and "/\tmp" gives "/tmp".
+    ''' </summary>
+    Private Function Cartella(ByVal node As TreeNode) As String
+        Dim sep As String = IO.Path.DirectorySeparatorChar
+        Return Replace(Replace(node.FullPath, "\", sep), sep & sep, sep)
+    End Function
 
     ''' <summary>
     ''' Folders are read lazily: a node holds a single "*" child until its first expansion. Once
@@ -101,12 +111,12 @@ Public Class frmSalvaFile
         dir.Testo = "Nome directory"
         dir.ShowDialog()
         If dir.Tag Is Nothing Then Exit Sub 'se è stato cliccato annulla esco
-        IO.Directory.CreateDirectory(TreeView1.SelectedNode.FullPath + "\" + dir.Tag)
+        IO.Directory.CreateDirectory(IO.Path.Combine(Cartella(TreeView1.SelectedNode), dir.Tag))
         Dim dirCreate As Object = TreeView1.SelectedNode.Nodes.Add(dir.Tag)
         TreeView1.SelectedNode.Expand()
         TreeView1.SelectedNode = dirCreate
         TreeView1.Select()
-        regKey.SetValue("Filepath", TreeView1.SelectedNode.FullPath)
+        regKey.SetValue("Filepath", Cartella(TreeView1.SelectedNode))
     End Sub
 
     Private Sub CreaCartellaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreaCartellaToolStripMenuItem.Click
@@ -116,13 +126,13 @@ Public Class frmSalvaFile
         dir.Testo = "Nome directory"
         dir.ShowDialog()
         If dir.Tag Is Nothing Then Exit Sub 'se è stato cliccato annulla esco
-        IO.Directory.CreateDirectory(TreeView1.SelectedNode.FullPath + "\" + dir.Tag)
+        IO.Directory.CreateDirectory(IO.Path.Combine(Cartella(TreeView1.SelectedNode), dir.Tag))
         Dim dirCreate As Object = TreeView1.SelectedNode.Nodes.Add(dir.Tag)
         TreeView1.SelectedNode.Expand()
         TreeView1.SelectedNode = dirCreate
         TreeView1.Select()
         TreeView1.SelectedNode.EnsureVisible()
-        regKey.SetValue("Filepath", TreeView1.SelectedNode.FullPath)
+        regKey.SetValue("Filepath", Cartella(TreeView1.SelectedNode))
     End Sub
 
     Private Sub btDesktop_Documenti(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btDocumenti.Click, btDesktop.Click
@@ -131,10 +141,10 @@ Public Class frmSalvaFile
         If sender.name = btDocumenti.Name Then wStr = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
 
         Dim FilePath As String()
-        FilePath = Split(Replace(wStr, "\\", "\"), "\")
-        cbDriver.Text = FilePath(0).ToString + "\"
+        FilePath = Split(Replace(wStr, "\\", "\"), IO.Path.DirectorySeparatorChar)
+        cbDriver.Text = FilePath(0).ToString + IO.Path.DirectorySeparatorChar
         TreeView1.Nodes.Clear()
-        Dim ndTreeNodeApp As New TreeNode(FilePath(0) & "\", 1, 1)
+        Dim ndTreeNodeApp As New TreeNode(FilePath(0) & IO.Path.DirectorySeparatorChar, 1, 1)
         TreeView1.Nodes.Add(ndTreeNodeApp)
         FillChildNodes(ndTreeNodeApp)
         TreeView1.Nodes(0).Expand()
@@ -190,10 +200,10 @@ Public Class frmSalvaFile
 
         IO.Directory.CreateDirectory(UserTemp)
         If TreeView1.SelectedNode Is Nothing Then Exit Sub
-        ' FullPath joins node texts with "\", and the root node text already ends in "\". So a
-        ' folder Temp on drive C gives "C:\\Temp", and wPath becomes "C:\\Temp\". The same string
-        ' is what gets stored in the registry.
-        wPath = TreeView1.SelectedNode.FullPath & "\"
+        ' A folder Temp on drive C gives "C:\Temp\" (see Cartella). The folder is stored in the
+        ' registry, so the next opening starts there.
+        wPath = Cartella(TreeView1.SelectedNode) & IO.Path.DirectorySeparatorChar
+        regKey.SetValue("Filepath", Cartella(TreeView1.SelectedNode))
 
         ' SelectedIndex is compared directly with SettingType values, so the order of items in
         ' cbSettings must match those values.
@@ -599,17 +609,18 @@ Public Class frmSalvaFile
             btSalva.Visible = True
             btSalva.Enabled = False
         Else
-            ' Stored paths come from FullPath and may hold "\\" after the drive. Collapsing that
+            ' Stored paths may hold "\\" after the drive (FullPath). Collapsing that
             ' first keeps Split from yielding an empty segment. Example: "C:\\Temp\Out" becomes
-            ' "C:\Temp\Out" and splits into "C:", "Temp", "Out".
+            ' "C:\Temp\Out" and splits into "C:", "Temp", "Out"; "/tmp/Out" under Mono into "",
+            ' "tmp", "Out".
             FilePath = Replace(FilePath, "\\", "\")
             Dim myPath() As String
-            myPath = Split(FilePath, "\")
-            ' Setting Text selects the drive entry whose display text matches, such as "C:\",
-            ' hence the appended backslash.
-            cbDriver.Text = myPath(0).ToString + "\"
+            myPath = Split(FilePath, IO.Path.DirectorySeparatorChar)
+            ' Setting Text selects the drive entry whose display text matches, such as "C:\" or
+            ' "/", hence the appended separator.
+            cbDriver.Text = myPath(0).ToString + IO.Path.DirectorySeparatorChar
             TreeView1.Nodes.Clear()
-            Dim ndTreeNodeApp As New TreeNode(myPath(0) & "\", 1, 1)
+            Dim ndTreeNodeApp As New TreeNode(myPath(0) & IO.Path.DirectorySeparatorChar, 1, 1)
             TreeView1.Nodes.Add(ndTreeNodeApp)
             FillChildNodes(ndTreeNodeApp)
             TreeView1.Nodes(0).Expand()

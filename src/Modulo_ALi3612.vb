@@ -801,8 +801,8 @@ Module Modulo_ALi3612
                 nodePreTp.sdt_ver = 0 : nodePreTp.pat_ver = 0 : nodePreTp.nit_ver = 0
                 nodePreTp.reserved3 = 0 : nodePreTp.preset_flag = 0 : nodePreTp.usage_status = 0
                 nodePreTp.nit_pid = 0
-                nodePreTp.t_s_id = .TID
-                nodePreTp.network_id = .NID
+                nodePreTp.t_s_id = If(.TID = -1, 0, .TID)
+                nodePreTp.network_id = If(.NID = -1, 0, .NID)
                 w_tb_ALi3612_Tp.Add(nodePreTp)
                 passo += 1
             End With
@@ -886,7 +886,7 @@ Module Modulo_ALi3612
                 node_TP.bandwidth = If(campo Is Nothing, 0, campo.key)
                 node_TP.sdt_ver = 0 : node_TP.pat_ver = 0 : node_TP.nit_ver = 0
                 node_TP.reserved3 = 0 : node_TP.preset_flag = 0 : node_TP.usage_status = 0
-                node_TP.nit_pid = 0 : node_TP.t_s_id = .TID : node_TP.network_id = .NID
+                node_TP.nit_pid = 0 : node_TP.t_s_id = If(.TID = -1, 0, .TID) : node_TP.network_id = If(.NID = -1, 0, .NID)
                 w_tb_ALi3612_Tp.Add(node_TP)
 
                 indice_pre = .position

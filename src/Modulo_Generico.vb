@@ -131,7 +131,7 @@ Public Module Modulo_Generico
             Dim chiave As New chiaveProfili
             Dim prof As New SottochiaveProfili
             If regKey.GetValue("Lingua") Is Nothing Then regKey.SetValue("Lingua", chiave.Lingua)
-            If regKey.GetValue("Filepath") Is Nothing And chiave.filepath <> "" Then regKey.SetValue("Filepath", chiave.filepath)
+            If regKey.GetValue("Filepath") Is Nothing Then regKey.SetValue("Filepath", chiave.filepath)
             If regKey.GetValue("Info") Is Nothing Then regKey.SetValue("Info", chiave.Info)
             If regKey.GetValue("numerapreferiti") Is Nothing Then regKey.SetValue("numerapreferiti", chiave.numerapreferiti.ToString)
             If regKey.GetValue("Proxy") Is Nothing Then

@@ -57,8 +57,22 @@ Public Class SalvaFileTests
 
     Private messaggi As New List(Of String)
 
+    ''' <summary>Picks the folder as a user does: its drive in the combo, then each folder expanded in the tree.</summary>
+    Private Shared Sub ScegliCartella(f As frmSalvaFile, cartella As String)
+        Dim drive = Path.GetPathRoot(cartella)
+        Dim cb As ComboBox = Ctl(f, "cbDriver")
+        cb.SelectedIndex = cb.Items.Cast(Of DriveInfo).ToList.FindIndex(Function(d) d.Name = drive)
+        Dim tv As TreeView = Ctl(f, "TreeView1")
+        Dim nodo = tv.Nodes(0)
+        For Each nome In cartella.Substring(drive.Length).Split({Path.DirectorySeparatorChar}, StringSplitOptions.RemoveEmptyEntries)
+            nodo.Expand()
+            nodo = nodo.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = nome)
+        Next
+        tv.SelectedNode = nodo
+    End Sub
+
     ''' <summary>
-    ''' Opens frmSalvaFile on the folder, picks the format and runs btSalva_Click; the timer answers
+    ''' Opens frmSalvaFile, picks the folder in its tree and the format and clicks Salva; the timer answers
     ''' msg boxes (rispostaLimiti), frmAggiornaPID (importaPID) and frmCaricaFile (backup path).
     ''' </summary>
     Private Function Salva(formato As SettingType, cartella As String, Optional backup As String = "",
@@ -71,9 +85,7 @@ Public Class SalvaFileTests
         Dim f As New frmSalvaFile
         f.Show()
         Application.DoEvents()
-        Dim tv As TreeView = Ctl(f, "TreeView1")
-        tv.Nodes.Clear()
-        tv.SelectedNode = tv.Nodes.Add(cartella.TrimEnd(Path.DirectorySeparatorChar))
+        ScegliCartella(f, cartella)
         CType(Ctl(f, "cbSettings"), ComboBox).SelectedIndex = formato
         Dim timer As New Timer With {.Interval = 150}
         AddHandler timer.Tick,
@@ -97,7 +109,7 @@ Public Class SalvaFileTests
             End Sub
         timer.Start()
         Try
-            Clic(f, "btSalva_Click")
+            CType(Ctl(f, "btSalva"), Button).PerformClick()
         Finally
             timer.Stop()
             timer.Dispose()
@@ -183,6 +195,28 @@ Public Class SalvaFileTests
         StessaLista()
     End Sub
 
+    <Fact>
+    Public Sub PrimoAvvio_SalvaAbilitato_PoiRiapreLUltimaCartella()
+        AvviaProgramma()
+        CreaLista()
+        ' First start: no folder stored yet.
+        Dim chiave = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("eSettings+", True)
+        chiave.DeleteValue("Filepath", False)
+        InizializzaRegistro(chiave)
+        Using f As New frmSalvaFile
+            f.Show()
+            Assert.True(CType(Ctl(f, "btSalva"), Button).Enabled)
+        End Using
+        Dim cartella = CartellaTemp("primo")
+        Salva(SettingType.Enigma2, cartella)
+        Assert.True(File.Exists(cartella & "lamedb"))
+        Using f As New frmSalvaFile
+            f.Show()
+            Dim nodo = CType(Ctl(f, "TreeView1"), TreeView).SelectedNode
+            Assert.Equal({Path.GetFileName(cartella.TrimEnd(Path.DirectorySeparatorChar)), "esettings-tests"}, {nodo.Text, nodo.Parent.Text})
+        End Using
+    End Sub
+
     ''' <summary>
     ''' A receiver backup of the given ALi type: a header chain from offset 0 (first header with the
     ''' version string) to the "userdb" header 128 bytes before the user database, FF elsewhere.
@@ -212,6 +246,9 @@ Public Class SalvaFileTests
     Public Sub ALi3612_RoundTrip()
         AvviaProgramma()
         CreaLista()
+        ' A transponder that no channel uses keeps TID and NID -1 ("unknown"), as the Enigma2 reader leaves it.
+        tb_ListaSatelliti.Add(New ListaSatelliti With {.id = 3, .SatName = "Astra 19.2E", .position = 192, .frequency = 12380000, .symbol_rate = 27500000,
+            .polarization = "V", .fec_inner = "3/4", .modulation = "QPSK", .system = "DVB-S", .TID = -1, .NID = -1, .lnb_type = "Universal", .lnb_low = 9750, .lnb_high = 10600})
         Dim cartella = CartellaTemp("ali")
         Dim backup = CreaBackupALi(CartellaTemp("ali-backup"), 1)
         Dim tag = Salva(SettingType.ALi3612, cartella, backup)
@@ -220,6 +257,8 @@ Public Class SalvaFileTests
         Assert.Single(scritti)
         Assert.Equal(New FileInfo(backup).Length, New FileInfo(scritti(0)).Length)
         Rileggi(SettingType.ALi3612, scritti(0))
+        Assert.Equal(1, w_tb_ListaSatelliti.RemoveAll(Function(s) s.frequency = 12380000 And s.TID = 0 And s.NID = 0))
+        tb_ListaSatelliti.RemoveAt(3)
         StessaLista()
         ' The 32 group names read back: the two bouquets, then the padding groups.
         Dim gruppi As List(Of ALi3612_GRUPPO_node) = GetType(ListaCanali).Assembly.GetType("ESettings_.Modulo_ALi3612").GetField("w_tb_ALi3612_Grup").GetValue(Nothing)
