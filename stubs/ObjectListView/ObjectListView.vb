@@ -25,6 +25,8 @@ Namespace BrightIdeasSoftware
         Private ReadOnly suggerimento As New ToolTip
         Private cellaSuggerimento As New Point(-1, -1)
         Private modifica As CellEditEventArgs
+        Private premuta As OLVListItem
+        Private colonnaPremuta As Integer = -1
         Private _modelFilter As IModelFilter
         Private _additionalFilter As IModelFilter
         Private _dragSource As IDragSource
@@ -454,6 +456,7 @@ Namespace BrightIdeasSoftware
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             If modifica IsNot Nothing Then ChiudiModifica(False)
             MyBase.OnMouseDown(e)
+            premuta = CellaIn(e.Location, colonnaPremuta)
             If e.Button = MouseButtons.Right Then
                 Dim c As Integer
                 Dim it As OLVListItem = CellaIn(e.Location, c)
@@ -464,10 +467,16 @@ Namespace BrightIdeasSoftware
             End If
         End Sub
 
-        Protected Overrides Sub OnMouseClick(e As MouseEventArgs)
-            MyBase.OnMouseClick(e)
+        ''' <summary>
+        ''' A single click is a press and a release on one cell: Mono's ListView raises no MouseClick
+        ''' for a row in a group.
+        ''' </summary>
+        Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
+            MyBase.OnMouseUp(e)
             If e.Button = MouseButtons.Left AndAlso (CellEditActivation = CellEditActivateMode.SingleClick OrElse CellEditActivation = CellEditActivateMode.SingleClickAlways) Then
-                ModificaCellaIn(e.Location)
+                Dim c As Integer
+                Dim it As OLVListItem = CellaIn(e.Location, c)
+                If it IsNot Nothing AndAlso it Is premuta AndAlso c = colonnaPremuta Then StartCellEdit(it, c)
             End If
         End Sub
 

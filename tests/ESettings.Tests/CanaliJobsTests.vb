@@ -373,6 +373,29 @@ Public Class CanaliJobsTests
     End Sub
 
     <Fact>
+    Public Sub Job19_Clic_sul_valore_apre_il_suo_editor()
+        Using f = ApriConLista()
+            Dim canali = Lista(f, "OlvListaCanali")
+            SelezionaRighe(canali, Riga(canali, "Tre"))
+            Rispondi(Of frmModificaCanale)(
+                Sub(m)
+                    Dim olv = CType(Ctl(m, "olvListaField"), ObjectListView)
+                    ' Press and release on the channel name's value in its group, all that Mono's ListView reports of a click there.
+                    Dim punto = olv.LimitiCella(olv.GetItem(1), 2).Location + New Drawing.Size(5, 3)
+                    For Each evento In {"OnMouseDown", "OnMouseUp"}
+                        GetType(ObjectListView).GetMethod(evento, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(olv, {New MouseEventArgs(MouseButtons.Left, 1, punto.X, punto.Y, 0)})
+                    Next
+                    olv.Controls.OfType(Of TextBox).Single().Text = "Tre Nuovo"
+                    olv.FinishCellEdit()
+                    Clicca(m, "btSalva")
+                    Clicca(m, "btChiudi")
+                End Sub)
+            Chiama(f, "cmsListaCanali_ModificaCanale_Click")
+            Assert.Contains("Tre Nuovo", Nomi(canali))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Job20_Cancella_canali()
         Using f = ApriConLista()
             Dim canali = Lista(f, "OlvListaCanali")
