@@ -458,12 +458,10 @@ Namespace BrightIdeasSoftware
             MyBase.OnMouseDown(e)
             premuta = CellaIn(e.Location, colonnaPremuta)
             If e.Button = MouseButtons.Right Then
-                Dim c As Integer
-                Dim it As OLVListItem = CellaIn(e.Location, c)
                 RaiseEvent CellRightClick(Me, New CellRightClickEventArgs With {
-                    .ListView = Me, .Item = it, .Model = If(it Is Nothing, Nothing, it.RowObject),
-                    .RowIndex = If(it Is Nothing, -1, it.Index), .ColumnIndex = c,
-                    .Column = If(c >= 0, GetColumn(c), Nothing), .Location = e.Location, .MenuStrip = ContextMenuStrip})
+                    .ListView = Me, .Item = premuta, .Model = If(premuta Is Nothing, Nothing, premuta.RowObject),
+                    .RowIndex = If(premuta Is Nothing, -1, premuta.Index), .ColumnIndex = colonnaPremuta,
+                    .Column = If(colonnaPremuta >= 0, GetColumn(colonnaPremuta), Nothing), .Location = e.Location, .MenuStrip = ContextMenuStrip})
             End If
         End Sub
 
