@@ -112,8 +112,11 @@ Public Class frmSalvaFile
         dir.ShowDialog()
         If dir.Tag Is Nothing Then Exit Sub 'se è stato cliccato annulla esco
         IO.Directory.CreateDirectory(IO.Path.Combine(Cartella(TreeView1.SelectedNode), dir.Tag))
-        Dim dirCreate As Object = TreeView1.SelectedNode.Nodes.Add(dir.Tag)
+        ' The first expansion reads the folder from disk, the new one included; it is added only when
+        ' the folder had been read before.
         TreeView1.SelectedNode.Expand()
+        Dim dirCreate As Object = TreeView1.SelectedNode.Nodes.Cast(Of TreeNode).FirstOrDefault(Function(n) n.Text = dir.Tag)
+        If dirCreate Is Nothing Then dirCreate = TreeView1.SelectedNode.Nodes.Add(dir.Tag)
         TreeView1.SelectedNode = dirCreate
         TreeView1.Select()
         regKey.SetValue("Filepath", Cartella(TreeView1.SelectedNode))
@@ -127,8 +130,11 @@ Public Class frmSalvaFile
         dir.ShowDialog()
         If dir.Tag Is Nothing Then Exit Sub 'se è stato cliccato annulla esco
         IO.Directory.CreateDirectory(IO.Path.Combine(Cartella(TreeView1.SelectedNode), dir.Tag))
-        Dim dirCreate As Object = TreeView1.SelectedNode.Nodes.Add(dir.Tag)
+        ' The first expansion reads the folder from disk, the new one included; it is added only when
+        ' the folder had been read before.
         TreeView1.SelectedNode.Expand()
+        Dim dirCreate As Object = TreeView1.SelectedNode.Nodes.Cast(Of TreeNode).FirstOrDefault(Function(n) n.Text = dir.Tag)
+        If dirCreate Is Nothing Then dirCreate = TreeView1.SelectedNode.Nodes.Add(dir.Tag)
         TreeView1.SelectedNode = dirCreate
         TreeView1.Select()
         TreeView1.SelectedNode.EnsureVisible()

@@ -872,7 +872,7 @@ Module Modulo_NeutrinoHD
                                  Distinct _
                                  From tb3 In tbList.DefaultIfEmpty.Take(1) _
                                  Select tb_ch = tb1, _
-                                        providerName = If(tb3 Is Nothing, "", Text.RegularExpressions.Regex.Replace(tb3.name, "^\[[^\]]*\] ", "")), _
+                                        providerName = If(tb3 Is Nothing, "", Text.RegularExpressions.Regex.Replace(tb3.name, "^\[(\d+\.\d[EW]|DVB-T)\] ", "")), _
                                         lock = If(tb3 Is Nothing, False, tb3.lock))
 
             Dim tb_ListaCanali As New ListaCanali

@@ -185,7 +185,9 @@ end
 ")
         ' Names as the readers open them (bouquets.xml, ubouquets.xml).
         Scrivi(c, "bouquets.xml", "<?xml version='1.0' encoding='UTF-8'?><zapit>
-<Bouquet name='RAI' hidden='0' locked='0'><S i='0001' n='Rai 1' t='3e80' on='013e' s='130' frq='11766'/></Bouquet></zapit>")
+<Bouquet name='RAI' hidden='0' locked='0'><S i='0001' n='Rai 1' t='3e80' on='013e' s='130' frq='11766'/></Bouquet>
+<Bouquet name='[HD+] Pay' hidden='0' locked='0'><S i='0003' n='Das Erste' t='0401' on='0001' s='192' frq='11494'/></Bouquet>
+<Bouquet name='[28.2E] BBC' hidden='0' locked='0'><S i='0004' n='BBC One' t='07d5' on='0002' s='282' frq='10714'/></Bouquet></zapit>")
         Scrivi(c, "ubouquets.xml", "<?xml version='1.0' encoding='UTF-8'?><zapit>
 <Bouquet name='Preferiti' hidden='0' locked='0'>
  <S i='0001' n='Rai 1' t='3e80' on='013e' s='130' frq='11766'/>
@@ -199,7 +201,8 @@ end
         Assert.True(Carica(SettingType.NeutrinoHD, c))
         Assert.Empty(messaggi)
         Verifica("130,192,282", canaliAttesi, bouquetAttesi)
-        Assert.Equal("RAI", tb_ListaCanaliGenerali.First(Function(x) x.NomeCanale = "Rai 1").Provider)
+        ' Only the "[position] " prefix that the writer puts before a provider is dropped.
+        Assert.Equal({"RAI", "[HD+] Pay", "BBC"}, {"Rai 1", "Das Erste", "BBC One"}.Select(Function(n) tb_ListaCanaliGenerali.First(Function(x) x.NomeCanale = n).Provider))
     End Sub
 
     ''' <summary>

@@ -73,10 +73,12 @@ Public Class SalvaFileTests
 
     ''' <summary>
     ''' Opens frmSalvaFile, picks the folder in its tree and the format and clicks Salva; the timer answers
-    ''' msg boxes (rispostaLimiti), frmAggiornaPID (importaPID) and frmCaricaFile (backup path).
+    ''' msg boxes (rispostaLimiti), frmAggiornaPID (importaPID), frmCaricaFile (backup path) and the
+    ''' name of a new folder made first in the picked one (nuovaCartella).
     ''' </summary>
     Private Function Salva(formato As SettingType, cartella As String, Optional backup As String = "",
-                           Optional rispostaLimiti As Boolean = True, Optional importaPID As Boolean = False) As Object
+                           Optional rispostaLimiti As Boolean = True, Optional importaPID As Boolean = False,
+                           Optional nuovaCartella As String = Nothing) As Object
         ' The messages the main form's ImpostaLingua loads at start.
         msg024 = CercaTraduzione("msg024", s_Lingua)
         msg031 = CercaTraduzione("msg031", s_Lingua)
@@ -104,11 +106,21 @@ Public Class SalvaFileTests
                         risposti.Add(aperto)
                         CType(Ctl(aperto, "txtPercorso"), TextBox).Text = backup
                         aperto.BeginInvoke(Sub() Clic(aperto, "btSalva_Click"))
+                    ElseIf TypeOf aperto Is frmInputBox Then
+                        risposti.Add(aperto)
+                        CType(Ctl(aperto, "txtInput"), TextBox).Text = nuovaCartella
+                        aperto.BeginInvoke(Sub() Clic(aperto, "btSalva_Click"))
                     End If
                 Next
             End Sub
         timer.Start()
         Try
+            If nuovaCartella IsNot Nothing Then
+                CType(Ctl(f, "btAddDir"), Button).PerformClick()
+                Dim nodo = CType(Ctl(f, "TreeView1"), TreeView).SelectedNode
+                Assert.Equal(nuovaCartella, nodo.Text)
+                Assert.Single(nodo.Parent.Nodes.Cast(Of TreeNode), Function(n) n.Text = nuovaCartella)
+            End If
             CType(Ctl(f, "btSalva"), Button).PerformClick()
         Finally
             timer.Stop()
@@ -207,13 +219,14 @@ Public Class SalvaFileTests
             f.Show()
             Assert.True(CType(Ctl(f, "btSalva"), Button).Enabled)
         End Using
+        ' A new folder made in the picked folder, which was never opened, is where Salva writes.
         Dim cartella = CartellaTemp("primo")
-        Salva(SettingType.Enigma2, cartella)
-        Assert.True(File.Exists(cartella & "lamedb"))
+        Salva(SettingType.Enigma2, cartella, nuovaCartella:="nuova")
+        Assert.True(File.Exists(cartella & "nuova" & Path.DirectorySeparatorChar & "lamedb"))
         Using f As New frmSalvaFile
             f.Show()
             Dim nodo = CType(Ctl(f, "TreeView1"), TreeView).SelectedNode
-            Assert.Equal({Path.GetFileName(cartella.TrimEnd(Path.DirectorySeparatorChar)), "esettings-tests"}, {nodo.Text, nodo.Parent.Text})
+            Assert.Equal({"nuova", Path.GetFileName(cartella.TrimEnd(Path.DirectorySeparatorChar))}, {nodo.Text, nodo.Parent.Text})
         End Using
     End Sub
 
