@@ -18,6 +18,7 @@ Public Class frmImportIPTV
         OpenFileDialog1.Filter = "iptv files (*.m3u)|*.m3u"
         OpenFileDialog1.FilterIndex = 1
         OpenFileDialog1.RestoreDirectory = True
+        OpenFileDialog1.FileName = ""
         OpenFileDialog1.ShowDialog()
 
         ' An empty name means no file was chosen; the current list is left untouched.
@@ -35,17 +36,16 @@ Public Class frmImportIPTV
             Dim strcanali() As String = Split(fileContent, "#EXTINF:")
 
             For i As Integer = 0 To strcanali.Length - 1
-                ' Element 0 holds the attributes before the first comma and element 1 the text up
-                ' to the next comma; chunks without a comma, such as a header-only first chunk,
-                ' are skipped.
-                Dim canale() As String = Split(strcanali(i), ",")
+                ' Element 0 holds the attributes before the first comma and element 1 all the rest,
+                ' commas included; chunks without a comma, such as a header-only first chunk, are
+                ' skipped.
+                Dim canale() As String = Split(strcanali(i), ",", 2)
 
                 If canale.Length > 1 Then
                     NomeCanale = Trim(canale(0))
-                    ' Only a CRLF line break separates title from address; element 0 is the title
-                    ' and element 1 the stream URL, so a file with bare LF line endings yields an
-                    ' empty URL.
-                    Dim nomeCanaleIPTV() As String = Split(Trim(canale(1)), vbCrLf)
+                    ' A CRLF or a bare LF line break separates title from address; element 0 is the
+                    ' title and element 1 the stream URL.
+                    Dim nomeCanaleIPTV() As String = Trim(canale(1)).Split({vbCrLf, vbLf}, StringSplitOptions.None)
                     ' With a colon, only the text between the first and second colon is kept as
                     ' the name: "News: Rai 1" gives "Rai 1", "A:B:C" gives "B".
                     Dim nomeChannel() As String = Split(Trim(nomeCanaleIPTV(0)), ":")

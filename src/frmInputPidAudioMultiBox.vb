@@ -19,8 +19,8 @@ Public Class frmInputPidAudioMultiBox
         For i = 0 To tb_ListPidAudio.Length - 2
             Dim riga_pid As New structurePidAudio
             riga_pid.LangAudio = tb_ListLangAudio(i)
-            ' Each entry must convert to Short, or loading throws.
-            riga_pid.PidAudio = CInt(CShort(tb_ListPidAudio(i)))
+            ' Each entry must convert to Integer, or loading throws.
+            riga_pid.PidAudio = CInt(tb_ListPidAudio(i))
             riga_pid.TypeAudio = tb_ListTypeAudio(i)
             tb_PidAudio.Add(riga_pid)
         Next
@@ -45,7 +45,7 @@ Public Class frmInputPidAudioMultiBox
         End If
         If TypeOf (e.Control) Is NumericUpDown Then
             e.NewValue = If(CType(e.Control, NumericUpDown).Text = "", "0", CType(e.Control, NumericUpDown).Text)
-            e.Column.PutValue(e.RowObject, CType(e.Control, NumericUpDown).Text)
+            e.Column.PutValue(e.RowObject, e.NewValue)
         End If
 
     End Sub
@@ -144,6 +144,7 @@ Public Class frmInputPidAudioMultiBox
                 If riga_pid.LangAudio = "" Or riga_pid.TypeAudio = "" Then
                     Dim frmMessage As frmMessageBox = New frmMessageBox("Display", 5, msg002)
                     frmMessage.ShowDialog()
+                    frmMessage.Dispose()
                     Exit Sub
                 Else
                     wtypeAudio = wtypeAudio & riga_pid.TypeAudio & ";"

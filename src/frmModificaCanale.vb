@@ -411,6 +411,7 @@ Public Class frmModificaCanale
                     olvListaField.Items(18).SubItems.Item(2).Text = frmInputComboxMultiBox.wPidAudio
                     olvListaField.Items(19).SubItems.Item(2).Text = frmInputComboxMultiBox.wtypeAudio
                     olvListaField.Items(20).SubItems.Item(2).Text = frmInputComboxMultiBox.wLangAudio
+                    frmInputComboxMultiBox.Dispose()
 
                     e.Control = Mytmplabel
 
@@ -458,7 +459,7 @@ Public Class frmModificaCanale
                 tb_buff(29).Valore = True
                 tb_buff(30).Valore = False
 
-                tb_buff(36).Valore = If(tb_buff(21).Valore = True, 25, 1)
+                tb_buff(36).Valore = 2
 
 
             End If
@@ -471,7 +472,7 @@ Public Class frmModificaCanale
                 olvListaField.Items(29).SubItems.Item(2).Text = False
                 olvListaField.Items(30).SubItems.Item(2).Text = False
 
-                olvListaField.Items(36).SubItems.Item(2).Text = If(tb_buff(21).Valore = True, 25, 1)
+                olvListaField.Items(36).SubItems.Item(2).Text = 1
 
                 tb_buff(21).Valore = False
                 tb_buff(28).Valore = True

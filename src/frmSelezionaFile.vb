@@ -20,7 +20,7 @@ Public Class frmSelezionaFile
         End Set
     End Property
 
-    Private m_Risposta   As String
+    Private m_Risposta   As Boolean
     Property Risposta() As Boolean
         Get
             Return m_Risposta

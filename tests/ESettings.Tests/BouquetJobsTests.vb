@@ -231,7 +231,7 @@ Public Class BouquetJobsTests
     Public Sub Job28_ImportaIPTV_FileErrato_NienteSpuntato_DueCanali()
         Dim c = CartellaTemp("m3u")
         File.WriteAllText(c & "lista.m3u", "#EXTM3U" & vbCrLf & "#EXTINF:-1,News: Canale A" & vbCrLf & "http://127.0.0.1/a" & vbCrLf &
-                          "#EXTINF:-1,Canale B" & vbCrLf & "http://127.0.0.1/b" & vbCrLf & "#EXTINF:-1,Canale C" & vbCrLf & "http://127.0.0.1/c" & vbCrLf)
+                          "#EXTINF:-1,Canale B" & vbCrLf & "http://127.0.0.1/b" & vbCrLf & "#EXTINF:-1,Canale C, HD" & vbLf & "http://127.0.0.1/c?x=1,2" & vbLf)
         File.WriteAllText(c & "bloccato.m3u", "#EXTM3U")
         Using f = MostraListaEsempio(), blocco As New FileStream(c & "bloccato.m3u", FileMode.Open, FileAccess.ReadWrite, FileShare.None)
             Dim voci As New List(Of String)
@@ -250,9 +250,10 @@ Public Class BouquetJobsTests
                 End Sub,
                 FileScelto(c & "bloccato.m3u"), FileScelto(c & "lista.m3u"))
             Assert.Equal({msg034, msg052}, msg.ToArray)
-            Assert.Equal({"Canale A", "Canale B", "Canale C"}, voci.ToArray)
+            Assert.Equal({"Canale A", "Canale B", "Canale C, HD"}, voci.ToArray)
             Dim nuovi = tb_ListaCanaliGenerali.Skip(5).ToList
-            Assert.Equal({"Canale A|http://127.0.0.1/a|2", "Canale C|http://127.0.0.1/c|3"}, nuovi.Select(Function(x) x.NomeCanale & "|" & x.url & "|" & x.SID).ToArray)
+            ' The last entry has bare LF line breaks and commas in its title and address.
+            Assert.Equal({"Canale A|http://127.0.0.1/a|2", "Canale C, HD|http://127.0.0.1/c?x=1,2|3"}, nuovi.Select(Function(x) x.NomeCanale & "|" & x.url & "|" & x.SID).ToArray)
             Assert.All(nuovi, Sub(x) Assert.True(x.IPTV AndAlso x.satPos = 9999 AndAlso x.Servicetype = &H1001))
             Assert.Equal({6, 7}, nuovi.Select(Function(x) x.id).ToArray)
             ' The IPTV position is there already: no second one.

@@ -335,13 +335,16 @@ Public Class CanaliJobsTests
                         Sub(a)
                             Dim righe = CType(Ctl(a, "olvListaField"), ObjectListView)
                             Chiama(a, "cmsControlloPidAudio_Inserisci_Click")
-                            ModificaCella(righe, 1, 1, Sub(c) CType(c, NumericUpDown).Value = 102)
+                            ModificaCella(righe, 1, 1, Sub(c) CType(c, NumericUpDown).Value = 40000)
                             RispondiMessaggio(messaggi, False)
                             Clicca(a, "btSalva")
                             ModificaCella(righe, 1, 3, Sub(c) ScegliVoce(c, "AC3"))
                             ModificaCella(righe, 1, 2, Sub(c) ScegliVoce(c, "eng"))
                             Clicca(a, "btSalva")
                         End Sub)
+                    ModificaCella(olv, 18, 2, Sub(c) audio = c.Text)
+                    ' Opened again, the dialog loads the stream number above 32767 and keeps it.
+                    Rispondi(Of frmInputPidAudioMultiBox)(Sub(a) Clicca(a, "btSalva"))
                     ModificaCella(olv, 18, 2, Sub(c) audio = c.Text)
                     abilitata = m.Enabled
                     Clicca(m, "btSalva")
@@ -350,10 +353,10 @@ Public Class CanaliJobsTests
             Chiama(f, "cmsListaCanali_ModificaCanale_Click")
             Assert.Equal({msg002}, messaggi)
             Assert.Equal("25", servizio)
-            Assert.Equal("101;102;", audio)
+            Assert.Equal("101;40000;", audio)
             Assert.True(abilitata)
             Dim tre = Canale("Tre HD")
-            Assert.Equal({"1", "True", "False", "False", "2", "101;102;", "MPEG;AC3;", "ita;eng;", "2"},
+            Assert.Equal({"1", "True", "False", "False", "2", "101;40000;", "MPEG;AC3;", "ita;eng;", "2"},
                          {tre.typeCanale, tre.radio, tre.TV, tre.HD, tre.Servicetype, tre.Audio_pid, tre.Audio_type, tre.Audio_Lang, tre.Audio_num}.Select(Function(v) v.ToString).ToArray)
             Assert.Contains("Tre HD", Nomi(canali))
             Assert.True(f.Enabled)
