@@ -36,7 +36,7 @@ Public Class frmInputBox
 
 
     Private Sub frmInputBox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Testo is read only here, so set it before showing the form.
+        ' Testo and Lunghezza are read only here, so set them before showing the form.
         lblInput.Text = Testo
         If Lunghezza > 0 Then txtInput.MaxLength = Lunghezza
     End Sub
