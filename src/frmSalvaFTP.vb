@@ -23,7 +23,7 @@ Public Class frmSalvaFTP
         ' Binding the data source raises SelectedIndexChanged, so prof is already opened for the
         ' first profile before the default is selected.
         cbProfilo.DataSource = mys
-        cbProfilo.SelectedIndex = Math.Max(cbProfilo.SelectedIndex, cbProfilo.FindStringExact(regKey.GetValue("Default").ToString()))
+        cbProfilo.SelectedIndex = Math.Max(cbProfilo.SelectedIndex, cbProfilo.FindStringExact("" & regKey.GetValue("Default")))
 
         If mys.Length = 0 Then
             btSalva.Enabled = False
@@ -31,10 +31,12 @@ Public Class frmSalvaFTP
         End If
 
         ' The profile key is opened read-only. Only regKey, the parent key, is opened writable.
+        If prof IsNot Nothing Then prof.Close()
         prof = regKey.OpenSubKey(cbProfilo.SelectedItem)
     End Sub
 
     Private Sub cbProfilo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbProfilo.SelectedIndexChanged
+        If prof IsNot Nothing Then prof.Close()
         prof = regKey.OpenSubKey(cbProfilo.SelectedItem)
     End Sub
 
@@ -105,6 +107,7 @@ Public Class frmSalvaFTP
 
                 tsProgressBar1.Maximum = 5
                 btSalva.Enabled = False
+                btChiudi.Enabled = False
                 lblInfo.Text = "Covert to E2"
                 tsProgressBar1.Increment(1)
                 Application.DoEvents()
@@ -137,6 +140,8 @@ Public Class frmSalvaFTP
                 If Not ping.IsAddressValid(prof.GetValue("Indirizzo").ToString) Then
                     DisplayInfo(msg023)
                     Me.Cursor = Cursors.Default
+                    btSalva.Enabled = True
+                    btChiudi.Enabled = True
                     Exit Sub
                 End If
 
@@ -144,6 +149,8 @@ Public Class frmSalvaFTP
                 If My.Computer.Network.Ping(prof.GetValue("Indirizzo").ToString) = False Then
                     DisplayInfo(msg022)
                     Me.Cursor = Cursors.Default
+                    btSalva.Enabled = True
+                    btChiudi.Enabled = True
                     Exit Sub
                 End If
 
@@ -161,6 +168,8 @@ Public Class frmSalvaFTP
                     DisplayInfo(myftp.Errore)
                     myftp.CloseFTP()
                     Me.Cursor = Cursors.Default
+                    btSalva.Enabled = True
+                    btChiudi.Enabled = True
                     Exit Sub
                 End If
 
@@ -241,7 +250,7 @@ Public Class frmSalvaFTP
                 Dim mess As String = ""
                 ' msg025 is overwritten in place. After one pass no "+", "." or space is left, so
                 ' a second save in the same session leaves it unchanged.
-                msg025 = Replace(msg025, "+", vbTab & "%2B")
+                msg025 = Replace(msg025, "+", "%2B")
                 msg025 = Replace(msg025, ".", "%2E")
                 msg025 = Replace(msg025, " ", "%20")
 
@@ -278,6 +287,7 @@ Public Class frmSalvaFTP
 
                 tsProgressBar1.Maximum = 5
                 btSalva.Enabled = False
+                btChiudi.Enabled = False
 
                 lblInfo.Text = "Import PID"
                 tsProgressBar1.Increment(2)
@@ -328,12 +338,16 @@ Public Class frmSalvaFTP
                 If Not ping.IsAddressValid(prof.GetValue("Indirizzo").ToString) Then
                     DisplayInfo(msg023)
                     Me.Cursor = Cursors.Default
+                    btSalva.Enabled = True
+                    btChiudi.Enabled = True
                     Exit Sub
                 End If
 
                 If My.Computer.Network.Ping(prof.GetValue("Indirizzo").ToString) = False Then
                     DisplayInfo(msg022)
                     Me.Cursor = Cursors.Default
+                    btSalva.Enabled = True
+                    btChiudi.Enabled = True
                     Exit Sub
                 End If
 
@@ -352,6 +366,8 @@ Public Class frmSalvaFTP
                     DisplayInfo(myftp.Errore)
                     myftp.CloseFTP()
                     Me.Cursor = Cursors.Default
+                    btSalva.Enabled = True
+                    btChiudi.Enabled = True
                     Exit Sub
                 End If
 
@@ -427,7 +443,7 @@ Public Class frmSalvaFTP
                 Dim t As New Telnet_Class
                 Dim mess As String = ""
 
-                msg025 = Replace(msg025, "+", vbTab & "%2B")
+                msg025 = Replace(msg025, "+", "%2B")
                 msg025 = Replace(msg025, ".", "%2E")
                 msg025 = Replace(msg025, " ", "%20")
 

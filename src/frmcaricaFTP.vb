@@ -19,7 +19,7 @@ Public Class frmCaricaFTP
         Dim valori As String() = regKey.GetSubKeyNames()
 
         cbProfilo.DataSource = valori
-        cbProfilo.SelectedIndex = Math.Max(cbProfilo.SelectedIndex, cbProfilo.FindStringExact(regKey.GetValue("Default").ToString()))
+        cbProfilo.SelectedIndex = Math.Max(cbProfilo.SelectedIndex, cbProfilo.FindStringExact("" & regKey.GetValue("Default")))
 
         ' With no profiles there is nothing to load, so the load button stays disabled and prof
         ' stays unset.
@@ -28,6 +28,7 @@ Public Class frmCaricaFTP
             Exit Sub
         End If
 
+        If prof IsNot Nothing Then prof.Close()
         prof = regKey.OpenSubKey(cbProfilo.SelectedItem)
     End Sub
 
@@ -36,6 +37,7 @@ Public Class frmCaricaFTP
     ''' from it.
     ''' </summary>
     Private Sub cbProfilo_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbProfilo.SelectedIndexChanged
+        If prof IsNot Nothing Then prof.Close()
         prof = regKey.OpenSubKey(cbProfilo.SelectedItem)
     End Sub
 
@@ -102,6 +104,8 @@ Public Class frmCaricaFTP
         nomefileAperto = cbProfilo.SelectedItem
 
         Cursor = Cursors.WaitCursor
+        ' Close stays disabled while the load runs, as DisplayInfo lets clicks through.
+        btChiudi.Enabled = False
 
         Dim pathTemp As String = Application.StartupPath + "\Temp\"
 
@@ -119,11 +123,13 @@ Public Class frmCaricaFTP
         If pingclt.IsAddressValid(prof.GetValue("Indirizzo").ToString) = False Then
             DisplayInfo(msg023)
             Cursor = Cursors.Default
+            btChiudi.Enabled = True
             Exit Sub
         Else
             If My.Computer.Network.Ping(prof.GetValue("Indirizzo").ToString) = False Then
                 DisplayInfo(msg022)
                 Cursor = Cursors.Default
+                btChiudi.Enabled = True
                 Exit Sub
             End If
         End If
@@ -137,6 +143,7 @@ Public Class frmCaricaFTP
             DisplayInfo(ftpclt.Errore)
             ftpclt.CloseFTP()
             Cursor = Cursors.Default
+            btChiudi.Enabled = True
             Exit Sub
         End If
 
@@ -148,6 +155,7 @@ Public Class frmCaricaFTP
                 flsys.ShowDialog()
                 ftpclt.CloseFTP()
                 Cursor = Cursors.Default
+                btChiudi.Enabled = True
                 Exit Sub
             End If
 
@@ -164,6 +172,7 @@ Public Class frmCaricaFTP
                 DisplayInfo(ftpclt.Errore + " lamedb")
                 Cursor = Cursors.Default
                 ftpclt.CloseFTP()
+                btChiudi.Enabled = True
                 Exit Sub
             End If
 
@@ -174,6 +183,7 @@ Public Class frmCaricaFTP
                 DisplayInfo(ftpclt.Errore + " - bouquets.tv")
                 Cursor = Cursors.Default
                 ftpclt.CloseFTP()
+                btChiudi.Enabled = True
                 Exit Sub
             End If
 
@@ -209,6 +219,7 @@ Public Class frmCaricaFTP
                 DisplayInfo(ftpclt.Errore + " bouquets.radio")
                 Cursor = Cursors.Default
                 ftpclt.CloseFTP()
+                btChiudi.Enabled = True
                 Exit Sub
             End If
 
@@ -256,28 +267,28 @@ Public Class frmCaricaFTP
             ReadSatelite(pathTemp)
 
             lblInfo.Text = "ReadLameDB"
-            tsProgressBar1.Increment(2)
+            tsProgressBar1.Increment(1)
             Application.DoEvents()
             ReadLameDB(pathTemp)
 
             lblInfo.Text = "ReadBlacklist"
-            tsProgressBar1.Increment(3)
+            tsProgressBar1.Increment(1)
             Application.DoEvents()
             ReadBlacklist(pathTemp)
 
             lblInfo.Text = "ReadBouquets"
-            tsProgressBar1.Increment(4)
+            tsProgressBar1.Increment(1)
             Application.DoEvents()
             ReadBouquets(pathTemp)
 
             ' Conversione
             lblInfo.Text = "Covert to generic"
-            tsProgressBar1.Increment(5)
+            tsProgressBar1.Increment(1)
             Application.DoEvents()
             E2_to_Generic()
 
             lblInfo.Text = "Layout"
-            tsProgressBar1.Increment(6)
+            tsProgressBar1.Increment(1)
             Application.DoEvents()
 
             Cursor = Cursors.Default
@@ -308,6 +319,7 @@ Public Class frmCaricaFTP
                 flsys.ShowDialog()
                 ftpclt.CloseFTP()
                 Cursor = Cursors.Default
+                btChiudi.Enabled = True
                 Exit Sub
             End If
 
@@ -331,6 +343,7 @@ Public Class frmCaricaFTP
                 DisplayInfo(ftpclt.Errore + " ubouquets.xml")
                 Cursor = Cursors.Default
                 ftpclt.CloseFTP()
+                btChiudi.Enabled = True
                 Exit Sub
             End If
 
@@ -340,6 +353,7 @@ Public Class frmCaricaFTP
                 DisplayInfo(ftpclt.Errore + " bouquets.xml")
                 Cursor = Cursors.Default
                 ftpclt.CloseFTP()
+                btChiudi.Enabled = True
                 Exit Sub
             End If
 
@@ -349,6 +363,7 @@ Public Class frmCaricaFTP
                 DisplayInfo(ftpclt.Errore + " services.xml")
                 Cursor = Cursors.Default
                 ftpclt.CloseFTP()
+                btChiudi.Enabled = True
                 Exit Sub
             End If
 
@@ -371,33 +386,33 @@ Public Class frmCaricaFTP
             ReadSatellitesNeutrino(pathTemp)
 
             lblInfo.Text = "ReadTerrestrial"
-            tsProgressBar1.Increment(2)
+            tsProgressBar1.Increment(1)
             Application.DoEvents()
             ReadTerrestrialNeutrino(pathTemp)
 
             lblInfo.Text = "ReadServices"
-            tsProgressBar1.Increment(3)
+            tsProgressBar1.Increment(1)
             Application.DoEvents()
             ReadServicesNeutrino(pathTemp)
 
             lblInfo.Text = "ReaduBouquets"
-            tsProgressBar1.Increment(4)
+            tsProgressBar1.Increment(1)
             Application.DoEvents()
             ReaduBouquetsNeutrino(pathTemp)
 
             lblInfo.Text = "ReadBouquets"
-            tsProgressBar1.Increment(5)
+            tsProgressBar1.Increment(1)
             Application.DoEvents()
             ReadBouquetsNeutrino(pathTemp)
 
             lblInfo.Text = "ReadWebTV"
-            tsProgressBar1.Increment(6)
+            tsProgressBar1.Increment(1)
             Application.DoEvents()
             ReadWebTVNeutrino(pathTemp)
 
             ' Conversione
             lblInfo.Text = "Covert to generic"
-            tsProgressBar1.Increment(7)
+            tsProgressBar1.Increment(1)
             Application.DoEvents()
             NeutrinoHD_to_Generic()
 
@@ -421,6 +436,8 @@ Public Class frmCaricaFTP
             Close()
         End If
 
+        ' The dialog is still open here only when CodSettings names neither format.
+        btChiudi.Enabled = True
     End Sub
 
 End Class
