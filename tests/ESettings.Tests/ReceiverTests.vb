@@ -204,23 +204,35 @@ Public Class ReceiverTests
     ''' <summary>
     ''' Shows the dialog, picks the profile and clicks its button, while a timer answers every
     ''' modal dialog (message boxes are recorded and closed; the PID import is answered NO).
-    ''' Returns the log that the dialog wrote in txtMessaggio.
+    ''' Returns the log that the dialog wrote in txtMessaggio. With chiudiDopo, Close is clicked
+    ''' once while the dialog is at work, as soon as the log shows that text: the dialog stays open.
     ''' </summary>
-    Private Function Esegui(frm As Form, profilo As String) As String
+    Private Function Esegui(frm As Form, profilo As String, Optional chiudiDopo As String = Nothing) As String
         Dim log As String = ""
+        Dim chiusoAlClic As Boolean = False
         Dim txt = frm.Controls.Find("txtMessaggio", True)(0)
-        AddHandler txt.TextChanged, Sub() log = txt.Text
+        AddHandler txt.TextChanged, Sub()
+                                        log = txt.Text
+                                        If chiudiDopo IsNot Nothing AndAlso log.Contains(chiudiDopo) Then
+                                            chiudiDopo = Nothing
+                                            frm.BeginInvoke(Sub()
+                                                                CType(frm.Controls.Find("btChiudi", True)(0), Button).PerformClick()
+                                                                chiusoAlClic = frm.IsDisposed
+                                                            End Sub)
+                                        End If
+                                    End Sub
         frm.Show()
         Dim cb = CType(frm.Controls.Find("cbProfilo", True)(0), ComboBox)
         ' The default profile is preselected (Mono's registry gives subkey names in lower case), or
         ' the first one when the default names no profile.
-        Assert.Equal(Math.Max(0, cb.FindStringExact(Registry.CurrentUser.OpenSubKey("eSettings+").GetValue("Default").ToString)), cb.SelectedIndex)
+        Assert.Equal(Math.Max(0, cb.FindStringExact("" & Registry.CurrentUser.OpenSubKey("eSettings+").GetValue("Default"))), cb.SelectedIndex)
         cb.SelectedItem = r.Nome(profilo)
         RispondiDialoghi(Sub() CType(frm.Controls.Find("btSalva", True)(0), Button).PerformClick(),
                          Sub(f)
                              If TypeOf f Is frmMessageBox Then messaggi.Add(CType(f, frmMessageBox).Testo) : f.Close()
                              If TypeOf f Is frmAggiornaPID Then CType(f.Controls.Find("btChiudi", True)(0), Button).PerformClick()
                          End Sub)
+        Assert.False(chiusoAlClic)
         If Not frm.IsDisposed Then frm.Dispose()
         Return log
     End Function
@@ -241,7 +253,8 @@ Public Class ReceiverTests
     Public Sub Lettura_Enigma2_e_Neutrino()
         r.Prepara()
         Dim frm As New frmCaricaFTP
-        Dim log = Esegui(frm, "E2")
+        ' A click on Close during the load is not taken: the load ends as without it.
+        Dim log = Esegui(frm, "E2", "lamedb")
         Assert.Equal(SettingType.Enigma2, frm.Tag)
         For Each f In {"satellites.xml", "lamedb", "bouquets.tv", "userbouquet.preferiti.tv", "bouquets.radio", "userbouquet.radio.radio"}
             Assert.Contains(f, log)
@@ -279,7 +292,8 @@ Public Class ReceiverTests
             File.WriteAllText(Path.Combine(dir2, prova.Item4), "vecchio")
             File.Delete(r.LogTelnet)
 
-            Dim log = Esegui(New frmSalvaFTP, prova.Item1)
+            ' A click on Close during the upload is not taken: the save ends as without it.
+            Dim log = Esegui(New frmSalvaFTP, prova.Item1, "open connection ok")
 
             Assert.Contains("delete " & prova.Item4, log)
             Assert.False(File.Exists(Path.Combine(dir2, prova.Item4)))
@@ -306,6 +320,17 @@ Public Class ReceiverTests
         Esegui(New frmCaricaFTP, "Cartella")
         Esegui(New frmSalvaFTP, "Cartella")
         Assert.Equal({msg020, msg020}, messaggi)
+
+        ' With no default profile stored, both dialogs open on the first profile.
+        Dim chiave = Registry.CurrentUser.OpenSubKey("eSettings+", True)
+        Dim predefinito = chiave.GetValue("Default")
+        chiave.DeleteValue("Default")
+        Try
+            Assert.Contains(msg023, Esegui(New frmCaricaFTP, "Indirizzo"))
+            Assert.Contains(msg023, Esegui(New frmSalvaFTP, "Zero"))
+        Finally
+            chiave.SetValue("Default", predefinito)
+        End Try
     End Sub
 
     <Fact>
