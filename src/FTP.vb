@@ -20,6 +20,8 @@ Public Class ftp
     Private Const INTERNET_OPEN_TYPE_PROXY = 3             '  via named proxy
     Private Const INTERNET_OPEN_TYPE_PRECONFIG_WITH_NO_AUTOPROXY = 4 ' prevent using java/script/INS
     Private Const MAX_PATH = 260
+    Private Const INTERNET_OPTION_PROXY_USERNAME = 43
+    Private Const INTERNET_OPTION_PROXY_PASSWORD = 44
 
     Private Const PassiveConnection = True
 
@@ -73,6 +75,7 @@ Public Class ftp
     Private Declare Function InternetCloseHandle Lib "wininet.dll" (ByVal hInet As Integer) As Integer
     Private Declare Function InternetConnect Lib "wininet.dll" Alias "InternetConnectA" (ByVal hInternetSession As Integer, ByVal sServerName As String, ByVal nServerPort As Integer, ByVal sUserName As String, ByVal sPassword As String, ByVal lService As Integer, ByVal lFlags As Integer, ByVal lContext As Integer) As Integer
     Private Declare Function InternetOpen Lib "wininet.dll" Alias "InternetOpenA" (ByVal sAgent As String, ByVal lAccessType As Integer, <MarshalAs(UnmanagedType.LPStr)> ByVal sProxyName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal sProxyBypass As String, ByVal lFlags As Integer) As Integer
+    Private Declare Function InternetSetOption Lib "wininet.dll" Alias "InternetSetOptionA" (ByVal hInternet As Integer, ByVal dwOption As Integer, <MarshalAs(UnmanagedType.LPStr)> ByVal lpBuffer As String, ByVal dwBufferLength As Integer) As Boolean
 
     Private Declare Function FtpSetCurrentDirectory Lib "wininet.dll" Alias "FtpSetCurrentDirectoryA" (ByVal hFtpSession As Integer, ByVal lpszDirectory As String) As Boolean
     Private Declare Function FtpGetCurrentDirectory Lib "wininet.dll" Alias "FtpGetCurrentDirectoryA" (ByVal hFtpSession As Integer, ByVal lpszCurrentDirectory As String, ByVal lpdwCurrentDirectory As Integer) As Integer
@@ -119,7 +122,9 @@ Public Class ftp
                 ' A Nothing or empty proxyUrl selects the system's preconfigured settings.
                 INet = InternetOpen("MyFTP Control", INTERNET_OPEN_TYPE_PRECONFIG, Nothing, Nothing, 0)
             Else
-                INet = InternetOpen("MyFTP Control", INTERNET_OPEN_TYPE_PROXY, proxyUrl, UserProxy & "," & PasswordProxy, 0)
+                INet = InternetOpen("MyFTP Control", INTERNET_OPEN_TYPE_PROXY, proxyUrl, Nothing, 0)
+                InternetSetOption(INet, INTERNET_OPTION_PROXY_USERNAME, UserProxy, Len(UserProxy))
+                InternetSetOption(INet, INTERNET_OPTION_PROXY_PASSWORD, PasswordProxy, Len(PasswordProxy))
             End If
 
             ' Connessione al FTP
@@ -262,14 +267,16 @@ Public Class ftp
             INet = InternetOpen("MyFTP Control", INTERNET_OPEN_TYPE_PRECONFIG, Nothing, Nothing, 0)
 
         Else
-            INet = InternetOpen("MyFTP Control", INTERNET_OPEN_TYPE_PROXY, proxyUrl, UserProxy & "," & PasswordProxy, 0)
+            INet = InternetOpen("MyFTP Control", INTERNET_OPEN_TYPE_PROXY, proxyUrl, Nothing, 0)
+            InternetSetOption(INet, INTERNET_OPTION_PROXY_USERNAME, UserProxy, Len(UserProxy))
+            InternetSetOption(INet, INTERNET_OPTION_PROXY_PASSWORD, PasswordProxy, Len(PasswordProxy))
         End If
 
         ' Connessione al FTP
         INetConn = InternetConnect(INet, IP, port, user, password, INTERNET_SERVICE_FTP, If(passive, INTERNET_FLAG_PASSIVE, 0), 0)
 
         'sposto la cartella 
-        ChangeDiretoryFTP(dir)
+        If ChangeDiretoryFTP(dir) = False Then Return Nothing
 
         ffData.cFileName = New String(CChar(vbNullChar), MAX_PATH)
         ris = FtpFindFirstFile(INetConn, filtro, ffData, 0, 0)
@@ -294,12 +301,15 @@ Public Class ftp
 
                 stTemp = New Win32Exception(Marshal.GetLastWin32Error()).Message
                 Errore = stTemp
+                InternetCloseHandle(ris)
                 Return Nothing
             End If
 
             stElenco.Add(ffData.cFileName)
         Loop
 
+        ' The session stays busy until the find handle is closed.
+        InternetCloseHandle(ris)
         Return stElenco
     End Function
 

@@ -106,7 +106,7 @@ Public Class frmSalvaFile
     ''' </summary>
     Private Sub btAddDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAddDir.Click
         If TreeView1.SelectedNode Is Nothing Then Exit Sub 'se non ho nulla in treeview esco
-        If TreeView1.SelectedNode.Text = "" Then Exit Sub 'se il nodo selezionato è un cd senza cartelle esco
+        If TreeView1.SelectedNode.Text = "**" Then Exit Sub 'se il nodo selezionato è un cd senza cartelle esco
         Dim dir As New frmInputBox
         dir.Testo = "Nome directory"
         dir.ShowDialog()
@@ -124,7 +124,7 @@ Public Class frmSalvaFile
 
     Private Sub CreaCartellaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreaCartellaToolStripMenuItem.Click
         If TreeView1.SelectedNode Is Nothing Then Exit Sub 'se non ho nulla in treeview esco
-        If TreeView1.SelectedNode.Text = "" Then Exit Sub 'se il nodo selezionato è un cd senza cartelle esco
+        If TreeView1.SelectedNode.Text = "**" Then Exit Sub 'se il nodo selezionato è un cd senza cartelle esco
         Dim dir As New frmInputBox
         dir.Testo = "Nome directory"
         dir.ShowDialog()
@@ -162,14 +162,14 @@ Public Class frmSalvaFile
         ' starts as the TreeView itself and k as 0, so the first step moves temp onto the drive
         ' root.
         For i As Integer = 1 To (FilePath.Length - 1)
-            TreeView1.SelectedNode = GetNode(FilePath(i), temp.Nodes)
+            TreeView1.SelectedNode = GetNode(FilePath(i), temp.Nodes(k).Nodes)
             If TreeView1.SelectedNode Is Nothing Then Exit For
             TreeView1.Select()
             temp = temp.Nodes(k)
             temp.Nodes(TreeView1.SelectedNode.Index).Expand()
             k = TreeView1.SelectedNode.Index
         Next
-        TreeView1.SelectedNode.EnsureVisible()
+        If TreeView1.SelectedNode IsNot Nothing Then TreeView1.SelectedNode.EnsureVisible()
     End Sub
 
     ''' <summary>
@@ -638,7 +638,7 @@ Public Class frmSalvaFile
             ' expands, so each matched node must be expanded before the next segment can be found.
             ' The last segment is selected but left collapsed.
             For i As Integer = 1 To (myPath.Length - 1)
-                TreeView1.SelectedNode = GetNode(myPath(i), temp.Nodes)
+                TreeView1.SelectedNode = GetNode(myPath(i), temp.Nodes(k).Nodes)
                 If TreeView1.SelectedNode Is Nothing Then Exit For
                 TreeView1.Select()
                 temp = temp.Nodes(k)

@@ -32,7 +32,7 @@ Public Class frmAggiornaAppl
         WC.Proxy = myProxy
         newVersion = WC.DownloadString("http://updates.example/update_prod/update.dat")
 
-        If newVersion > My.Application.Info.Version.ToString Then
+        If New Version(newVersion) > My.Application.Info.Version Then
             Me.Tag = "ON"
         Else
             Me.Tag = "OFF"
@@ -59,6 +59,13 @@ Public Class frmAggiornaAppl
 
     Private Sub WC_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles WC.DownloadFileCompleted
         WC.Dispose()
+        If e.Error IsNot Nothing OrElse e.Cancelled Then
+            Dim frmMsg As New frmMessageBox("Display", 5, msg039)
+            frmMsg.ShowDialog()
+            Me.Close()
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
         ' Utilizzare il download in un modo qualsiasi.
         If Directory.Exists(Path.GetTempPath & "eSettings+") Then
             Directory.Delete(Path.GetTempPath & "eSettings+", True)
@@ -70,8 +77,8 @@ Public Class frmAggiornaAppl
         Try
             SevenZip.SevenZipBase.SetLibraryPath(AppDomain.CurrentDomain.BaseDirectory & "7z.dll")
             Dim ext As New SevenZip.SevenZipExtractor(Path.GetTempPath & "update.zip")
-            ext.BeginExtractArchive(outPath)
             AddHandler ext.ExtractionFinished, AddressOf ext_ExtractionFinished
+            ext.BeginExtractArchive(outPath)
         Catch ex As Exception
             MessageBox.Show(String.Format("There's been a problem extracting that zip file.  {0}", ex.Message), "Error Extracting", MessageBoxButtons.OK, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button1)
         End Try

@@ -4,7 +4,7 @@
  * Built as libwininet.so beside the exe, where Mono finds it for `Lib "wininet.dll"`.
  * Handles are small positive integers in a table (they fit FTP.vb's Integer fields). Errors go to
  * errno, which Mono hands to Marshal.GetLastWin32Error for a Declare: 2 missing file, 6 bad handle,
- * 18 no more files, 80 local file exists, 12xxx internet errors.
+ * 18 no more files, 80 local file exists, 87 unknown option, 12xxx internet errors.
  */
 #include <curl/curl.h>
 #include <errno.h>
@@ -22,6 +22,7 @@
 #define ERROR_INVALID_HANDLE 6
 #define ERROR_NO_MORE_FILES 18
 #define ERROR_FILE_EXISTS 80
+#define ERROR_INVALID_PARAMETER 87
 #define ERROR_INTERNET_TIMEOUT 12002
 #define ERROR_INTERNET_EXTENDED_ERROR 12003
 #define ERROR_INTERNET_NAME_NOT_RESOLVED 12007
@@ -31,6 +32,8 @@
 #define ERROR_FTP_TRANSFER_IN_PROGRESS 12110
 
 #define INTERNET_OPEN_TYPE_PROXY 3
+#define INTERNET_OPTION_PROXY_USERNAME 43
+#define INTERNET_OPTION_PROXY_PASSWORD 44
 #define INTERNET_FLAG_PASSIVE 0x08000000
 #define FTP_TRANSFER_TYPE_ASCII 1
 #define FILE_ATTRIBUTE_DIRECTORY 0x10
@@ -49,6 +52,7 @@ enum { H_FREE, H_INET, H_CONN, H_FIND };
 typedef struct {
     int type, parent;
     char *proxy, *bypass;              /* H_INET */
+    char *proxy_user, *proxy_pass;
     CURL *curl;                        /* H_CONN */
     char *host, *user, *pass, *cwd;
     int port, passive;
@@ -87,7 +91,7 @@ static void close_handle(int h) {
         if (tab[i].type != H_FREE && tab[i].parent == h) close_handle(i);
     handle_t *t = &tab[h];
     if (t->curl) curl_easy_cleanup(t->curl);
-    free(t->proxy); free(t->bypass); free(t->host); free(t->user); free(t->pass); free(t->cwd);
+    free(t->proxy); free(t->bypass); free(t->proxy_user); free(t->proxy_pass); free(t->host); free(t->user); free(t->pass); free(t->cwd);
     free(t->items);
     memset(t, 0, sizeof *t);
 }
@@ -165,7 +169,19 @@ static void prepare(handle_t *c, const char *url) {
         curl_easy_setopt(cu, CURLOPT_PROXY, proxy);
         curl_easy_setopt(cu, CURLOPT_HTTPPROXYTUNNEL, 1L);
         curl_easy_setopt(cu, CURLOPT_NOPROXY, inet->bypass ? inet->bypass : "");
+        if (inet->proxy_user && *inet->proxy_user) {
+            curl_easy_setopt(cu, CURLOPT_PROXYUSERNAME, inet->proxy_user);
+            curl_easy_setopt(cu, CURLOPT_PROXYPASSWORD, inet->proxy_pass ? inet->proxy_pass : "");
+        }
     }
+}
+
+/* The session of a find handle still open: as in WinINet, no other FTP operation runs on it until
+   that handle is closed. */
+static int busy(int hConnect) {
+    for (int i = 1; i < MAXH; i++)
+        if (tab[i].type == H_FIND && tab[i].parent == hConnect) return 1;
+    return 0;
 }
 
 static int curl_error(CURLcode rc) {
@@ -204,6 +220,20 @@ int InternetOpenA(const char *agent, int accessType, const char *proxy, const ch
         tab[h].bypass = dup_or_empty(bypass);
     }
     return finish(h, 0);
+}
+
+/* The proxy's user name and password (the options a named proxy asks for), kept on the internet
+   handle for the sessions opened from it. */
+int InternetSetOptionA(int hInternet, int option, const char *buffer, int length) {
+    pthread_mutex_lock(&lock);
+    handle_t *i = get(hInternet, H_INET);
+    if (!i) return finish(0, ERROR_INVALID_HANDLE);
+    char **field = option == INTERNET_OPTION_PROXY_USERNAME ? &i->proxy_user
+                 : option == INTERNET_OPTION_PROXY_PASSWORD ? &i->proxy_pass : NULL;
+    if (!field) return finish(0, ERROR_INVALID_PARAMETER);
+    free(*field);
+    *field = strndup(buffer ? buffer : "", length > 0 ? (size_t)length : 0);
+    return finish(1, 0);
 }
 
 int InternetConnectA(int hInternet, const char *server, int port, const char *user, const char *pass,
@@ -250,6 +280,7 @@ int FtpSetCurrentDirectoryA(int hConnect, const char *dir) {
     pthread_mutex_lock(&lock);
     handle_t *c = get(hConnect, H_CONN);
     if (!c) return finish(0, ERROR_INVALID_HANDLE);
+    if (busy(hConnect)) return finish(0, ERROR_FTP_TRANSFER_IN_PROGRESS);
     char *path = remote_path(c->cwd, dir ? dir : "");
     char *url = make_url(c, path, 1);
     prepare(c, url);
@@ -270,6 +301,7 @@ int FtpGetFileA(int hConnect, const char *remote, const char *local, int failIfE
     pthread_mutex_lock(&lock);
     handle_t *c = get(hConnect, H_CONN);
     if (!c) return finish(0, ERROR_INVALID_HANDLE);
+    if (busy(hConnect)) return finish(0, ERROR_FTP_TRANSFER_IN_PROGRESS);
     char *lp = local_path(local);
     if (failIfExists && access(lp, F_OK) == 0) { free(lp); return finish(0, ERROR_FILE_EXISTS); }
     FILE *f = fopen(lp, "wb");
@@ -296,6 +328,7 @@ int FtpPutFileA(int hConnect, const char *local, const char *remote, int flags, 
     pthread_mutex_lock(&lock);
     handle_t *c = get(hConnect, H_CONN);
     if (!c) return finish(0, ERROR_INVALID_HANDLE);
+    if (busy(hConnect)) return finish(0, ERROR_FTP_TRANSFER_IN_PROGRESS);
     char *lp = local_path(local);
     FILE *f = fopen(lp, "rb");
     free(lp);
@@ -316,6 +349,7 @@ int FtpDeleteFileA(int hConnect, const char *name) {
     pthread_mutex_lock(&lock);
     handle_t *c = get(hConnect, H_CONN);
     if (!c) return finish(0, ERROR_INVALID_HANDLE);
+    if (busy(hConnect)) return finish(0, ERROR_FTP_TRANSFER_IN_PROGRESS);
     char *path = remote_path(c->cwd, name ? name : "");
     char *cmd = malloc(strlen(path) + 6);
     sprintf(cmd, "DELE %s", path);
@@ -386,8 +420,7 @@ intptr_t FtpFindFirstFileA(intptr_t hConnect, const char *search, WIN32_FIND_DAT
     pthread_mutex_lock(&lock);
     handle_t *c = get(hConnect, H_CONN);
     if (!c) return finish(0, ERROR_INVALID_HANDLE);
-    for (int i = 1; i < MAXH; i++)
-        if (tab[i].type == H_FIND && tab[i].parent == hConnect) return finish(0, ERROR_FTP_TRANSFER_IN_PROGRESS);
+    if (busy((int)hConnect)) return finish(0, ERROR_FTP_TRANSFER_IN_PROGRESS);
     /* The search string may carry a folder before the pattern. */
     const char *s = search ? search : "";
     const char *slash = strrchr(s, '/');

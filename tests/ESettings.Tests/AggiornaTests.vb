@@ -94,6 +94,9 @@ Public Class AggiornaTests
         Assert.Empty(messaggi)
         Assert.Null(Controlla(True))
         Assert.Equal({"msg040"}, messaggi)
+        ' The same version, ended by a new line as a text file is.
+        w.Versione(versione & vbLf)
+        Assert.Equal("OFF", New frmAggiornaAppl().Tag)
     End Sub
 
     <Fact>

@@ -330,6 +330,24 @@ Public Class ReceiverTests
         Assert.False(File.Exists(locale))
         Assert.False(f.DeleteFTP("/etc/enigma2/manca"))
         Assert.Contains("lamedb", f.GetDirectoryFtp("/etc/enigma2/", "*.*"))
+        ' The session is free again after a listing, and a folder that cannot be entered lists nothing.
+        Assert.True(f.ReadFTP("lamedb", locale))
+        Assert.Null(f.GetDirectoryFtp("/etc/manca/", "*.*"))
         f.CloseFTP()
+
+        ' Through a proxy, the proxy's user and password go with the request to it.
+        Dim proxy As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        proxy.Start()
+        Dim porta = CType(proxy.LocalEndpoint, Net.IPEndPoint).Port
+        Dim apertura = Threading.Tasks.Task.Run(Function() New ftp().OpenFTP("127.0.0.1", "root", "root", r.PortaFTP, True, "127.0.0.1:" & porta, "utente", "segreta"))
+        Using c = proxy.AcceptTcpClient(), lettore As New StreamReader(c.GetStream())
+            Dim richiesta As New List(Of String)
+            Do
+                richiesta.Add(lettore.ReadLine())
+            Loop Until String.IsNullOrEmpty(richiesta.Last)
+            Assert.Contains("Proxy-Authorization: Basic " & Convert.ToBase64String(Encoding.ASCII.GetBytes("utente:segreta")), richiesta)
+        End Using
+        Assert.False(apertura.Result)
+        proxy.Stop()
     End Sub
 End Class

@@ -228,6 +228,27 @@ Public Class SalvaFileTests
             Dim nodo = CType(Ctl(f, "TreeView1"), TreeView).SelectedNode
             Assert.Equal({"nuova", Path.GetFileName(cartella.TrimEnd(Path.DirectorySeparatorChar))}, {nodo.Text, nodo.Parent.Text})
         End Using
+        ' A folder inside one of the same name is found at its own level.
+        Directory.CreateDirectory(cartella & "nuova/nuova")
+        chiave.SetValue("Filepath", cartella & "nuova/nuova")
+        Using f As New frmSalvaFile
+            f.Show()
+            Dim nodo = CType(Ctl(f, "TreeView1"), TreeView).SelectedNode
+            Assert.Equal({"nuova", "nuova", Path.GetFileName(cartella.TrimEnd(Path.DirectorySeparatorChar))}, {nodo.Text, nodo.Parent.Text, nodo.Parent.Parent.Text})
+            ' Desktop, when that folder is not on the disk (Mono takes it from XDG_DESKTOP_DIR), opens
+            ' the tree as far as its path exists.
+            Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", cartella & "scrivania")
+            Try
+                CType(Ctl(f, "btDesktop"), ToolStripButton).PerformClick()
+                Dim aperto = CType(Ctl(f, "TreeView1"), TreeView).Nodes(0)
+                For Each nome In cartella.Split({Path.DirectorySeparatorChar}, StringSplitOptions.RemoveEmptyEntries)
+                    aperto = aperto.Nodes.Cast(Of TreeNode).First(Function(n) n.Text = nome)
+                Next
+                Assert.True(aperto.IsExpanded)
+            Finally
+                Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", Nothing)
+            End Try
+        End Using
     End Sub
 
     ''' <summary>
