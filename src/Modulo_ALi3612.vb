@@ -115,96 +115,97 @@ Module Modulo_ALi3612
             Return False
         End If
 
-        '***** INIZIO LETTURA SATELLITI
-        bufferMemory.BaseStream.Position = inizio
-
-        Dim buffpointer As Long
-
-        ' The entry count is read as a signed 16-bit value. WriteFileABS writes it back as UInt16.
-        buffpointer = bufferMemory.ReadInt16
-
-        For i_loop As Integer = 1 To buffpointer
-
-            Dim valNode As UInt32
-            valNode = bufferMemory.ReadUInt32
-            ' Node key layout: bits 0-9 are the channel index, bits 10-19 the transponder id, bits
-            ' 20-31 the satellite id. Satellite 3, transponder 5, channel 7 give (3 << 20) + (5 <<
-            ' 10) + 7 = &H301407.
-            indice_nodo = valNode And 1023
-            READ_TP = (valNode And 1047552) >> 10
-            READ_SAT = (valNode And &HFFF00000) >> 20
-            Dim buff3() As Byte = bufferMemory.ReadBytes(3)
-            ' Three-byte little-endian offset of the record body, counted from
-            ' Blocco_START_userdb. Bytes 10 00 01 give &H010010 = 65552, the same value
-            ' WriteFileABS stores for the first body.
-            passo = buff3(2) : passo = passo * 256 + buff3(1) : passo = passo * 256 + buff3(0)
-
-            ' All-zero keys carry no record and are skipped.
-            If indice_nodo = 0 And READ_TP = 0 And READ_SAT = 0 Then
-                Continue For
-            End If
-
-            ' Transponder 0 and index 0 marks a satellite; transponder ≠ 0 with index 0 marks a
-            ' transponder; any nonzero index marks a channel.
-            If indice_nodo = 0 And READ_TP = 0 Then
-                If buffer_SAT(bufferMemory, passo, Blocco_START_userdb) = False Then
-                    Dim messaggio As New frmMessageBox("Display", 5, Replace(msg030, "XXX", wtb_TipoSistema(tipoAli).Descrizione))
-                    messaggio.ShowDialog()
-                    messaggio = Nothing
-                    bufferMemory.BaseStream.Flush()
-                    bufferMemory.Close()
-                    bufferMemory.Dispose()
-                    Return False
-                End If
-                tot_sat += 1
-            End If
-
-            If indice_nodo = 0 And READ_TP <> 0 Then
-                If buffer_TP(bufferMemory, passo, Blocco_START_userdb) = False Then
-                    Dim messaggio As New frmMessageBox("Display", 5, Replace(msg030, "XXX", wtb_TipoSistema(tipoAli).Descrizione))
-                    messaggio.ShowDialog()
-                    messaggio = Nothing
-                    bufferMemory.BaseStream.Flush()
-                    bufferMemory.Close()
-                    bufferMemory.Dispose()
-                    Return False
-                End If
-                tot_tp += 1
-            End If
-
-
-            If indice_nodo <> 0 Then
-                If buffer_Ch(bufferMemory, passo, Blocco_START_userdb) = False Then
-                    Dim messaggio As New frmMessageBox("Display", 5, Replace(msg030, "XXX", wtb_TipoSistema(tipoAli).Descrizione))
-                    messaggio.ShowDialog()
-                    messaggio = Nothing
-                    bufferMemory.BaseStream.Flush()
-                    bufferMemory.Close()
-                    bufferMemory.Dispose()
-                    Return False
-                End If
-                tot_ch += 1
-            End If
-
-        Next
-
-
-        '** INIZIO LETTURA FAVORITES
-        If wOFFSET_UD01 > 0 Then
-            ' Skips "UD01" and the two bytes after it. The big-endian chunk length that follows
-            ' counts its own two bytes, hence chunk - 2.
-            bufferMemory.BaseStream.Position = wOFFSET_UD01 + 6
-            Dim chunk As Integer = bufferMemory.ReadByte() * 256 + bufferMemory.ReadByte()
-            Dim buffer_memory_sat_1 As Object
-            Do
-                buffer_memory_sat_1 = New System.IO.BinaryReader(New System.IO.MemoryStream(bufferMemory.ReadBytes(chunk - 2)))
-                chunk = bufferMemory.ReadByte() * 256 + bufferMemory.ReadByte()
-            Loop Until chunk = 65535 Or chunk = 0
-            buffer_UD01(buffer_memory_sat_1, 0)
-        End If
-
-        '** INIZIO LETTURA Gruppi
         Try
+            '***** INIZIO LETTURA SATELLITI
+            bufferMemory.BaseStream.Position = inizio
+
+            Dim buffpointer As Long
+
+            ' The entry count is read as a signed 16-bit value. WriteFileABS writes it back as UInt16.
+            buffpointer = bufferMemory.ReadInt16
+
+            For i_loop As Integer = 1 To buffpointer
+
+                Dim valNode As UInt32
+                valNode = bufferMemory.ReadUInt32
+                ' Node key layout: bits 0-9 are the channel index, bits 10-19 the transponder id, bits
+                ' 20-31 the satellite id. Satellite 3, transponder 5, channel 7 give (3 << 20) + (5 <<
+                ' 10) + 7 = &H301407.
+                indice_nodo = valNode And 1023
+                READ_TP = (valNode And 1047552) >> 10
+                READ_SAT = (valNode And &HFFF00000) >> 20
+                Dim buff3() As Byte = bufferMemory.ReadBytes(3)
+                ' Three-byte little-endian offset of the record body, counted from
+                ' Blocco_START_userdb. Bytes 10 00 01 give &H010010 = 65552, the same value
+                ' WriteFileABS stores for the first body.
+                passo = buff3(2) : passo = passo * 256 + buff3(1) : passo = passo * 256 + buff3(0)
+
+                ' All-zero keys carry no record and are skipped.
+                If indice_nodo = 0 And READ_TP = 0 And READ_SAT = 0 Then
+                    Continue For
+                End If
+
+                ' Transponder 0 and index 0 marks a satellite; transponder ≠ 0 with index 0 marks a
+                ' transponder; any nonzero index marks a channel.
+                If indice_nodo = 0 And READ_TP = 0 Then
+                    If buffer_SAT(bufferMemory, passo, Blocco_START_userdb) = False Then
+                        Dim messaggio As New frmMessageBox("Display", 5, Replace(msg030, "XXX", wtb_TipoSistema(tipoAli).Descrizione))
+                        messaggio.ShowDialog()
+                        messaggio = Nothing
+                        bufferMemory.BaseStream.Flush()
+                        bufferMemory.Close()
+                        bufferMemory.Dispose()
+                        Return False
+                    End If
+                    tot_sat += 1
+                End If
+
+                If indice_nodo = 0 And READ_TP <> 0 Then
+                    If buffer_TP(bufferMemory, passo, Blocco_START_userdb) = False Then
+                        Dim messaggio As New frmMessageBox("Display", 5, Replace(msg030, "XXX", wtb_TipoSistema(tipoAli).Descrizione))
+                        messaggio.ShowDialog()
+                        messaggio = Nothing
+                        bufferMemory.BaseStream.Flush()
+                        bufferMemory.Close()
+                        bufferMemory.Dispose()
+                        Return False
+                    End If
+                    tot_tp += 1
+                End If
+
+
+                If indice_nodo <> 0 Then
+                    If buffer_Ch(bufferMemory, passo, Blocco_START_userdb) = False Then
+                        Dim messaggio As New frmMessageBox("Display", 5, Replace(msg030, "XXX", wtb_TipoSistema(tipoAli).Descrizione))
+                        messaggio.ShowDialog()
+                        messaggio = Nothing
+                        bufferMemory.BaseStream.Flush()
+                        bufferMemory.Close()
+                        bufferMemory.Dispose()
+                        Return False
+                    End If
+                    tot_ch += 1
+                End If
+
+            Next
+
+
+            '** INIZIO LETTURA FAVORITES
+            If wOFFSET_UD01 > 0 Then
+                ' Skips "UD01" and the two bytes after it. The big-endian chunk length that follows
+                ' counts its own two bytes, hence chunk - 2.
+                bufferMemory.BaseStream.Position = wOFFSET_UD01 + 6
+                Dim chunk As Integer = bufferMemory.ReadByte() * 256 + bufferMemory.ReadByte()
+                Dim buffer_memory_sat_1 As Object
+                Do
+                    buffer_memory_sat_1 = New System.IO.BinaryReader(New System.IO.MemoryStream(bufferMemory.ReadBytes(chunk - 2)))
+                    chunk = bufferMemory.ReadByte() * 256 + bufferMemory.ReadByte()
+                Loop Until chunk = 65535 Or chunk = 0
+                ' A favourites block that cannot be read ends in the Catch below, as a bad record does.
+                If buffer_UD01(buffer_memory_sat_1, 0) = False Then Throw New System.IO.InvalidDataException()
+            End If
+
+            '** INIZIO LETTURA Gruppi
             If wOFFSET_pref > 0 Then
                 bufferMemory.BaseStream.Position = wOFFSET_pref
                 ' This loop runs exactly once.
@@ -924,7 +925,7 @@ Module Modulo_ALi3612
                   Group Join tb2 In w_tb_ALi3612_Tp On If(tb1.satPos = 8888, tb1.frequency, TroncaSingle(tb1.frequency)) Equals tb2.frq _
                   And tb1.NID Equals tb2.network_id _
                   And tb1.TID Equals tb2.t_s_id _
-                  And CDbl((From f In wtb_pol Where f.Descrizione = tb1.Polarization).First.key) Equals tb2.pol _
+                  And CDbl(If((From f In wtb_pol Where f.Descrizione = tb1.Polarization Select f.key).FirstOrDefault, "0")) Equals tb2.pol _
                   And If(tb1.satPos = 8888, tb1.SymRate, TroncaSingle(tb1.SymRate)) Equals tb2.sym Into tbList1 = Group _
                   Distinct _
                   From tb3 In tbList1.DefaultIfEmpty() _
@@ -934,6 +935,9 @@ Module Modulo_ALi3612
         indice_pref = 0
         conta_ch = 1
         For Each tb In pl1.Distinct()
+            ' A channel with no written transponder (a cable channel, or one whose transponder
+            ' Adeguamento_ALi3612 trimmed) has no node key, so it is left out.
+            If tb.tp_tb Is Nothing Then Continue For
             Dim node_ch As New ALi3612_PROG_node
 
             ' The channel index restarts at 1 when the transponder id differs from the previous
@@ -1030,6 +1034,7 @@ Module Modulo_ALi3612
         Next
 
         w_tb_ALi3612_Grup.Clear()
+        w_tb_ALi3612_Fav.Clear()
 
 
         For Each fav1 In w_tb_ListaPreferiti
@@ -1045,9 +1050,10 @@ Module Modulo_ALi3612
 
             Else
                 Dim idCanale As Integer = fav1.idChannel
-                ' Find returns Nothing if the favourite's channel was not written, and tb3.prog_id
-                ' then throws. Adeguamento_ALi3612 keeps favourite channels first for this reason.
+                ' Find returns Nothing if the favourite's channel was not written, and the
+                ' favourite is then left out. Adeguamento_ALi3612 keeps favourite channels first.
                 Dim tb3 = wAppTb_Fav.Find(Function(f As ALi3612_PREF_channel) f.id_gruppo = idCanale)
+                If tb3 Is Nothing Then Continue For
                 Dim preChannel As New ALi3612_PREF_channel
                 preChannel.prog_id = tb3.prog_id
                 preChannel.sat_id = tb3.sat_id
@@ -1523,7 +1529,7 @@ Module Modulo_ALi3612
 
             valore16 = lettore.ReadUInt16
             buf2.positioner_type = valore16 And 7
-            buf2.position = (valore16 And 3960) >> 3
+            buf2.position = (valore16 And 2040) >> 3
             buf2.reserve_3 = (valore16 And 63488) >> 11
 
             valore8 = lettore.ReadByte
@@ -1877,7 +1883,7 @@ Module Modulo_ALi3612
             If trovati = value.Length Then
                 Return inizio
             End If
-            inizio = Array.IndexOf(list, value(0), inizio + trovati)
+            inizio = Array.IndexOf(list, value(0), inizio + 1)
         End While
         Return -1
 

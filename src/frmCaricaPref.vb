@@ -29,6 +29,11 @@ Public Class frmCaricaPref
             wPath = frm_file.typeSoloPath & "\sat.xml"
             wbuffer = ""
             'carica sat
+            If Not System.IO.File.Exists(wPath) Then
+                Dim wfrmErrore As New frmMessageBox("Display", 5, msg034)
+                wfrmErrore.ShowDialog()
+                Exit Sub
+            End If
 
             Dim reader As System.IO.StreamReader = New System.IO.StreamReader(wPath, System.Text.Encoding.GetEncoding("UTF-8"))
             Dim xmlIn As Xml.XmlReader = Xml.XmlReader.Create(reader)
@@ -39,8 +44,11 @@ Public Class frmCaricaPref
                     xmlIn.Read()
                 Catch
                     xmlIn.Close()
+                    reader.Close()
                     ' On a read error the dialog stays open and buffer_setting keeps its previous
                     ' value.
+                    Dim wfrmErrore As New frmMessageBox("Display", 5, msg034)
+                    wfrmErrore.ShowDialog()
                     Exit Sub
                 End Try
 
@@ -122,6 +130,8 @@ Public Class frmCaricaPref
                 End With
 
             Loop
+            xmlIn.Close()
+            reader.Close()
 
             ' If no "sat" element was found, the buffer holds only the header fields, or nothing
             ' at all, and the confirmation is still shown.
@@ -150,9 +160,9 @@ Public Class frmCaricaPref
             Exit Sub
         End If
 
-        btSalva.Text = CercaTraduzione("salva", s_Lingua)
+        btSalva.Text = CercaTraduzione("carica", s_Lingua)
         btChiudi.Text = CercaTraduzione("chiudi", s_Lingua)
-        Me.Text = CercaTraduzione("salvaconfig", s_Lingua)
+        Me.Text = CercaTraduzione("caricaconfig", s_Lingua)
         lblInfo.Text = CercaTraduzione("configspark", s_Lingua)
 
     End Sub

@@ -135,6 +135,7 @@ Public Class frmTabelle
         Modulo_NeutrinoHD.tb_NeutrinoHD_Satellites = New List(Of NeutrinoHD_Satellites)(w_tb_NeutrinoHD_Satellites)
         Modulo_NeutrinoHD.tb_NeutrinoHD_Services = New List(Of NeutrinoHD_Services)(w_tb_NeutrinoHD_Services)
         Modulo_NeutrinoHD.tb_NeutrinoHD_uBouquets = New List(Of NeutrinoHD_uBouquets)(w_tb_NeutrinoHD_uBouquets)
+        Modulo_NeutrinoHD.tb_NeutrinoHD_webtv = New List(Of NeutrinoHD_webtv)(w_tb_NeutrinoHD_webtv)
 
         Modulo_Generico.tb_ListaCanaliGenerali = New List(Of ListaCanali)(w_tb_ListaCanaliGenerali)
         Modulo_Generico.tb_ListaPreferiti = New List(Of ListaPreferiti)(w_tb_ListaPreferiti)

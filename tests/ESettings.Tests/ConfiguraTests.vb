@@ -76,4 +76,43 @@ Public Class ConfiguraTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The decoder settings of a Spark profile come from the sat.xml of the folder picked in
+    ''' frmCaricaPref; a folder without one shows msg034 and loads nothing.
+    ''' </summary>
+    <Fact>
+    Public Sub ImpostazioniDecoder_DaSatXml()
+        AvviaProgramma()
+        msg034 = CercaTraduzione("msg034", s_Lingua) : msg047 = CercaTraduzione("msg047", s_Lingua)
+        Dim campi = {"tuner_type_idex", "lnb", "k22", "v12", "diseqc1.0", "diseqc1.1", "power", "motor", "UserFreq", "unicable_channel", "unicable_freq", "unicable_sat"}
+        Dim piena = CartellaTemp("pref")
+        File.WriteAllText(piena & "sat.xml", "<satellites tuner_num='2' longitude='0' latitude='0'><sat name='X' " &
+            String.Join(" ", campi.Concat(campi.Skip(1).Select(Function(c) c & "_2")).Select(Function(c) c & "='1'")) & "/></satellites>")
+        For Each prova In {(CartellaTemp("pref-vuota"), msg034, ""), (piena, msg047, "2;0;0;" & String.Join(";", Enumerable.Repeat("1", 23)))}
+            Dim messaggi As New List(Of String)
+            Dim frm As New frmCaricaPref With {.wsettingType = SettingType.Spark}
+            Dim timer As New Timer With {.Interval = 100}
+            AddHandler timer.Tick, Sub()
+                                       For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                                           If TypeOf f Is frmCaricaFile Then
+                                               f.Controls.Find("txtPercorso", True)(0).Text = prova.Item1.TrimEnd(Path.DirectorySeparatorChar)
+                                               CType(f.Controls.Find("btSalva", True)(0), Button).PerformClick()
+                                           ElseIf TypeOf f Is frmMessageBox Then
+                                               messaggi.Add(CType(f, frmMessageBox).Testo)
+                                               f.Close()
+                                           End If
+                                       Next
+                                   End Sub
+            timer.Start()
+            Try
+                frm.GetType().GetMethod("btsalva_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {Nothing, EventArgs.Empty})
+            Finally
+                timer.Dispose()
+                frm.Dispose()
+            End Try
+            Assert.Equal({prova.Item2}, messaggi)
+            Assert.Equal(prova.Item3, frm.buffer_setting)
+        Next
+    End Sub
+
 End Class

@@ -262,6 +262,11 @@ Public Class SalvaFileTests
         ' A transponder that no channel uses keeps TID and NID -1 ("unknown"), as the Enigma2 reader leaves it.
         tb_ListaSatelliti.Add(New ListaSatelliti With {.id = 3, .SatName = "Astra 19.2E", .position = 192, .frequency = 12380000, .symbol_rate = 27500000,
             .polarization = "V", .fec_inner = "3/4", .modulation = "QPSK", .system = "DVB-S", .TID = -1, .NID = -1, .lnb_type = "Universal", .lnb_low = 9750, .lnb_high = 10600})
+        ' A cable channel in a bouquet, as the Enigma2 reader gives it: the format keeps no cable transponder, so it is left out.
+        tb_ListaCanaliGenerali.Add(New ListaCanali With {.id = 5, .NomeCanale = "Cavo", .Provider = "Prov", .NomeSatellite = "DVB-C", .satPos = 7777,
+            .frequency = 306000, .SymRate = 6900000, .SID = 505, .Servicetype = 1, .TV = True, .Audio_num = 1, .Audio_pid = "170;", .Audio_type = "MPEG;", .Audio_Lang = "ita;"})
+        tb_ListaPreferiti.Add(New ListaPreferiti With {.IDBouquet = 1, .IDPreferiti = tb_ListaPreferiti.Count, .idChannel = 5, .satPos = 7777,
+            .NomeSatellite = "DVB-C", .BouquetName = "Musica", .CanaleName = "Cavo", .SID = 505, .FavoriteType = 1})
         Dim cartella = CartellaTemp("ali")
         Dim backup = CreaBackupALi(CartellaTemp("ali-backup"), 1)
         Dim tag = Salva(SettingType.ALi3612, cartella, backup)
@@ -272,12 +277,18 @@ Public Class SalvaFileTests
         Rileggi(SettingType.ALi3612, scritti(0))
         Assert.Equal(1, w_tb_ListaSatelliti.RemoveAll(Function(s) s.frequency = 12380000 And s.TID = 0 And s.NID = 0))
         tb_ListaSatelliti.RemoveAt(3)
+        tb_ListaCanaliGenerali.RemoveAt(4)
+        tb_ListaPreferiti.RemoveAt(tb_ListaPreferiti.Count - 1)
         StessaLista()
         ' The 32 group names read back: the two bouquets, then the padding groups.
-        Dim gruppi As List(Of ALi3612_GRUPPO_node) = GetType(ListaCanali).Assembly.GetType("ESettings_.Modulo_ALi3612").GetField("w_tb_ALi3612_Grup").GetValue(Nothing)
+        Dim modulo = GetType(ListaCanali).Assembly.GetType("ESettings_.Modulo_ALi3612")
+        Dim gruppi As List(Of ALi3612_GRUPPO_node) = modulo.GetField("w_tb_ALi3612_Grup").GetValue(Nothing)
         Assert.Equal({"Film", "Musica", "Fav Group 3"}, gruppi.Take(3).Select(Function(g) g.Descr_gruppo))
         Assert.Equal(32, gruppi.Count)
         Assert.Equal("Fav Group 32", gruppi(31).Descr_gruppo)
+        ' Converting the list read back rebuilds the favourites the dump gave, instead of adding to them.
+        modulo.GetMethod("Generic_to_ALi3612").Invoke(Nothing, Nothing)
+        Assert.Equal(3, CType(modulo.GetField("w_tb_ALi3612_Fav").GetValue(Nothing), List(Of ALi3612_PREF_channel)).Count)
     End Sub
 
     <Fact>
