@@ -1227,8 +1227,8 @@ Module Modulo_NeutrinoHD
                 ' diseqc and uncommited of -1 are still written for satellite positions, as "-1".
                 tb_service.diseqc = -1
                 tb_service.uncommited = -1
-                tb_service.TID = CUShort(.TID)
-                tb_service.NID = CUShort(.NID)
+                tb_service.TID = CUShort(If(.TID = -1, 0, .TID))
+                tb_service.NID = CUShort(If(.NID = -1, 0, .NID))
                 ' Unlike the bouquet entries, the service frequency is copied without scaling.
                 tb_service.frequency = CUInt(.frequency)
                 wRecCh = (From wdata As tabellaDati In wtb_NeutrinoHD_Inversion Where wdata.Descrizione = .Inversion).FirstOrDefault

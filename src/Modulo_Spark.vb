@@ -1404,11 +1404,11 @@ ritorno:
             lnb = lnb_low
             Return "C_Band(5150)"
         End If
-        If lnb_type = "Standard" And lnb_low = 9750 And lnb_high = 0 Then
-            lnb = lnb_low
+        If lnb_type = "Standard" And lnb_low = 0 And lnb_high = 10600 Then
+            lnb = lnb_high
             Return "hight Band(10600)"
         End If
-        If lnb_type = "Standard" And lnb_low = 0 And lnb_high = 10600 Then
+        If lnb_type = "Universal" And lnb_low = 0 And lnb_high = 11300 Then
             lnb = lnb_high
             Return "KU Band(11300)"
         End If

@@ -168,6 +168,8 @@ Public Class SalvaFileTests
         AvviaProgramma()
         CreaLista()
         tb_ListaSatelliti(2).modulation = "8PSK"
+        ' A single-oscillator LNB, as the reader gives the receiver's "hight Band(10600)".
+        tb_ListaSatelliti(2).lnb_type = "Standard" : tb_ListaSatelliti(2).lnb_low = 0 : tb_ListaSatelliti(2).lnb_high = 10600
         Dim cartella = CartellaTemp("spark")
         Salva(SettingType.Spark, cartella)
         For Each nome In {"sat.xml", "sat_t.xml", "tv_prog.xml", "radio_prog.xml", "tv_fav.xml", "radio_fav.xml"}
@@ -177,6 +179,7 @@ Public Class SalvaFileTests
         StessaLista()
         ' The reader gives the modulation's name and the DVB service type, as the other readers do.
         Assert.Equal({"QPSK", "QPSK", "8PSK"}, w_tb_ListaSatelliti.Select(Function(s) s.modulation))
+        Assert.Equal({"Universal 9750 10600", "Universal 9750 10600", "Standard 0 10600"}, w_tb_ListaSatelliti.Select(Function(s) String.Join(" ", s.lnb_type, s.lnb_low, s.lnb_high)))
         Assert.All(w_tb_ListaCanaliGenerali, Sub(c) Assert.Equal(If(c.radio, 2, 1), c.Servicetype))
         Assert.Contains(messaggi, Function(m) m.Contains("Spark"))
     End Sub
@@ -185,12 +188,16 @@ Public Class SalvaFileTests
     Public Sub NeutrinoHD_RoundTrip()
         AvviaProgramma()
         CreaLista()
+        ' A transponder and its channel whose ids are unknown (-1) are written with 0.
+        Dim tre = tb_ListaCanaliGenerali.First(Function(c) c.id = 3)
+        tre.TID = -1 : tre.NID = -1 : tb_ListaSatelliti(2).TID = -1 : tb_ListaSatelliti(2).NID = -1
         Dim cartella = CartellaTemp("neutrino")
         Salva(SettingType.NeutrinoHD, cartella)
         For Each nome In {"services.xml", "ubouquets.xml", "bouquets.xml", "satellites.xml", "terrestrial.xml", "webtv.xml"}
             Assert.True(File.Exists(cartella & nome), nome)
         Next
         Rileggi(SettingType.NeutrinoHD, cartella)
+        tre.TID = 0 : tre.NID = 0 : tb_ListaSatelliti(2).TID = 0 : tb_ListaSatelliti(2).NID = 0
         StessaLista()
         ' The provider bouquet "[13.0E] Prov" gives back the provider alone.
         Assert.All(w_tb_ListaCanaliGenerali, Sub(c) Assert.Equal("Prov", c.Provider))
