@@ -62,106 +62,109 @@ Module Modulo_NeutrinoHD
         xmlr.WhitespaceHandling = WhitespaceHandling.None
         ' With no resolver, DTDs and external entities named in the file are not fetched.
         xmlr.XmlResolver = Nothing
-        While Not xmlr.EOF
+        Try
+            While Not xmlr.EOF
 
-            ' A read error closes the reader and ends the load without raising. Services already
-            ' added stay in w_tb_NeutrinoHD_Services.
-            Try
-                xmlr.Read()
-            Catch
-                xmlr.Close()
-                Exit Sub
-            End Try
+                ' A read error closes the reader and ends the load without raising. Services already
+                ' added stay in w_tb_NeutrinoHD_Services.
+                Try
+                    xmlr.Read()
+                Catch
+                    xmlr.Close()
+                    Exit Sub
+                End Try
 
-            ' Closing tags carry the element's name, so they are skipped to avoid handling a sat,
-            ' TS or S twice.
-            If xmlr.NodeType <> XmlNodeType.EndElement Then
+                ' Closing tags carry the element's name, so they are skipped to avoid handling a sat,
+                ' TS or S twice.
+                If xmlr.NodeType <> XmlNodeType.EndElement Then
 
-                If xmlr.Name = "sat" Then
-                    w_SatName = xmlr.GetAttribute("name")
-                    w_SatPos = CInt(xmlr.GetAttribute("position"))
-                    w_uncommited = CInt(xmlr.GetAttribute("uncommited"))
-                    w_diseqc = CInt(xmlr.GetAttribute("diseqc"))
+                    If xmlr.Name = "sat" Then
+                        w_SatName = xmlr.GetAttribute("name")
+                        w_SatPos = CInt(xmlr.GetAttribute("position"))
+                        w_uncommited = CInt(xmlr.GetAttribute("uncommited"))
+                        w_diseqc = CInt(xmlr.GetAttribute("diseqc"))
 
+                    End If
+
+                    If xmlr.Name = "terrestrial" Then
+                        w_SatName = xmlr.GetAttribute("name")
+                        w_SatPos = CInt(xmlr.GetAttribute("position"))
+                        ' Terrestrial elements have no diseqc or uncommited attribute. -1 marks that,
+                        ' and the writer omits both for position 3584.
+                        w_uncommited = -1
+                        w_diseqc = -1
+                    End If
+
+                    If xmlr.Name = "TS" Then
+                        ' Hex ids are parsed with TryParse, so a missing or malformed value leaves 0.
+                        ' For example, "00c8" reads as 200.
+                        Integer.TryParse(xmlr.GetAttribute("id"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, w_TID)
+                        Integer.TryParse(xmlr.GetAttribute("on"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, w_NID)
+                        ' Every TS attribute is read whatever the delivery type. CInt and CUInt turn a
+                        ' missing attribute (Nothing) into 0, so satellite TS get 0 for the
+                        ' terrestrial fields and terrestrial TS get 0 for sr, fec, pol and mod. An
+                        ' attribute that is present but empty throws.
+                        w_frequency = CUInt(xmlr.GetAttribute("frq"))
+                        w_inv = CInt(xmlr.GetAttribute("inv"))
+                        w_sr = CUInt(xmlr.GetAttribute("sr"))
+                        w_fec = CInt(xmlr.GetAttribute("fec"))
+                        w_pol = CInt(xmlr.GetAttribute("pol"))
+                        w_band = CInt(xmlr.GetAttribute("bw"))
+                        w_HP = CInt(xmlr.GetAttribute("hp"))
+                        w_LP = CInt(xmlr.GetAttribute("lp"))
+                        w_con = CInt(xmlr.GetAttribute("con"))
+                        w_tm = CInt(xmlr.GetAttribute("tm"))
+                        w_gi = CInt(xmlr.GetAttribute("gi"))
+                        w_hi = CInt(xmlr.GetAttribute("hi"))
+                        w_mod = CInt(xmlr.GetAttribute("mod"))
+                        w_sys = CInt(xmlr.GetAttribute("sys"))
+                    End If
+                    If xmlr.Name = "S" Then
+                        Dim tb As New NeutrinoHD_Services
+                        ' Each S attribute is hex. "001c" gives SID 28, and a missing PID attribute
+                        ' gives 0.
+                        Integer.TryParse(xmlr.GetAttribute("i"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.SID)
+                        tb.NomeCanale = xmlr.GetAttribute("n")
+                        Integer.TryParse(xmlr.GetAttribute("t"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.TipoServ)
+                        Integer.TryParse(xmlr.GetAttribute("s"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.serv_free)
+                        Integer.TryParse(xmlr.GetAttribute("v"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.VideoPid)
+                        Integer.TryParse(xmlr.GetAttribute("a"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.AudioPid)
+                        Integer.TryParse(xmlr.GetAttribute("tx"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.TXTPid)
+                        Integer.TryParse(xmlr.GetAttribute("p"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.PCRPid)
+                        Integer.TryParse(xmlr.GetAttribute("vt"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.serv_HD)
+                        Integer.TryParse(xmlr.GetAttribute("pmt"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.PMTPid)
+                        Integer.TryParse(xmlr.GetAttribute("num"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.ch_key)
+                        Integer.TryParse(xmlr.GetAttribute("f"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.f)
+                        'Default Value
+                        tb.nomeSatellite = w_SatName
+                        tb.position = w_SatPos
+                        tb.uncommited = w_uncommited
+                        tb.diseqc = w_diseqc
+                        tb.TID = w_TID
+                        tb.NID = w_NID
+                        tb.frequency = w_frequency
+                        tb.inv = w_inv
+                        tb.symbol_rate = w_sr
+                        tb.fec_inner = w_fec
+                        tb.polarization = w_pol
+                        tb.band = w_band
+                        tb.HP = w_HP
+                        tb.LP = w_LP
+                        tb.constellation = w_con
+                        tb.transMode = w_tm
+                        tb.guard = w_gi
+                        tb.hierarchy = w_hi
+                        tb.modTrasm = w_mod
+                        tb.system = w_sys
+
+                        ' Entries are appended; the list is not cleared here.
+                        w_tb_NeutrinoHD_Services.Add(tb)
+                    End If
                 End If
-
-                If xmlr.Name = "terrestrial" Then
-                    w_SatName = xmlr.GetAttribute("name")
-                    w_SatPos = CInt(xmlr.GetAttribute("position"))
-                    ' Terrestrial elements have no diseqc or uncommited attribute. -1 marks that,
-                    ' and the writer omits both for position 3584.
-                    w_uncommited = -1
-                    w_diseqc = -1
-                End If
-
-                If xmlr.Name = "TS" Then
-                    ' Hex ids are parsed with TryParse, so a missing or malformed value leaves 0.
-                    ' For example, "00c8" reads as 200.
-                    Integer.TryParse(xmlr.GetAttribute("id"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, w_TID)
-                    Integer.TryParse(xmlr.GetAttribute("on"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, w_NID)
-                    ' Every TS attribute is read whatever the delivery type. CInt and CUInt turn a
-                    ' missing attribute (Nothing) into 0, so satellite TS get 0 for the
-                    ' terrestrial fields and terrestrial TS get 0 for sr, fec, pol and mod. An
-                    ' attribute that is present but empty throws.
-                    w_frequency = CUInt(xmlr.GetAttribute("frq"))
-                    w_inv = CInt(xmlr.GetAttribute("inv"))
-                    w_sr = CUInt(xmlr.GetAttribute("sr"))
-                    w_fec = CInt(xmlr.GetAttribute("fec"))
-                    w_pol = CInt(xmlr.GetAttribute("pol"))
-                    w_band = CInt(xmlr.GetAttribute("bw"))
-                    w_HP = CInt(xmlr.GetAttribute("hp"))
-                    w_LP = CInt(xmlr.GetAttribute("lp"))
-                    w_con = CInt(xmlr.GetAttribute("con"))
-                    w_tm = CInt(xmlr.GetAttribute("tm"))
-                    w_gi = CInt(xmlr.GetAttribute("gi"))
-                    w_hi = CInt(xmlr.GetAttribute("hi"))
-                    w_mod = CInt(xmlr.GetAttribute("mod"))
-                    w_sys = CInt(xmlr.GetAttribute("sys"))
-                End If
-                If xmlr.Name = "S" Then
-                    Dim tb As New NeutrinoHD_Services
-                    ' Each S attribute is hex. "001c" gives SID 28, and a missing PID attribute
-                    ' gives 0.
-                    Integer.TryParse(xmlr.GetAttribute("i"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.SID)
-                    tb.NomeCanale = xmlr.GetAttribute("n")
-                    Integer.TryParse(xmlr.GetAttribute("t"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.TipoServ)
-                    Integer.TryParse(xmlr.GetAttribute("s"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.serv_free)
-                    Integer.TryParse(xmlr.GetAttribute("v"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.VideoPid)
-                    Integer.TryParse(xmlr.GetAttribute("a"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.AudioPid)
-                    Integer.TryParse(xmlr.GetAttribute("tx"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.TXTPid)
-                    Integer.TryParse(xmlr.GetAttribute("p"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.PCRPid)
-                    Integer.TryParse(xmlr.GetAttribute("vt"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.serv_HD)
-                    Integer.TryParse(xmlr.GetAttribute("pmt"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.PMTPid)
-                    Integer.TryParse(xmlr.GetAttribute("num"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.ch_key)
-                    Integer.TryParse(xmlr.GetAttribute("f"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.f)
-                    'Default Value
-                    tb.nomeSatellite = w_SatName
-                    tb.position = w_SatPos
-                    tb.uncommited = w_uncommited
-                    tb.diseqc = w_diseqc
-                    tb.TID = w_TID
-                    tb.NID = w_NID
-                    tb.frequency = w_frequency
-                    tb.inv = w_inv
-                    tb.symbol_rate = w_sr
-                    tb.fec_inner = w_fec
-                    tb.polarization = w_pol
-                    tb.band = w_band
-                    tb.HP = w_HP
-                    tb.LP = w_LP
-                    tb.constellation = w_con
-                    tb.transMode = w_tm
-                    tb.guard = w_gi
-                    tb.hierarchy = w_hi
-                    tb.modTrasm = w_mod
-                    tb.system = w_sys
-
-                    ' Entries are appended; the list is not cleared here.
-                    w_tb_NeutrinoHD_Services.Add(tb)
-                End If
-            End If
-        End While
-        xmlr.Close()
+            End While
+        Finally
+            xmlr.Close()
+        End Try
         xmlr = Nothing
     End Sub
 #End Region
@@ -178,32 +181,35 @@ Module Modulo_NeutrinoHD
         Dim flags As Integer = 0
         Dim position As Integer = 0
 
-        While Not xmlr.EOF
-            xmlr.Read()
-            If xmlr.NodeType <> XmlNodeType.EndElement Then
-                If xmlr.Name = "sat" Then
-                    sat_name = xmlr.GetAttribute("name")
-                    flags = CInt(xmlr.GetAttribute("flags"))
-                    position = CInt(xmlr.GetAttribute("position"))
-                End If
-                If xmlr.Name = "transponder" Then
-                    Dim tb As New NeutrinoHD_Satellites
-                    tb.frequency = CUInt(xmlr.GetAttribute("frequency"))
-                    tb.symbol_rate = CInt(xmlr.GetAttribute("symbol_rate"))
-                    tb.polarization = CByte(xmlr.GetAttribute("polarization"))
-                    tb.fec_inner = CByte(xmlr.GetAttribute("fec_inner"))
-                    tb.modulation = CByte(xmlr.GetAttribute("modulation"))
-                    tb.system = CByte(xmlr.GetAttribute("system"))
-                    'caratteristiche base
-                    tb.Name = sat_name
-                    tb.flags = CByte(flags)
-                    tb.position = position
+        Try
+            While Not xmlr.EOF
+                xmlr.Read()
+                If xmlr.NodeType <> XmlNodeType.EndElement Then
+                    If xmlr.Name = "sat" Then
+                        sat_name = xmlr.GetAttribute("name")
+                        flags = CInt(xmlr.GetAttribute("flags"))
+                        position = CInt(xmlr.GetAttribute("position"))
+                    End If
+                    If xmlr.Name = "transponder" Then
+                        Dim tb As New NeutrinoHD_Satellites
+                        tb.frequency = CUInt(xmlr.GetAttribute("frequency"))
+                        tb.symbol_rate = CInt(xmlr.GetAttribute("symbol_rate"))
+                        tb.polarization = CByte(xmlr.GetAttribute("polarization"))
+                        tb.fec_inner = CByte(xmlr.GetAttribute("fec_inner"))
+                        tb.modulation = CByte(xmlr.GetAttribute("modulation"))
+                        tb.system = CByte(xmlr.GetAttribute("system"))
+                        'caratteristiche base
+                        tb.Name = sat_name
+                        tb.flags = CByte(flags)
+                        tb.position = position
 
-                    w_tb_NeutrinoHD_Satellites.Add(tb)
+                        w_tb_NeutrinoHD_Satellites.Add(tb)
+                    End If
                 End If
-            End If
-        End While
-        xmlr.Close()
+            End While
+        Finally
+            xmlr.Close()
+        End Try
         xmlr = Nothing
     End Sub
 #End Region
@@ -287,6 +293,8 @@ Module Modulo_NeutrinoHD
                     tb.frequency = CUInt(xmlr.GetAttribute("frq"))
                     tb.lock = CByte(xmlr.GetAttribute("l"))
                     tb.name = bouquet_name
+                    tb.hidden = CByte(bouquet_hidden)
+                    tb.locked = CByte(bouquet_locked)
                     tb.url = xmlr.GetAttribute("u")
                     ' A non-empty u attribute marks a web TV entry. 9999 replaces the "s" value so
                     ' NeutrinoHD_to_Generic resolves it by URL rather than by SID/TID/NID.
@@ -337,6 +345,8 @@ Module Modulo_NeutrinoHD
                     tb.frequency = CUInt(xmlr.GetAttribute("frq"))
                     tb.lock = CByte(xmlr.GetAttribute("l"))
                     tb.name = bouquet_name
+                    tb.hidden = CByte(bouquet_hidden)
+                    tb.locked = CByte(bouquet_locked)
                     w_tb_NeutrinoHD_Bouquets.Add(tb)
                 End If
             End If

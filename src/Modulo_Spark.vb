@@ -50,6 +50,7 @@ Module Modulo_Spark
                 ' Records parsed before the failure stay in the lists, and the sub returns without
                 ' signalling the error.
                 reader.Close()
+                wstrm.Close()
                 Exit Sub
             End Try
             Dim tb_TP As New spark_Tp
@@ -150,6 +151,7 @@ Module Modulo_Spark
                 reader.Read() '// Se il file è corrotto provvede a chiudere il reader
             Catch
                 reader.Close()
+                strm.Close()
                 Exit Sub
             End Try
             Dim tb_TP As New spark_Tp
@@ -1060,8 +1062,8 @@ Module Modulo_Spark
                     tb_Sparkcanale.pcr_pid = If(.ch_tb.PCRPID = -1, 0, .ch_tb.PCRPID)
                     tb_Sparkcanale.block = If(.ch_tb.lock = True, 1, 0)
                     tb_Sparkcanale.bskip = If(.ch_tb.skip = True, 1, 0)
-                    If .ch_tb.VType = "" And .ch_tb.HD = True Then .ch_tb.VType = "MPEG2"
-                    If .ch_tb.VType = "" And .ch_tb.HD = False Then .ch_tb.VType = "H.264"
+                    If .ch_tb.VType = "" And .ch_tb.HD = True Then .ch_tb.VType = "H.264"
+                    If .ch_tb.VType = "" And .ch_tb.HD = False Then .ch_tb.VType = "MPEG2"
 
                     wVType = .ch_tb.VType
                     Dim wtmp As tabellaDati = wtb_Spark_TypeVideo.FirstOrDefault(Function(f) f.Descrizione = wVType)
@@ -1110,7 +1112,8 @@ Module Modulo_Spark
         If wMsg.Risposta = False Then Return False
         Application.DoEvents()
         ' The counters start at 1 and the test is "> 32", so at most 32 TV and 32 radio bouquets
-        ' are kept. Headers past that are dropped.
+        ' are kept. Headers past that are dropped, and their members with them, since the channel
+        ' count is then set at its 300 limit.
         Dim wNumeroBouquettTV = 1
         Dim wNumeroBouquettRadio = 1
         Dim wwrc As Integer = 0
@@ -1128,14 +1131,14 @@ Module Modulo_Spark
         For Each tb In From tbapp In tb_ListaPreferiti Where tbapp.satPos <> 9999
             If tb.FavoriteType = -1 And tb.CanaleName = "" Then
                 If tb.TypeBouquet = 0 Then
-                    If wNumeroBouquettTV > 32 Then Continue For
+                    If wNumeroBouquettTV > 32 Then wwrc = 300 : Continue For
                     wNumeroBouquettTV += 1
                     ' The channel count restarts at each kept header, so the 300 limit applies to
                     ' each bouquet separately.
                     wwrc = 0
                     w_tb_ListaPreferiti.Add(tb)
                 Else
-                    If wNumeroBouquettRadio > 32 Then Continue For
+                    If wNumeroBouquettRadio > 32 Then wwrr = 300 : Continue For
                     wNumeroBouquettRadio += 1
                     wwrr = 0
                     w_tb_ListaPreferiti.Add(tb)
@@ -1230,22 +1233,22 @@ Module Modulo_Spark
         Dim numeroCanaliTV As Integer = (From tb1 In w_tb_ListaCanaliGenerali Where tb1.TV = True).Count
         Dim numeroCanaliRadio As Integer = (From tb1 In w_tb_ListaCanaliGenerali Where tb1.TV = False).Count
         ' Channels in no bouquet fill the remaining room up to 10000 TV and 5000 radio. The counts
-        ' start from the favourites already added, so those count against the caps. Exit For
-        ' leaves the whole loop, so reaching either cap also stops channels of the other type.
+        ' start from the favourites already added, so those count against the caps. A channel
+        ' past its type's cap is skipped, and channels of the other type still fill their room.
         For Each t In InNoPreferiti
             Dim ChTP = tb_ListaCanaliGenerali.Find(Function(f) f.id = t)
             If ChTP.TV Then
                 numeroCanaliTV += 1
                 If ChTP.Provider Is Nothing Then ChTP.Provider = ""
                 If ChTP.NomeCanale Is Nothing Then ChTP.NomeCanale = ""
-                If numeroCanaliTV > 10000 Then Exit For
+                If numeroCanaliTV > 10000 Then Continue For
                 w_tb_ListaCanaliGenerali.Add(ChTP)
             End If
             If ChTP.radio Then
                 numeroCanaliRadio += 1
                 If ChTP.Provider Is Nothing Then ChTP.Provider = ""
                 If ChTP.NomeCanale Is Nothing Then ChTP.NomeCanale = ""
-                If numeroCanaliRadio > 5000 Then Exit For
+                If numeroCanaliRadio > 5000 Then Continue For
                 w_tb_ListaCanaliGenerali.Add(ChTP)
             End If
         Next
