@@ -185,9 +185,9 @@ Partial Public Class eSettings
         Dim i As Integer = 0
         Dim idb As Integer = 0
 
-        ' Only the first selected bouquet is compared with the target. A drop onto itself skips
-        ' the move, but the reselection and refresh below still run.
-        If selezioni.Item(0).idbouquet <> DropSink.TargetModel.idbouquet Then     'controllo per non eseguire lo spostamento su se stessi
+        ' Every selected bouquet is compared with the target. A drop onto one of them skips the
+        ' move, but the reselection and refresh below still run.
+        If Not selezioni.Cast(Of Object).Any(Function(b) b.idbouquet = DropSink.TargetModel.idbouquet) Then     'controllo per non eseguire lo spostamento su se stessi
             ReDim selez_index(conta_obj)
             Dim j As Integer = 0
             Dim Indice As Integer

@@ -24,8 +24,8 @@ Partial Public Class eSettings
             Dim total As Integer = objectsDragged.Count
             t_idbouquet = objectsDragged(0).idbouquet
             For Each row In objectsDragged
-                'stop if source and dest is the same object
-                If row.idpreferiti = e.TargetModel.idpreferiti Then
+                'stop if there is no target row or source and dest is the same object
+                If e.TargetModel Is Nothing OrElse row.idpreferiti = e.TargetModel.idpreferiti Then
                     olvListaBouquet.Refresh()
                     e.Handled = True
                     Exit Sub

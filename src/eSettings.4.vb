@@ -181,6 +181,7 @@ Partial Public Class eSettings
                 objChiave.SetValue("portProxy", CInt(0))
                 objChiave.SetValue("userProxy", CStr(""))
                 objChiave.SetValue("passwordProxy", CStr(""))
+                objChiave.Close()
 
             End If
             ' The stored value is text, so only a string that CBool accepts, such as "True" or

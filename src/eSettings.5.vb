@@ -22,18 +22,21 @@ Partial Public Class eSettings
     Private Sub MenuStrip1_Strumenti_Statistica_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuStrip1_Strumenti_Statistica.Click
         Dim myInput As New frmStatistiche
         myInput.ShowDialog()
+        myInput.Dispose()
         myInput = Nothing
     End Sub
 
     Private Sub MenuStrip1_Strumenti_GestioneSatellite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuStrip1_Strumenti_GestioneSatellite.Click
         Dim myInput As New frmModifcaSatellite
         myInput.ShowDialog()
+        myInput.Dispose()
         myInput = Nothing
     End Sub
 
     Private Sub MenuStrip1_Configura_Profili_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuStrip1_Configura_Profili.Click
         Dim myInput As New frmConfigura
         myInput.ShowDialog()
+        myInput.Dispose()
         myInput = Nothing
     End Sub
 
@@ -62,6 +65,7 @@ Partial Public Class eSettings
         Dim myInput As New frmCaricaFile
         myInput.typeSoloBuffer = False
         myInput.ShowDialog()
+        myInput.Dispose()
         myInput = Nothing
         ' nomefileAperto is read only after the dialog closes, so the title reflects what the
         ' dialog loaded.
@@ -72,7 +76,7 @@ Partial Public Class eSettings
         Dim myInput As New frmSalvaFile
         myInput.ShowDialog()
         ' Tag stays Nothing when no system type was picked, and nothing more happens.
-        If myInput.Tag = Nothing Then Exit Sub 'se nulla è stato selezionato esci.
+        If myInput.Tag = Nothing Then myInput.Dispose() : Exit Sub 'se nulla è stato selezionato esci.
 
         Dim msgSysSat As String
         ' First throws if no entry in wtb_TipoSistema has the returned code.
@@ -80,8 +84,10 @@ Partial Public Class eSettings
 
         Dim myMSGBOX As New frmMessageBox("Display", 2, msgSysSat)
         myMSGBOX.ShowDialog()
+        myMSGBOX.Dispose()
         myMSGBOX = Nothing
 
+        myInput.Dispose()
         myInput = Nothing
     End Sub
 
@@ -89,6 +95,7 @@ Partial Public Class eSettings
         Dim myInput As New frmCaricaFTP
         myInput.typeSoloBuffer = False
         myInput.ShowDialog()
+        myInput.Dispose()
         myInput = Nothing
         Me.Text = "eSettings+ ver. " & My.Application.Info.Version.ToString & " - " & nomefileAperto
     End Sub
@@ -96,6 +103,7 @@ Partial Public Class eSettings
     Private Sub MenuTool_ToDecoder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuTool_ToDecoder.Click
         Dim myInput As New frmSalvaFTP
         myInput.ShowDialog()
+        myInput.Dispose()
         myInput = Nothing
     End Sub
 

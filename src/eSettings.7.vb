@@ -28,127 +28,129 @@ Partial Public Class eSettings
         Dim _stream As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(_filename, False)
         Dim riga As Double = 0
         _stream.WriteLine("eSettings+ - bouquet export")
-        For Each vsource As Object In olvListaBouquet.SelectedObjects
+        Try
+            For Each vsource As Object In olvListaBouquet.SelectedObjects
 
-            Dim bouquetId = vsource.idbouquet
+                Dim bouquetId = vsource.idbouquet
 
-            ' Bouquet header and marker rows (idChannel -1) have no channel and are written with
-            ' their favourite fields only; a favourite whose channel is missing is left out.
-            Dim KekoList = From tb_pref In tb_ListaPreferiti _
-                           Where tb_pref.IDBouquet = bouquetId _
-                           Group Join tb_channel In tb_ListaCanaliGenerali On tb_pref.idChannel Equals tb_channel.id Into tb_ChanGroup = Group _
-                           Distinct _
-                           From tb_chan In tb_ChanGroup.DefaultIfEmpty() Where tb_chan IsNot Nothing OrElse tb_pref.idChannel = -1
+                ' Bouquet header and marker rows (idChannel -1) have no channel and are written with
+                ' their favourite fields only; a favourite whose channel is missing is left out.
+                Dim KekoList = From tb_pref In tb_ListaPreferiti _
+                               Where tb_pref.IDBouquet = bouquetId _
+                               Group Join tb_channel In tb_ListaCanaliGenerali On tb_pref.idChannel Equals tb_channel.id Into tb_ChanGroup = Group _
+                               Distinct _
+                               From tb_chan In tb_ChanGroup.DefaultIfEmpty() Where tb_chan IsNot Nothing OrElse tb_pref.idChannel = -1
 
 
-            Dim sTmp As String = ""
+                Dim sTmp As String = ""
 
-            For Each rowInfo In KekoList
+                For Each rowInfo In KekoList
 
-                If rowInfo.tb_pref.IDBouquet <> vsource.idBouquet Then Continue For
+                    If rowInfo.tb_pref.IDBouquet <> vsource.idBouquet Then Continue For
 
-                ' Columns 0-9 hold the favourite. Every field ends with "|", so splitting a line
-                ' gives one trailing empty element.
-                sTmp = rowInfo.tb_pref.IDBouquet.ToString & "|"
-                sTmp &= rowInfo.tb_pref.IDPreferiti.ToString & "|"
-                sTmp &= rowInfo.tb_pref.idChannel.ToString & "|"
-                sTmp &= rowInfo.tb_pref.satPos.ToString & "|"
-                ' Pipes inside names become spaces so they cannot shift the columns that follow.
-                sTmp &= Replace(rowInfo.tb_pref.NomeSatellite, "|", " ") & "|"
-                sTmp &= Replace(rowInfo.tb_pref.BouquetName, "|", " ") & "|"
-                sTmp &= Replace(rowInfo.tb_pref.CanaleName, "|", " ") & "|"
-                sTmp &= rowInfo.tb_pref.TypeBouquet.ToString & "|"
-                sTmp &= rowInfo.tb_pref.SID.ToString & "|"
-                sTmp &= rowInfo.tb_pref.FavoriteType.ToString & "|"
+                    ' Columns 0-9 hold the favourite. Every field ends with "|", so splitting a line
+                    ' gives one trailing empty element.
+                    sTmp = rowInfo.tb_pref.IDBouquet.ToString & "|"
+                    sTmp &= rowInfo.tb_pref.IDPreferiti.ToString & "|"
+                    sTmp &= rowInfo.tb_pref.idChannel.ToString & "|"
+                    sTmp &= rowInfo.tb_pref.satPos.ToString & "|"
+                    ' Pipes inside names become spaces so they cannot shift the columns that follow.
+                    sTmp &= Replace(rowInfo.tb_pref.NomeSatellite, "|", " ") & "|"
+                    sTmp &= Replace(rowInfo.tb_pref.BouquetName, "|", " ") & "|"
+                    sTmp &= Replace(rowInfo.tb_pref.CanaleName, "|", " ") & "|"
+                    sTmp &= rowInfo.tb_pref.TypeBouquet.ToString & "|"
+                    sTmp &= rowInfo.tb_pref.SID.ToString & "|"
+                    sTmp &= rowInfo.tb_pref.FavoriteType.ToString & "|"
 
-                ' Rows with a channel also carry columns 10-70 (channel) and 71-77 (satellite
-                ' LNB), so 79 parts after splitting. Rows without a channel stop at column 9,
-                ' giving 11 parts.
-                If rowInfo.tb_pref.idChannel <> -1 Then
-                    ' The LNB settings come from the first satellite whose trimmed name equals the
-                    ' favourite's satellite name.
-                    Dim X = tb_ListaSatelliti.FindIndex(Function(p) Trim(p.SatName) = Trim(rowInfo.tb_pref.NomeSatellite))
-                    sTmp &= rowInfo.tb_chan.id.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.typeCanale.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.NameSpaces & "|"
-                    sTmp &= Replace(rowInfo.tb_chan.NomeCanale, "|", " ") & "|"
-                    sTmp &= Replace(rowInfo.tb_chan.Provider, "|", " ") & "|"
-                    sTmp &= Replace(rowInfo.tb_chan.NomeSatellite, "|", " ") & "|"
-                    sTmp &= rowInfo.tb_chan.TID.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.NID.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.SID.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.frequency.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.SymRate.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.Polarization & "|"
-                    sTmp &= rowInfo.tb_chan.FEC & "|"
-                    sTmp &= rowInfo.tb_chan.satPos.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.Inversion & "|"
-                    sTmp &= rowInfo.tb_chan.StandardTrasm & "|"
-                    sTmp &= rowInfo.tb_chan.TrasponderFlag.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.Modulation & "|"
-                    sTmp &= rowInfo.tb_chan.RollOff & "|"
-                    sTmp &= rowInfo.tb_chan.pilot & "|"
-                    sTmp &= rowInfo.tb_chan.BandWidth & "|"
-                    sTmp &= rowInfo.tb_chan.CodeRateHP & "|"
-                    sTmp &= rowInfo.tb_chan.CodeRateLP & "|"
-                    sTmp &= rowInfo.tb_chan.TrasmissionMode & "|"
-                    sTmp &= rowInfo.tb_chan.GuardInterval & "|"
-                    sTmp &= rowInfo.tb_chan.HierarchyInformation & "|"
-                    sTmp &= rowInfo.tb_chan.MODD.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.TpFTAflag & "|"
-                    sTmp &= rowInfo.tb_chan.VPID.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.PCRPID.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.AC3PID.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.PMTPID.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.VType & "|"
-                    sTmp &= rowInfo.tb_chan.AudioChannel.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.AC3Delay.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.PCMDelay.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.SubtitlePD.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.TeletextPID.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.SFlags.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.ServiceNumber.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.Servicetype.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.Genere & "|"
-                    sTmp &= rowInfo.tb_chan.Audio_num.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.Audio_pid & "|"
-                    sTmp &= rowInfo.tb_chan.Audio_type & "|"
-                    sTmp &= rowInfo.tb_chan.Audio_Lang & "|"
-                    sTmp &= rowInfo.tb_chan.HD.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.criptato.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.dati.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.blocked.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.lock.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.newServ.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.radio.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.IPTV.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.skip.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.tunerA.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.tunerB.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.TV.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.bNoSDT.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.bNoPMT.ToString & "|"
-                    sTmp &= rowInfo.tb_chan.url.ToString & "|"
+                    ' Rows with a channel also carry columns 10-70 (channel) and 71-77 (satellite
+                    ' LNB), so 79 parts after splitting. Rows without a channel stop at column 9,
+                    ' giving 11 parts.
+                    If rowInfo.tb_pref.idChannel <> -1 Then
+                        ' The LNB settings come from the first satellite whose trimmed name equals the
+                        ' favourite's satellite name, or are a new satellite's defaults when none does.
+                        Dim X As ListaSatelliti = If(tb_ListaSatelliti.Find(Function(p) Trim(p.SatName) = Trim(rowInfo.tb_pref.NomeSatellite)), New ListaSatelliti)
+                        sTmp &= rowInfo.tb_chan.id.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.typeCanale.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.NameSpaces & "|"
+                        sTmp &= Replace(rowInfo.tb_chan.NomeCanale, "|", " ") & "|"
+                        sTmp &= Replace(rowInfo.tb_chan.Provider, "|", " ") & "|"
+                        sTmp &= Replace(rowInfo.tb_chan.NomeSatellite, "|", " ") & "|"
+                        sTmp &= rowInfo.tb_chan.TID.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.NID.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.SID.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.frequency.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.SymRate.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.Polarization & "|"
+                        sTmp &= rowInfo.tb_chan.FEC & "|"
+                        sTmp &= rowInfo.tb_chan.satPos.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.Inversion & "|"
+                        sTmp &= rowInfo.tb_chan.StandardTrasm & "|"
+                        sTmp &= rowInfo.tb_chan.TrasponderFlag.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.Modulation & "|"
+                        sTmp &= rowInfo.tb_chan.RollOff & "|"
+                        sTmp &= rowInfo.tb_chan.pilot & "|"
+                        sTmp &= rowInfo.tb_chan.BandWidth & "|"
+                        sTmp &= rowInfo.tb_chan.CodeRateHP & "|"
+                        sTmp &= rowInfo.tb_chan.CodeRateLP & "|"
+                        sTmp &= rowInfo.tb_chan.TrasmissionMode & "|"
+                        sTmp &= rowInfo.tb_chan.GuardInterval & "|"
+                        sTmp &= rowInfo.tb_chan.HierarchyInformation & "|"
+                        sTmp &= rowInfo.tb_chan.MODD.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.TpFTAflag & "|"
+                        sTmp &= rowInfo.tb_chan.VPID.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.PCRPID.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.AC3PID.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.PMTPID.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.VType & "|"
+                        sTmp &= rowInfo.tb_chan.AudioChannel.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.AC3Delay.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.PCMDelay.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.SubtitlePD.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.TeletextPID.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.SFlags.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.ServiceNumber.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.Servicetype.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.Genere & "|"
+                        sTmp &= rowInfo.tb_chan.Audio_num.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.Audio_pid & "|"
+                        sTmp &= rowInfo.tb_chan.Audio_type & "|"
+                        sTmp &= rowInfo.tb_chan.Audio_Lang & "|"
+                        sTmp &= rowInfo.tb_chan.HD.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.criptato.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.dati.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.blocked.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.lock.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.newServ.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.radio.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.IPTV.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.skip.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.tunerA.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.tunerB.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.TV.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.bNoSDT.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.bNoPMT.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.url.ToString & "|"
 
-                    sTmp &= tb_ListaSatelliti.Item(X).lnb_power.ToString & "|"
-                    sTmp &= tb_ListaSatelliti.Item(X).lnb_type & "|"
-                    sTmp &= tb_ListaSatelliti.Item(X).toneburst.ToString & "|"
-                    sTmp &= tb_ListaSatelliti.Item(X).k22.ToString & "|"
-                    sTmp &= tb_ListaSatelliti.Item(X).v12.ToString & "|"
-                    sTmp &= tb_ListaSatelliti.Item(X).lnb_low.ToString & "|"
-                    sTmp &= tb_ListaSatelliti.Item(X).lnb_high.ToString & "|"
-                End If
+                        sTmp &= X.lnb_power.ToString & "|"
+                        sTmp &= X.lnb_type & "|"
+                        sTmp &= X.toneburst.ToString & "|"
+                        sTmp &= X.k22.ToString & "|"
+                        sTmp &= X.v12.ToString & "|"
+                        sTmp &= X.lnb_low.ToString & "|"
+                        sTmp &= X.lnb_high.ToString & "|"
+                    End If
 
-                _stream.WriteLine(sTmp)
+                    _stream.WriteLine(sTmp)
+                Next
+
             Next
+        Finally
+            Me.Cursor = Cursors.Default
 
-        Next
-
-        Me.Cursor = Cursors.Default
-
-        ' Closing flushes the buffered lines. The file is only complete after this.
-        _stream.Close()
-        _stream.Dispose()
+            ' Closing flushes the buffered lines. The file is only complete after this.
+            _stream.Close()
+            _stream.Dispose()
+        End Try
 
         Dim frmMsg As New frmMessageBox("Display", 2, msg033)
         frmMsg.ShowDialog()
@@ -215,196 +217,199 @@ Partial Public Class eSettings
 
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
-        While Not _stream.EndOfStream
+        Try
+            While Not _stream.EndOfStream
 
-            Dim _Parts() As String = Split(_stream.ReadLine, "|")
+                Dim _Parts() As String = Split(_stream.ReadLine, "|")
 
-            ' A line with fewer than 3 fields, such as an empty line, ends the import. Any lines
-            ' after it are ignored.
-            If _Parts.Length() < 3 Then Exit While
+                ' A line with fewer than 3 fields, such as an empty line, ends the import. Any lines
+                ' after it are ignored.
+                If _Parts.Length() < 3 Then Exit While
 
-            ' Channel-less rows hold only 11 parts, so the channel and satellite steps, which read
-            ' indices up to 77, are skipped for them.
-            If _Parts(2) <> -1 Then
+                ' Channel-less rows hold only 11 parts, so the channel and satellite steps, which read
+                ' indices up to 77, are skipped for them.
+                If _Parts(2) <> -1 Then
 
-                ' Column 3 is the favourite's satellite position. Columns 16-18 are the channel's
-                ' TID, NID and SID.
-                SatPostmp = _Parts(3)
-                TIDtmp = _Parts(16)
-                SIDtmp = _Parts(18)
-                NIDtmp = _Parts(17)
+                    ' Column 3 is the favourite's satellite position. Columns 16-18 are the channel's
+                    ' TID, NID and SID.
+                    SatPostmp = _Parts(3)
+                    TIDtmp = _Parts(16)
+                    SIDtmp = _Parts(18)
+                    NIDtmp = _Parts(17)
 
-                ' A channel counts as already present when position, TID, NID and SID all match.
-                ' Its fields are then not overwritten.
-                Dim idpos As Integer = tb_ListaCanaliGenerali.FindIndex(Function(p) p.satPos = SatPostmp AndAlso p.TID = TIDtmp AndAlso p.NID = NIDtmp AndAlso p.SID = SIDtmp)
+                    ' A channel counts as already present when position, TID, NID and SID all match.
+                    ' Its fields are then not overwritten.
+                    Dim idpos As Integer = tb_ListaCanaliGenerali.FindIndex(Function(p) p.satPos = SatPostmp AndAlso p.TID = TIDtmp AndAlso p.NID = NIDtmp AndAlso p.SID = SIDtmp)
 
-                If idpos = -1 Then
-                    Dim xT As New ListaCanali
+                    If idpos = -1 Then
+                        Dim xT As New ListaCanali
 
-                    xT.id = idChanGen
-                    xT.typeCanale = _Parts(11)
-                    xT.NameSpaces = _Parts(12)
-                    xT.NomeCanale = _Parts(13)
-                    xT.Provider = _Parts(14)
-                    xT.NomeSatellite = _Parts(15)
-                    xT.TID = _Parts(16)
-                    xT.NID = _Parts(17)
-                    xT.SID = _Parts(18)
-                    xT.frequency = _Parts(19)
-                    xT.SymRate = _Parts(20)
-                    xT.Polarization = _Parts(21)
-                    xT.FEC = _Parts(22)
-                    xT.satPos = _Parts(23)
-                    xT.Inversion = _Parts(24)
-                    xT.StandardTrasm = _Parts(25)
-                    xT.TrasponderFlag = _Parts(26)
-                    xT.Modulation = _Parts(27)
-                    xT.RollOff = _Parts(28)
-                    xT.pilot = _Parts(29)
-                    xT.BandWidth = _Parts(30)
-                    xT.CodeRateHP = _Parts(31)
-                    xT.CodeRateLP = _Parts(32)
-                    xT.TrasmissionMode = _Parts(33)
-                    xT.GuardInterval = _Parts(34)
-                    xT.HierarchyInformation = _Parts(35)
-                    xT.MODD = _Parts(36)
-                    xT.TpFTAflag = _Parts(37)
-                    xT.VPID = _Parts(38)
-                    xT.PCRPID = _Parts(39)
-                    xT.AC3PID = _Parts(40)
-                    xT.PMTPID = _Parts(41)
-                    xT.VType = _Parts(42)
-                    xT.AudioChannel = _Parts(43)
-                    xT.AC3Delay = _Parts(44)
-                    xT.PCMDelay = _Parts(45)
-                    xT.SubtitlePD = _Parts(46)
-                    xT.TeletextPID = _Parts(47)
-                    xT.SFlags = _Parts(48)
-                    xT.ServiceNumber = _Parts(49)
-                    xT.Servicetype = _Parts(50)
-                    xT.Genere = _Parts(51)
-                    xT.Audio_num = _Parts(52)
-                    xT.Audio_pid = _Parts(53)
-                    xT.Audio_type = _Parts(54)
-                    xT.Audio_Lang = _Parts(55)
-                    xT.HD = _Parts(56)
-                    xT.criptato = _Parts(57)
-                    xT.dati = _Parts(58)
-                    xT.blocked = _Parts(59)
-                    xT.lock = _Parts(60)
-                    xT.newServ = _Parts(61)
-                    xT.radio = _Parts(62)
-                    xT.IPTV = _Parts(63)
-                    xT.skip = _Parts(64)
-                    xT.tunerA = _Parts(65)
-                    xT.tunerB = _Parts(66)
-                    xT.TV = _Parts(67)
-                    xT.bNoSDT = _Parts(68)
-                    xT.bNoPMT = _Parts(69)
-                    xT.url = _Parts(70)
-                    tb_ListaCanaliGenerali.Add(xT)
+                        xT.id = idChanGen
+                        xT.typeCanale = _Parts(11)
+                        xT.NameSpaces = _Parts(12)
+                        xT.NomeCanale = _Parts(13)
+                        xT.Provider = _Parts(14)
+                        xT.NomeSatellite = _Parts(15)
+                        xT.TID = _Parts(16)
+                        xT.NID = _Parts(17)
+                        xT.SID = _Parts(18)
+                        xT.frequency = _Parts(19)
+                        xT.SymRate = _Parts(20)
+                        xT.Polarization = _Parts(21)
+                        xT.FEC = _Parts(22)
+                        xT.satPos = _Parts(23)
+                        xT.Inversion = _Parts(24)
+                        xT.StandardTrasm = _Parts(25)
+                        xT.TrasponderFlag = _Parts(26)
+                        xT.Modulation = _Parts(27)
+                        xT.RollOff = _Parts(28)
+                        xT.pilot = _Parts(29)
+                        xT.BandWidth = _Parts(30)
+                        xT.CodeRateHP = _Parts(31)
+                        xT.CodeRateLP = _Parts(32)
+                        xT.TrasmissionMode = _Parts(33)
+                        xT.GuardInterval = _Parts(34)
+                        xT.HierarchyInformation = _Parts(35)
+                        xT.MODD = _Parts(36)
+                        xT.TpFTAflag = _Parts(37)
+                        xT.VPID = _Parts(38)
+                        xT.PCRPID = _Parts(39)
+                        xT.AC3PID = _Parts(40)
+                        xT.PMTPID = _Parts(41)
+                        xT.VType = _Parts(42)
+                        xT.AudioChannel = _Parts(43)
+                        xT.AC3Delay = _Parts(44)
+                        xT.PCMDelay = _Parts(45)
+                        xT.SubtitlePD = _Parts(46)
+                        xT.TeletextPID = _Parts(47)
+                        xT.SFlags = _Parts(48)
+                        xT.ServiceNumber = _Parts(49)
+                        xT.Servicetype = _Parts(50)
+                        xT.Genere = _Parts(51)
+                        xT.Audio_num = _Parts(52)
+                        xT.Audio_pid = _Parts(53)
+                        xT.Audio_type = _Parts(54)
+                        xT.Audio_Lang = _Parts(55)
+                        xT.HD = _Parts(56)
+                        xT.criptato = _Parts(57)
+                        xT.dati = _Parts(58)
+                        xT.blocked = _Parts(59)
+                        xT.lock = _Parts(60)
+                        xT.newServ = _Parts(61)
+                        xT.radio = _Parts(62)
+                        xT.IPTV = _Parts(63)
+                        xT.skip = _Parts(64)
+                        xT.tunerA = _Parts(65)
+                        xT.tunerB = _Parts(66)
+                        xT.TV = _Parts(67)
+                        xT.bNoSDT = _Parts(68)
+                        xT.bNoPMT = _Parts(69)
+                        xT.url = _Parts(70)
+                        tb_ListaCanaliGenerali.Add(xT)
 
-                    ' Column 2 is rewritten to the local channel id so the favourite built below
-                    ' points at this list's channel, not at the exporting list's one.
-                    _Parts(2) = idChanGen
+                        ' Column 2 is rewritten to the local channel id so the favourite built below
+                        ' points at this list's channel, not at the exporting list's one.
+                        _Parts(2) = idChanGen
 
-                    idChanGen += 1
+                        idChanGen += 1
 
-                Else
-                    _Parts(2) = tb_ListaCanaliGenerali.Item(idpos).id
+                    Else
+                        _Parts(2) = tb_ListaCanaliGenerali.Item(idpos).id
+                    End If
+
+                    SatPostmp = _Parts(3)
+                    TIDtmp = _Parts(16)
+                    NIDtmp = _Parts(17)
+                    Dim tx As String = ""
+                    ' A satellite already known at this position keeps its name. Otherwise the
+                    ' channel's satellite name from the file is used.
+                    Dim idseat As Integer = tb_ListaSatelliti.FindIndex(Function(p) p.position = SatPostmp)
+
+                    If idseat = -1 Then
+
+                        tx = _Parts(15)
+
+                    Else
+                        tx = tb_ListaSatelliti.FirstOrDefault(Function(_t1) _t1.position = SatPostmp).SatName
+                    End If
+
+                    ' A transponder entry is added only when none exists for this position, TID and
+                    ' NID. Channels sharing a transponder therefore add it once.
+                    Dim idpostmp As Integer = tb_ListaSatelliti.FindIndex(Function(p) p.position = SatPostmp AndAlso p.TID = TIDtmp AndAlso p.NID = NIDtmp)
+
+                    If idpostmp = -1 Then
+                        Dim xT As New ListaSatelliti
+                        xT.id = idSatellit
+                        xT.SatName = tx
+                        xT.flags = 0
+                        xT.position = _Parts(23)
+                        xT.frequency = _Parts(19)
+                        xT.symbol_rate = _Parts(20)
+                        xT.polarization = _Parts(21)
+                        xT.fec_inner = _Parts(22)
+                        xT.inversion = _Parts(24)
+                        xT.modulation = _Parts(27)
+                        xT.system = _Parts(25)
+                        xT.pilot = _Parts(29)
+                        xT.rolloff = _Parts(28)
+
+                        xT.lnb_power = _Parts(71)
+                        xT.lnb_type = _Parts(72)
+                        xT.toneburst = _Parts(73)
+                        xT.k22 = _Parts(74)
+                        xT.v12 = _Parts(75)
+                        xT.lnb_low = _Parts(76)
+                        xT.lnb_high = _Parts(77)
+                        xT.TID = _Parts(16)
+                        xT.NID = _Parts(17)
+
+                        xT.BandWidth = _Parts(30)
+                        xT.CodeRateHP = _Parts(31)
+                        xT.CodeRateLP = _Parts(32)
+                        xT.TrasmissionMode = _Parts(33)
+                        xT.GuardInterval = _Parts(34)
+                        xT.HierarchyInformation = _Parts(35)
+                        xT.MODD = _Parts(36)
+                        xT.TpFTAflag = _Parts(37)
+
+                        tb_ListaSatelliti.Add(xT)
+
+                        idSatellit += 1
+                    End If
+
                 End If
 
-                SatPostmp = _Parts(3)
-                TIDtmp = _Parts(16)
-                NIDtmp = _Parts(17)
-                Dim tx As String = ""
-                ' A satellite already known at this position keeps its name. Otherwise the
-                ' channel's satellite name from the file is used.
-                Dim idseat As Integer = tb_ListaSatelliti.FindIndex(Function(p) p.position = SatPostmp)
-
-                If idseat = -1 Then
-
-                    tx = _Parts(15)
-
-                Else
-                    tx = tb_ListaSatelliti.FirstOrDefault(Function(_t1) _t1.position = SatPostmp).SatName
+                ' A new bouquet id is assigned each time column 0 changes. The export writes each
+                ' bouquet's rows together, so one exported bouquet maps to one new id. tmpBouq starts
+                ' at -1 so the first row always starts a bouquet.
+                If _Parts(0) <> tmpBouq Then
+                    idBouque += 1
+                    tmpBouq = _Parts(0)
                 End If
 
-                ' A transponder entry is added only when none exists for this position, TID and
-                ' NID. Channels sharing a transponder therefore add it once.
-                Dim idpostmp As Integer = tb_ListaSatelliti.FindIndex(Function(p) p.position = SatPostmp AndAlso p.TID = TIDtmp AndAlso p.NID = NIDtmp)
+                Dim _tmpPref As New ListaPreferiti
 
-                If idpostmp = -1 Then
-                    Dim xT As New ListaSatelliti
-                    xT.id = idSatellit
-                    xT.SatName = tx
-                    xT.flags = 0
-                    xT.position = _Parts(23)
-                    xT.frequency = _Parts(19)
-                    xT.symbol_rate = _Parts(20)
-                    xT.polarization = _Parts(21)
-                    xT.fec_inner = _Parts(22)
-                    xT.inversion = _Parts(24)
-                    xT.modulation = _Parts(27)
-                    xT.system = _Parts(25)
-                    xT.pilot = _Parts(29)
-                    xT.rolloff = _Parts(28)
+                _tmpPref.IDBouquet = idBouque
+                _tmpPref.IDPreferiti = idPrefer
+                ' After the rewrite above, this is the local channel id, or -1 for a channel-less row.
+                _tmpPref.idChannel = _Parts(2)
+                _tmpPref.satPos = _Parts(3)
+                _tmpPref.NomeSatellite = _Parts(4)
+                _tmpPref.BouquetName = _Parts(5)
+                _tmpPref.CanaleName = _Parts(6)
+                _tmpPref.TypeBouquet = _Parts(7)
+                _tmpPref.SID = _Parts(8)
+                _tmpPref.FavoriteType = _Parts(9)
 
-                    xT.lnb_power = _Parts(71)
-                    xT.lnb_type = _Parts(72)
-                    xT.toneburst = _Parts(73)
-                    xT.k22 = _Parts(74)
-                    xT.v12 = _Parts(75)
-                    xT.lnb_low = _Parts(76)
-                    xT.lnb_high = _Parts(77)
-                    xT.TID = _Parts(16)
-                    xT.NID = _Parts(17)
+                tb_ListaPreferiti.Add(_tmpPref)
 
-                    xT.BandWidth = _Parts(30)
-                    xT.CodeRateHP = _Parts(31)
-                    xT.CodeRateLP = _Parts(32)
-                    xT.TrasmissionMode = _Parts(33)
-                    xT.GuardInterval = _Parts(34)
-                    xT.HierarchyInformation = _Parts(35)
-                    xT.MODD = _Parts(36)
-                    xT.TpFTAflag = _Parts(37)
+                idPrefer += 1
 
-                    tb_ListaSatelliti.Add(xT)
-
-                    idSatellit += 1
-                End If
-
-            End If
-
-            ' A new bouquet id is assigned each time column 0 changes. The export writes each
-            ' bouquet's rows together, so one exported bouquet maps to one new id. tmpBouq starts
-            ' at -1 so the first row always starts a bouquet.
-            If _Parts(0) <> tmpBouq Then
-                idBouque += 1
-                tmpBouq = _Parts(0)
-            End If
-
-            Dim _tmpPref As New ListaPreferiti
-
-            _tmpPref.IDBouquet = idBouque
-            _tmpPref.IDPreferiti = idPrefer
-            ' After the rewrite above, this is the local channel id, or -1 for a channel-less row.
-            _tmpPref.idChannel = _Parts(2)
-            _tmpPref.satPos = _Parts(3)
-            _tmpPref.NomeSatellite = _Parts(4)
-            _tmpPref.BouquetName = _Parts(5)
-            _tmpPref.CanaleName = _Parts(6)
-            _tmpPref.TypeBouquet = _Parts(7)
-            _tmpPref.SID = _Parts(8)
-            _tmpPref.FavoriteType = _Parts(9)
-
-            tb_ListaPreferiti.Add(_tmpPref)
-
-            idPrefer += 1
-
-        End While
-
-        _stream.Close()
+            End While
+        Finally
+            _stream.Close()
+            Me.Cursor = System.Windows.Forms.Cursors.Default
+        End Try
 
         Dim frmMsg2 As New frmMessageBox("Display", 2, msg036)
         frmMsg2.ShowDialog()
@@ -412,8 +417,6 @@ Partial Public Class eSettings
 
         ' The grid is reloaded so the merged channels appear.
         CaricaGrigliaCanali()
-
-        Me.Cursor = System.Windows.Forms.Cursors.Default
 
     End Sub
 

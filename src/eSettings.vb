@@ -59,9 +59,8 @@ Partial Public Class eSettings
         ' agree.
         Dim lista As IEnumerable(Of ListaPreferiti) = From chso In tb_ListaPreferiti Where (chso.SID = sw.SID) And (chso.idChannel = sw.id) And (chso.satPos = sw.satPos)
 
-        If lista Is Nothing Then Return
-        ' The header is written even when no bouquet holds the channel, leaving it with nothing
-        ' under it.
+        ' No header is written when no bouquet holds the channel.
+        If Not lista.Any() Then Return
         e.Text &= "Present in Bouquets : " & vbLf & "------------------------------------------------------------" & vbLf
         For Each dato As ListaPreferiti In lista
             ' A TypeBouquet of "0" is TV; any other value is shown as Radio.
@@ -87,6 +86,7 @@ Partial Public Class eSettings
         If Not File.Exists(Application.StartupPath & "\" & s_Lingua & ".lng") Then
             Dim settingsR As RegistryKey = Registry.CurrentUser.CreateSubKey("eSettings+")
             settingsR.SetValue("Lingua", "English")
+            settingsR.Close()
             s_Lingua = "English"
             MsgBox("Configuration problem - Set default language", MsgBoxStyle.Exclamation)
         End If
@@ -98,6 +98,7 @@ Partial Public Class eSettings
         subk = Me.regKey.OpenSubKey(regKey.GetValue("Default").ToString())
 
         s_Setting_Corrente = CByte(subk.GetValue("Settings"))
+        subk.Close()
 
         ' These run only after s_Lingua and s_Setting_Corrente have been settled above.
         ImpostaProxy()

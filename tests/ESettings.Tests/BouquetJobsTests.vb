@@ -335,6 +335,8 @@ Public Class BouquetJobsTests
     Public Sub Job33_EsportaBouquetDsc()
         Dim file = CartellaTemp("dsc") & "preferiti.dsc"
         Using f = MostraListaEsempio()
+            ' Hotbird renamed in the satellite list: Rai 1's row takes a new satellite's LNB values.
+            tb_ListaSatelliti(0).SatName = "Hot Bird"
             Dim msg = ConDialoghi(Sub() Esegui(f, "cmsListaBouquet_Esporta_Click"), FileScelto(file))
             Assert.Equal({msg033}, msg.ToArray)
         End Using

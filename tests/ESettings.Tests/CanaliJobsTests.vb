@@ -267,6 +267,12 @@ Public Class CanaliJobsTests
             SelezionaRighe(bouquet, 0)
             Rilascia(bouquet, bouquet, 1, DropTargetLocation.BelowItem, False)
             Assert.Equal({"1:*", "1:Rai 1", "1:--- Sport ---", "1:Tre", "1:Web TV", "2:*", "2:Radio Uno", "2:Radio Cod"}, Tabella())
+            ' Both bouquets dropped above or below one of them: nothing moves.
+            SelezionaRighe(bouquet, 0, 1)
+            Rilascia(bouquet, bouquet, 1, DropTargetLocation.AboveItem, False)
+            SelezionaRighe(bouquet, 0, 1)
+            Rilascia(bouquet, bouquet, 1, DropTargetLocation.BelowItem, False)
+            Assert.Equal({"1:*", "1:Rai 1", "1:--- Sport ---", "1:Tre", "1:Web TV", "2:*", "2:Radio Uno", "2:Radio Cod"}, Tabella())
 
             ' Reorder favourites: Tre and Web TV above Rai 1, then Tre below the marker.
             bouquet.SelectedIndex = 0
@@ -276,6 +282,10 @@ Public Class CanaliJobsTests
             Assert.Equal({"", "Tre", "Web TV", "Rai 1", "--- Sport ---"}, Nomi(pref))
             SelezionaRighe(pref, 1)
             Rilascia(pref, pref, 4, DropTargetLocation.BelowItem, False)
+            Assert.Equal({"", "Web TV", "Rai 1", "--- Sport ---", "Tre"}, Nomi(pref))
+            ' and onto the background, below the rows: nothing moves.
+            SelezionaRighe(pref, 1)
+            Rilascia(pref, pref, -1, DropTargetLocation.Background, False)
             Assert.Equal({"", "Web TV", "Rai 1", "--- Sport ---", "Tre"}, Nomi(pref))
 
             ' Add channels: two below the marker, one on the background, one into a bouquet with no favourite selected.
