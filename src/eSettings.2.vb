@@ -210,7 +210,7 @@ Partial Public Class eSettings
                     tb_ListaPreferiti.InsertRange(Indice, item_copiato)                 ' esegui l'inserimento dei canali trovati
                 Else    ' SE è stato effettuato un drop SOTTO la voce   !!!
                     Indice = tb_ListaPreferiti.FindLastIndex(Function(x) x.idbouquet = DropSink.TargetModel.idbouquet) + 1 + j
-                    j += 1
+                    j += item_copiato.Count
                     tb_ListaPreferiti.InsertRange(Indice, item_copiato)                 ' esegui l'inserimento dei canali trovati
                 End If
 

@@ -273,6 +273,14 @@ Public Class CanaliJobsTests
             SelezionaRighe(bouquet, 0, 1)
             Rilascia(bouquet, bouquet, 1, DropTargetLocation.BelowItem, False)
             Assert.Equal({"1:*", "1:Rai 1", "1:--- Sport ---", "1:Tre", "1:Web TV", "2:*", "2:Radio Uno", "2:Radio Cod"}, Tabella())
+            ' Both dropped below a third bouquet: each keeps its rows together, in order.
+            tb_ListaPreferiti.AddRange({Preferito(9, 3, "Cinema", 0, Nothing), Preferito(10, 3, "Cinema", 0, tb_ListaCanaliGenerali(0))})
+            f.refresh_olvListaBouquet()
+            SelezionaRighe(bouquet, 0, 1)
+            Rilascia(bouquet, bouquet, 2, DropTargetLocation.BelowItem, False)
+            Assert.Equal({"3:*", "3:Rai 1", "1:*", "1:Rai 1", "1:--- Sport ---", "1:Tre", "1:Web TV", "2:*", "2:Radio Uno", "2:Radio Cod"}, Tabella())
+            tb_ListaPreferiti.RemoveRange(0, 2)
+            f.refresh_olvListaBouquet()
 
             ' Reorder favourites: Tre and Web TV above Rai 1, then Tre below the marker.
             bouquet.SelectedIndex = 0
