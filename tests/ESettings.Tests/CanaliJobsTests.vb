@@ -267,6 +267,20 @@ Public Class CanaliJobsTests
             SelezionaRighe(bouquet, 0)
             Rilascia(bouquet, bouquet, 1, DropTargetLocation.BelowItem, False)
             Assert.Equal({"1:*", "1:Rai 1", "1:--- Sport ---", "1:Tre", "1:Web TV", "2:*", "2:Radio Uno", "2:Radio Cod"}, Tabella())
+            ' Both bouquets dropped above or below one of them: nothing moves.
+            SelezionaRighe(bouquet, 0, 1)
+            Rilascia(bouquet, bouquet, 1, DropTargetLocation.AboveItem, False)
+            SelezionaRighe(bouquet, 0, 1)
+            Rilascia(bouquet, bouquet, 1, DropTargetLocation.BelowItem, False)
+            Assert.Equal({"1:*", "1:Rai 1", "1:--- Sport ---", "1:Tre", "1:Web TV", "2:*", "2:Radio Uno", "2:Radio Cod"}, Tabella())
+            ' Both dropped below a third bouquet: each keeps its rows together, in order.
+            tb_ListaPreferiti.AddRange({Preferito(9, 3, "Cinema", 0, Nothing), Preferito(10, 3, "Cinema", 0, tb_ListaCanaliGenerali(0))})
+            f.refresh_olvListaBouquet()
+            SelezionaRighe(bouquet, 0, 1)
+            Rilascia(bouquet, bouquet, 2, DropTargetLocation.BelowItem, False)
+            Assert.Equal({"3:*", "3:Rai 1", "1:*", "1:Rai 1", "1:--- Sport ---", "1:Tre", "1:Web TV", "2:*", "2:Radio Uno", "2:Radio Cod"}, Tabella())
+            tb_ListaPreferiti.RemoveRange(0, 2)
+            f.refresh_olvListaBouquet()
 
             ' Reorder favourites: Tre and Web TV above Rai 1, then Tre below the marker.
             bouquet.SelectedIndex = 0
@@ -276,6 +290,10 @@ Public Class CanaliJobsTests
             Assert.Equal({"", "Tre", "Web TV", "Rai 1", "--- Sport ---"}, Nomi(pref))
             SelezionaRighe(pref, 1)
             Rilascia(pref, pref, 4, DropTargetLocation.BelowItem, False)
+            Assert.Equal({"", "Web TV", "Rai 1", "--- Sport ---", "Tre"}, Nomi(pref))
+            ' and onto the background, below the rows: nothing moves.
+            SelezionaRighe(pref, 1)
+            Rilascia(pref, pref, -1, DropTargetLocation.Background, False)
             Assert.Equal({"", "Web TV", "Rai 1", "--- Sport ---", "Tre"}, Nomi(pref))
 
             ' Add channels: two below the marker, one on the background, one into a bouquet with no favourite selected.
