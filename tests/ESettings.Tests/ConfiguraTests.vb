@@ -91,23 +91,18 @@ Public Class ConfiguraTests
         For Each prova In {(CartellaTemp("pref-vuota"), msg034, ""), (piena, msg047, "2;0;0;" & String.Join(";", Enumerable.Repeat("1", 23)))}
             Dim messaggi As New List(Of String)
             Dim frm As New frmCaricaPref With {.wsettingType = SettingType.Spark}
-            Dim timer As New Timer With {.Interval = 100}
-            AddHandler timer.Tick, Sub()
-                                       For Each f In Application.OpenForms.Cast(Of Form).ToList()
-                                           If TypeOf f Is frmCaricaFile Then
-                                               f.Controls.Find("txtPercorso", True)(0).Text = prova.Item1.TrimEnd(Path.DirectorySeparatorChar)
-                                               CType(f.Controls.Find("btSalva", True)(0), Button).PerformClick()
-                                           ElseIf TypeOf f Is frmMessageBox Then
-                                               messaggi.Add(CType(f, frmMessageBox).Testo)
-                                               f.Close()
-                                           End If
-                                       Next
-                                   End Sub
-            timer.Start()
             Try
-                frm.GetType().GetMethod("btsalva_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {Nothing, EventArgs.Empty})
+                RispondiDialoghi(Sub() Chiama(frm, "btsalva_Click"),
+                                 Sub(f)
+                                     If TypeOf f Is frmCaricaFile Then
+                                         Ctl(f, "txtPercorso").Text = prova.Item1.TrimEnd(Path.DirectorySeparatorChar)
+                                         Ctl(f, "btSalva").PerformClick()
+                                     ElseIf TypeOf f Is frmMessageBox Then
+                                         messaggi.Add(CType(f, frmMessageBox).Testo)
+                                         f.Close()
+                                     End If
+                                 End Sub)
             Finally
-                timer.Dispose()
                 frm.Dispose()
             End Try
             Assert.Equal({prova.Item2}, messaggi)

@@ -359,23 +359,6 @@ Public Class SalvaFileTests
     End Sub
 
     ' ---- PID dal web stand-in ----
-    Private Shared Function PortaLibera() As Integer
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        l.Start()
-        Dim p = CType(l.LocalEndpoint, Net.IPEndPoint).Port
-        l.Stop()
-        Return p
-    End Function
-
-    Private Shared Function Esegui(script As String, ParamArray args() As String) As Integer
-        Dim radice = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", ".."))
-        Dim psi As New Diagnostics.ProcessStartInfo("/bin/bash", """" & Path.Combine(radice, "stubs", "web", script) & """ " & String.Join(" ", args)) With {.UseShellExecute = False}
-        Using p = Diagnostics.Process.Start(psi)
-            p.WaitForExit(20000)
-            Return p.ExitCode
-        End Using
-    End Function
-
     <Fact>
     Public Sub AggiornaPID_DalWebStandIn_PoiStandInFermo()
         AvviaProgramma()
@@ -389,8 +372,8 @@ Public Class SalvaFileTests
         Using s = File.Create(web & "channel/backupdatiSat_NEW130.xml")
             Call New Xml.Serialization.XmlSerializer(GetType(List(Of importDati))).Serialize(s, dati)
         End Using
-        Dim porta = PortaLibera()
-        Assert.Equal(0, Esegui("start.sh", web, porta.ToString))
+        Dim porta = RicevitoreFixture.PortaLibera()
+        Assert.Equal(0, RicevitoreFixture.Script("start.sh", $"""{web}"" {porta}", "web"))
         Dim chiave = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("eSettings+")
         Try
             ' The program's own proxy setting, read by eSettings.ImpostaProxy into myProxy.
@@ -412,7 +395,7 @@ Public Class SalvaFileTests
             Assert.Equal(515, letto.VPID)
 
             ' Stand-in stopped: the code's own message (msg024) and the save goes on.
-            Esegui("stop.sh", porta.ToString)
+            RicevitoreFixture.Script("stop.sh", CStr(porta), "web")
             uno.PMTPID = -1 : uno.VPID = -1
             messaggi.Clear()
             Dim cartella2 = CartellaTemp("pid-fermo")
@@ -421,7 +404,7 @@ Public Class SalvaFileTests
             Assert.Equal(-1, uno.PMTPID)
             Assert.True(File.Exists(cartella2 & "services.xml"))
         Finally
-            Esegui("stop.sh", porta.ToString)
+            RicevitoreFixture.Script("stop.sh", CStr(porta), "web")
             chiave.SetValue("Proxy", "False")
             chiave.Flush()
             myProxy.Address = Nothing

@@ -88,7 +88,7 @@ Public Class StrumentiTests
             New importDati With {.possat = 130, .freq = 10992, .pol = "V", .sr = 27500, .TID = 5, .NID = 318, .SID = 301, .channel = "Tre", .V_PID = 512}})
 
         Dim ascolto = New HttpListener()
-        Dim porta = PortaLibera()
+        Dim porta = RicevitoreFixture.PortaLibera()
         ascolto.Prefixes.Add("http://127.0.0.1:" & porta & "/")
         ascolto.Start()
         Dim servizio = Threading.Tasks.Task.Run(Sub() Servi(ascolto, cartella))
@@ -131,14 +131,6 @@ Public Class StrumentiTests
             Call New XmlSerializer(GetType(List(Of T))).Serialize(fs, dati)
         End Using
     End Sub
-
-    Private Shared Function PortaLibera() As Integer
-        Dim l As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        l.Start()
-        Dim p = CType(l.LocalEndpoint, IPEndPoint).Port
-        l.Stop()
-        Return p
-    End Function
 
     ''' <summary>Serves the files of the folder by name; 404 for any other.</summary>
     Private Shared Sub Servi(ascolto As HttpListener, cartella As String)
