@@ -4,8 +4,8 @@ Public Class frmNoteVersione
 
     Public Sub New()
         InitializeComponent()
-        btChiudi.Text = CStr(CercaTraduzione("chiudi", s_Lingua))
-        Me.Text = CStr(CercaTraduzione("note", s_Lingua))
+        btChiudi.Text = CercaTraduzione("chiudi", s_Lingua)
+        Me.Text = CercaTraduzione("note", s_Lingua)
     End Sub
 
     Private Sub frmNoteVersione_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
