@@ -1,5 +1,5 @@
 Public Class frmInputIPTV
-    Private Sub frmImportIPTV_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmInputIPTV_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' Apply stays disabled until both text boxes hold text.
         btApplica.Enabled = False
     End Sub
