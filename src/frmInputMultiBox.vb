@@ -50,7 +50,7 @@ Public Class frmInputMultiBox
         ImpostaLingua()
     End Sub
 
-    Private Sub frmInputBox_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmInputMultiBox_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim arr As String()
         arr = Split(valore, ";")
         ' Expects valore to end with ";"; otherwise its last value is not shown.
