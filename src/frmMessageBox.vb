@@ -4,7 +4,7 @@ Public Class frmMessageBox
     Public Property Testo As String
     Public Property Risposta As Boolean
 
-    Private Sub frmMessaggio_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMessageBox_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 
