@@ -10,8 +10,8 @@ Public Class frmCancellaSatellite
         Dim querySat = From tbapp In tb_ListaCanaliGenerali
                        Where tbapp.IPTV = False
                        Select tbapp.NomeSatellite, tbapp.satPos Distinct
-        For Each ListaCanali In querySat
-            Me.lvSatelliti.Items.Add(Me.displayPosSat(ListaCanali.satPos) & " - " & ListaCanali.NomeSatellite, ListaCanali.satPos.ToString)
+        For Each sat In querySat
+            Me.lvSatelliti.Items.Add(Me.displayPosSat(sat.satPos) & " - " & sat.NomeSatellite, sat.satPos.ToString)
         Next
         Me.lvSatelliti.CheckBoxes = True
     End Sub
