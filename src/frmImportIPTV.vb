@@ -114,37 +114,37 @@ Public Class frmImportIPTV
 
 
         For Each itm In olvListaCanaliIPTV.CheckedObjects
-            Dim ablock As New ListaCanali
+            Dim nuovoCanale As New ListaCanali
 
             If tb_ListaCanaliGenerali.Count = 0 Then
-                ablock.id = 1
+                nuovoCanale.id = 1
             Else
                 ' Ids are max plus one, recomputed per item because each new entry is added at
                 ' once: existing ids 3 and 7 give 8, then 9.
-                ablock.id = tb_ListaCanaliGenerali.Select(Function(tb) tb.id).Max + 1
+                nuovoCanale.id = tb_ListaCanaliGenerali.Select(Function(tb) tb.id).Max + 1
             End If
 
             ' The item is late-bound; VB name matching ignores case, so urlCanaleIPTV reaches
             ' URLCanaleIPTV.
-            ablock.url = itm.urlCanaleIPTV
-            ablock.IPTV = True
-            ablock.satPos = 9999
+            nuovoCanale.url = itm.urlCanaleIPTV
+            nuovoCanale.IPTV = True
+            nuovoCanale.satPos = 9999
 
             Dim nidCanali = From tb In tb_ListaCanaliGenerali Where tb.IPTV Select tb.SID
             ' SIDs are numbered only among IPTV entries: existing IPTV SIDs 1 and 2 give 3, then
             ' 4; with none the first is 1.
-            ablock.SID = If(nidCanali.Count > 0, nidCanali.Max + 1, 1)
+            nuovoCanale.SID = If(nidCanali.Count > 0, nidCanali.Max + 1, 1)
 
-            ablock.NameSpaces = "00000000"
-            ablock.NomeSatellite = "IPTV"
-            ablock.typeCanale = 0
-            ablock.radio = False
-            ablock.TV = True
-            ablock.dati = False
-            ablock.NomeCanale = itm.nomeCanaleIPTV
-            ablock.Servicetype = &H1001
+            nuovoCanale.NameSpaces = "00000000"
+            nuovoCanale.NomeSatellite = "IPTV"
+            nuovoCanale.typeCanale = 0
+            nuovoCanale.radio = False
+            nuovoCanale.TV = True
+            nuovoCanale.dati = False
+            nuovoCanale.NomeCanale = itm.nomeCanaleIPTV
+            nuovoCanale.Servicetype = &H1001
 
-            tb_ListaCanaliGenerali.Add(ablock)
+            tb_ListaCanaliGenerali.Add(nuovoCanale)
         Next
 
         If olvListaCanaliIPTV.CheckedObjects.Count > 0 AndAlso (From tb1 In tb_ListaSatelliti Where tb1.position = 9999).Count = 0 Then
