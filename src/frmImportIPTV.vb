@@ -9,8 +9,6 @@ Public Class frmImportIPTV
     End Sub
 
     Private Sub btDownload_Click(sender As Object, e As EventArgs) Handles btDownload.Click
-        Dim NomeCanale As String = ""
-        Dim nomeCanaleSplit As String = ""
         Dim nomeChannelSplit As String = ""
         Dim urlChannelSplit As String = ""
 
@@ -42,7 +40,6 @@ Public Class frmImportIPTV
                 Dim canale() As String = Split(strcanali(i), ",", 2)
 
                 If canale.Length > 1 Then
-                    NomeCanale = Trim(canale(0))
                     ' A CRLF or a bare LF line break separates title from address; element 0 is the
                     ' title and element 1 the stream URL.
                     Dim nomeCanaleIPTV() As String = Trim(canale(1)).Split({vbCrLf, vbLf}, StringSplitOptions.None)
@@ -50,10 +47,8 @@ Public Class frmImportIPTV
                     ' the name: "News: Rai 1" gives "Rai 1", "A:B:C" gives "B".
                     Dim nomeChannel() As String = Split(Trim(nomeCanaleIPTV(0)), ":")
                     If nomeChannel.Length > 1 Then
-                        nomeCanaleSplit = Trim(nomeChannel(0))
                         nomeChannelSplit = Trim(nomeChannel(1))
                     Else
-                        nomeCanaleSplit = ""
                         nomeChannelSplit = Trim(nomeChannel(0))
                     End If
 
