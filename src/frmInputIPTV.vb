@@ -45,11 +45,11 @@ Public Class frmInputIPTV
         ' Add the "IPTV" satellite at position 9999 only once; new channels point to it through
         ' satPos 9999. Its id is one more than the largest in w_tb_ListaSatelliti.
         If (From tb1 In tb_ListaSatelliti Where tb1.position = 9999).Count = 0 Then
-            Dim auxss As New ListaSatelliti
-            auxss.id = CUInt((From tb In w_tb_ListaSatelliti Select tb.id).Max + 1)
-            auxss.SatName = "IPTV"
-            auxss.position = 9999
-            tb_ListaSatelliti.Add(auxss)
+            Dim nuovoSat As New ListaSatelliti
+            nuovoSat.id = CUInt((From tb In w_tb_ListaSatelliti Select tb.id).Max + 1)
+            nuovoSat.SatName = "IPTV"
+            nuovoSat.position = 9999
+            tb_ListaSatelliti.Add(nuovoSat)
         End If
         btApplica.Enabled = False
         Tag = "OFF"
