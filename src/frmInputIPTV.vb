@@ -20,13 +20,13 @@ Public Class frmInputIPTV
         auxCanale.IPTV = True
         auxCanale.satPos = 9999
 
-        Dim AuxLista = From tb2 In tb_ListaCanaliGenerali Where tb2.IPTV Select tb2.SID
+        Dim sidIPTV = From tb2 In tb_ListaCanaliGenerali Where tb2.IPTV Select tb2.SID
 
 
 
         ' SID is counted only among IPTV channels, so the first one gets 1; with IPTV SIDs 3 and 7
         ' the new one gets 8.
-        auxCanale.SID = If(AuxLista.Count > 0, AuxLista.Max + 1, 1)
+        auxCanale.SID = If(sidIPTV.Count > 0, sidIPTV.Max + 1, 1)
 
         auxCanale.NameSpaces = "00000000"
         auxCanale.NomeSatellite = "IPTV"
