@@ -125,10 +125,10 @@ Public Class frmImportIPTV
             nuovoCanale.IPTV = True
             nuovoCanale.satPos = 9999
 
-            Dim nidCanali = From tb In tb_ListaCanaliGenerali Where tb.IPTV Select tb.SID
+            Dim sidIPTV = From tb In tb_ListaCanaliGenerali Where tb.IPTV Select tb.SID
             ' SIDs are numbered only among IPTV entries: existing IPTV SIDs 1 and 2 give 3, then
             ' 4; with none the first is 1.
-            nuovoCanale.SID = If(nidCanali.Count > 0, nidCanali.Max + 1, 1)
+            nuovoCanale.SID = If(sidIPTV.Count > 0, sidIPTV.Max + 1, 1)
 
             nuovoCanale.NameSpaces = "00000000"
             nuovoCanale.NomeSatellite = "IPTV"
