@@ -7,15 +7,15 @@ Public Class frmStatistiche
         ' exists; position 8888 is shown as DVB-T.
         Dim StatData = From tb1 In tb_ListaCanaliGenerali
                        Order By tb1.satPos
-                       Group tb1 By gr1 = tb1.satPos, tb1.NomeSatellite Into NumCanaliTotali = Group
-                       Select NomeSatellite = If(NumCanaliTotali(0).satPos = 8888, "DVB-T", NumCanaliTotali(0).NomeSatellite),
-                              tot_canaleTV = NumCanaliTotali.Count(Function(f) f.TV),
-                              tot_canaleTVcod = NumCanaliTotali.Count(Function(f) f.TV And f.criptato),
-                              tot_canaleTVhd = NumCanaliTotali.Count(Function(f) f.HD),
-                              tot_canaleRADIO = NumCanaliTotali.Count(Function(f) f.radio),
-                              tot_canaleRADIOcod = NumCanaliTotali.Count(Function(f) f.radio And f.criptato),
-                              tot_canaleDATI = NumCanaliTotali.Count(Function(f) f.dati),
-                              tot_canale = NumCanaliTotali.Count()
+                       Group tb1 By gr1 = tb1.satPos, tb1.NomeSatellite Into CanaliSatellite = Group
+                       Select NomeSatellite = If(CanaliSatellite(0).satPos = 8888, "DVB-T", CanaliSatellite(0).NomeSatellite),
+                              tot_canaleTV = CanaliSatellite.Count(Function(f) f.TV),
+                              tot_canaleTVcod = CanaliSatellite.Count(Function(f) f.TV And f.criptato),
+                              tot_canaleTVhd = CanaliSatellite.Count(Function(f) f.HD),
+                              tot_canaleRADIO = CanaliSatellite.Count(Function(f) f.radio),
+                              tot_canaleRADIOcod = CanaliSatellite.Count(Function(f) f.radio And f.criptato),
+                              tot_canaleDATI = CanaliSatellite.Count(Function(f) f.dati),
+                              tot_canale = CanaliSatellite.Count()
 
         ObjectListView1.FullRowSelect = True
         ObjectListView1.UseCustomSelectionColors = True
