@@ -381,37 +381,37 @@ Public Class frmModificaCanale
                     ' control is shown.
                     Mytmplabel.SetBounds(e.CellBounds.X, e.CellBounds.Y, e.CellBounds.Width - 10, e.CellBounds.Height)
 
-                    Dim frmInputComboxMultiBox As New frmInputPidAudioMultiBox
+                    Dim frmPidAudio As New frmInputPidAudioMultiBox
 
                     ' Items 18 to 20 are the audio PID, type and language rows. The dialog is
                     ' filled with all three because they are edited together.
-                    frmInputComboxMultiBox.wPidAudio = olvListaField.Items(18).SubItems.Item(2).Text
-                    frmInputComboxMultiBox.wtypeAudio = olvListaField.Items(19).SubItems.Item(2).Text
-                    frmInputComboxMultiBox.wLangAudio = olvListaField.Items(20).SubItems.Item(2).Text
+                    frmPidAudio.wPidAudio = olvListaField.Items(18).SubItems.Item(2).Text
+                    frmPidAudio.wtypeAudio = olvListaField.Items(19).SubItems.Item(2).Text
+                    frmPidAudio.wLangAudio = olvListaField.Items(20).SubItems.Item(2).Text
 
-                    frmInputComboxMultiBox.ShowDialog()
+                    frmPidAudio.ShowDialog()
 
                     If e.RowObject.ordgroup = 19 Then
-                        e.NewValue = frmInputComboxMultiBox.wPidAudio
-                        Mytmplabel.Text = frmInputComboxMultiBox.wPidAudio
+                        e.NewValue = frmPidAudio.wPidAudio
+                        Mytmplabel.Text = frmPidAudio.wPidAudio
                     End If
 
                     If e.RowObject.ordgroup = 20 Then
-                        e.NewValue = frmInputComboxMultiBox.wtypeAudio
-                        Mytmplabel.Text = frmInputComboxMultiBox.wtypeAudio
+                        e.NewValue = frmPidAudio.wtypeAudio
+                        Mytmplabel.Text = frmPidAudio.wtypeAudio
                     End If
 
                     If e.RowObject.ordgroup = 21 Then
-                        e.NewValue = frmInputComboxMultiBox.wLangAudio
-                        Mytmplabel.Text = frmInputComboxMultiBox.wLangAudio
+                        e.NewValue = frmPidAudio.wLangAudio
+                        Mytmplabel.Text = frmPidAudio.wLangAudio
                     End If
 
                     ' All three audio cells are rewritten whichever one was clicked, so the three
                     ' lists stay in step. The label only displays the result in the cell.
-                    olvListaField.Items(18).SubItems.Item(2).Text = frmInputComboxMultiBox.wPidAudio
-                    olvListaField.Items(19).SubItems.Item(2).Text = frmInputComboxMultiBox.wtypeAudio
-                    olvListaField.Items(20).SubItems.Item(2).Text = frmInputComboxMultiBox.wLangAudio
-                    frmInputComboxMultiBox.Dispose()
+                    olvListaField.Items(18).SubItems.Item(2).Text = frmPidAudio.wPidAudio
+                    olvListaField.Items(19).SubItems.Item(2).Text = frmPidAudio.wtypeAudio
+                    olvListaField.Items(20).SubItems.Item(2).Text = frmPidAudio.wLangAudio
+                    frmPidAudio.Dispose()
 
                     e.Control = Mytmplabel
 
