@@ -52,7 +52,6 @@ Public Class frmInputPidAudioMultiBox
 
 
     Private Sub ObjectListView1_CellEditStarting(ByVal sender As Object, ByVal e As BrightIdeasSoftware.CellEditEventArgs) Handles olvListaField.CellEditStarting
-        Dim modelObject As Object = e.RowObject
         Dim cboEditor As New ComboBox()
         Dim nudEditor As New NumericUpDown()
 
