@@ -264,7 +264,7 @@ Public Class frmModificaCanale
     End Sub
     Private Sub ObjectListView1_CellEditStarting(ByVal sender As Object, ByVal e As BrightIdeasSoftware.CellEditEventArgs) Handles olvListaField.CellEditStarting
 
-        Dim myList As Object = e.RowObject
+        Dim riga As Object = e.RowObject
 
         Dim MytmpComboxBox As New ComboBox
         Dim Mytmplabel As New Label
@@ -275,7 +275,7 @@ Public Class frmModificaCanale
         Dim varmin As Int64 = 0
 
         ' Shows the hint of the row being edited in the panel under the list.
-        Me.lblInfo.Text = myList.nota
+        Me.lblInfo.Text = riga.nota
 
         btSalva.Visible = True
 
@@ -283,7 +283,7 @@ Public Class frmModificaCanale
 
             Case "Valore"
 
-                If myList.tipo = TipoVal._combo Then
+                If riga.tipo = TipoVal._combo Then
 
                     MytmpComboxBox.SetBounds(e.CellBounds.X, e.CellBounds.Y, e.CellBounds.Width - 10, e.CellBounds.Height)
 
@@ -296,7 +296,7 @@ Public Class frmModificaCanale
                     MytmpComboxBox.DisplayMember = "key"
                     MytmpComboxBox.ValueMember = "value"
 
-                    For Each rowapp In myList.valoririf
+                    For Each rowapp In riga.valoririf
                         MytmpComboxBox.Items.Add(New DictionaryEntry(rowapp.descrizione, rowapp.key))
                     Next
 
@@ -306,7 +306,7 @@ Public Class frmModificaCanale
                     MytmpComboxBox.Text = e.Value
                     ' The row's ordgroup becomes the control name so the change handler can tell
                     ' which row fired it.
-                    MytmpComboxBox.Name = myList.ordgroup
+                    MytmpComboxBox.Name = riga.ordgroup
                     ' The handler is attached only after the initial selection is made, so showing
                     ' the current value does not trigger the channel-type side effects.
                     AddHandler MytmpComboxBox.SelectedIndexChanged, AddressOf MytmpComboxBox_SelectedIndexChanged
@@ -316,19 +316,19 @@ Public Class frmModificaCanale
 
                 ' Rows whose value is not numeric skip this branch and keep the editor the list
                 ' already prepared.
-                If (myList.tipo = TipoVal._ubyte Or myList.tipo = TipoVal._uint16 Or myList.tipo = TipoVal._uint32) And IsNumeric(e.Value) Then
+                If (riga.tipo = TipoVal._ubyte Or riga.tipo = TipoVal._uint16 Or riga.tipo = TipoVal._uint32) And IsNumeric(e.Value) Then
 
                     MytmpNumericUpDown.SetBounds(e.CellBounds.X, e.CellBounds.Y, e.CellBounds.Width - 10, e.CellBounds.Height)
 
-                    If myList.tipo = TipoVal._ubyte Then
+                    If riga.tipo = TipoVal._ubyte Then
                         varmax = 255
                     End If
 
-                    If myList.tipo = TipoVal._uint16 Then
+                    If riga.tipo = TipoVal._uint16 Then
                         varmax = 65535
                     End If
 
-                    If myList.tipo = TipoVal._uint32 Then
+                    If riga.tipo = TipoVal._uint32 Then
                         varmax = 4294967295
                     End If
 
@@ -347,21 +347,21 @@ Public Class frmModificaCanale
 
                 End If
 
-                If (myList.tipo = TipoVal._byte Or myList.tipo = TipoVal._int16 Or myList.tipo = TipoVal._int32) And IsNumeric(e.Value) Then
+                If (riga.tipo = TipoVal._byte Or riga.tipo = TipoVal._int16 Or riga.tipo = TipoVal._int32) And IsNumeric(e.Value) Then
 
                     MytmpNumericUpDown.SetBounds(e.CellBounds.X, e.CellBounds.Y, e.CellBounds.Width - 10, e.CellBounds.Height)
 
-                    If myList.tipo = TipoVal._byte Then
+                    If riga.tipo = TipoVal._byte Then
                         varmin = -128
                         varmax = 127
                     End If
 
-                    If myList.tipo = TipoVal._int16 Then
+                    If riga.tipo = TipoVal._int16 Then
                         varmin = -32768
                         varmax = 32767
                     End If
 
-                    If myList.tipo = TipoVal._int32 Then
+                    If riga.tipo = TipoVal._int32 Then
                         varmin = -2147483648
                         varmax = 2147483647
                     End If
@@ -374,7 +374,7 @@ Public Class frmModificaCanale
                 End If
 
 
-                If myList.tipo = TipoVal._multi_int16 Then
+                If riga.tipo = TipoVal._multi_int16 Then
 
 
                     ' The dialog opens modally while the cell edit is starting, before any editor
@@ -418,7 +418,7 @@ Public Class frmModificaCanale
                 End If
 
 
-                If myList.tipo = TipoVal._boolean Then
+                If riga.tipo = TipoVal._boolean Then
 
                     Mytmpcheckbox.SetBounds(e.CellBounds.X, e.CellBounds.Y, e.CellBounds.Width - 10, e.CellBounds.Height)
 
@@ -427,7 +427,7 @@ Public Class frmModificaCanale
                     Mytmpcheckbox.Checked = e.Value
 
                     ' The change handler uses this name to pick out the HD row, 22.
-                    Mytmpcheckbox.Name = myList.ordgroup
+                    Mytmpcheckbox.Name = riga.ordgroup
 
                     AddHandler Mytmpcheckbox.CheckedChanged, AddressOf Mytmpcheckbox_CheckedChanged
 
