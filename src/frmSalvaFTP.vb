@@ -16,7 +16,7 @@ Public Class frmSalvaFTP
   ByVal wParam As Integer, _
   ByVal lParam As Integer) As Integer
 
-    Private Sub frmCaricaFTP_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSalvaFTP_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim mys() As String
 
         mys = regKey.GetSubKeyNames()
