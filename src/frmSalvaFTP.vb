@@ -63,10 +63,10 @@ Public Class frmSalvaFTP
         ' With no language set, the designer texts stay as they are.
         If s_Lingua = "" Then Exit Sub
 
-        lblProfilo.Text = CType(CercaTraduzione("profilo", s_Lingua), String)
-        btSalva.Text = CType(CercaTraduzione("scrivi", s_Lingua), String)
-        btChiudi.Text = CType(CercaTraduzione("chiudi", s_Lingua), String)
-        Me.Text = CType(CercaTraduzione("scrividecoder", s_Lingua), String)
+        lblProfilo.Text = CercaTraduzione("profilo", s_Lingua)
+        btSalva.Text = CercaTraduzione("scrivi", s_Lingua)
+        btChiudi.Text = CercaTraduzione("chiudi", s_Lingua)
+        Me.Text = CercaTraduzione("scrividecoder", s_Lingua)
     End Sub
 
     Private Sub btSalva_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btSalva.Click
