@@ -17,15 +17,15 @@ Public Class frmSalvaFTP
   ByVal lParam As Integer) As Integer
 
     Private Sub frmSalvaFTP_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim mys() As String
+        Dim profili() As String
 
-        mys = regKey.GetSubKeyNames()
+        profili = regKey.GetSubKeyNames()
         ' Binding the data source raises SelectedIndexChanged, so prof is already opened for the
         ' first profile before the default is selected.
-        cbProfilo.DataSource = mys
+        cbProfilo.DataSource = profili
         cbProfilo.SelectedIndex = Math.Max(cbProfilo.SelectedIndex, cbProfilo.FindStringExact("" & regKey.GetValue("Default")))
 
-        If mys.Length = 0 Then
+        If profili.Length = 0 Then
             btSalva.Enabled = False
             Exit Sub
         End If
