@@ -479,8 +479,8 @@ Public Class frmSalvaFTP
         If myftp.Errore <> "" Then
             Return False
         Else
-            For Each esito As String In elenco
-                Dim g As String = esito.ToLower
+            For Each nomeFile As String In elenco
+                Dim g As String = nomeFile.ToLower
                 If tipoSistema = Decoder.Enigma2 Then
                     ' Names are compared lowercased, so the prefixes match regardless of case on
                     ' the receiver.
@@ -491,10 +491,10 @@ Public Class frmSalvaFTP
                        g.StartsWith("userbouquet.") OrElse _
                        g.StartsWith("bouquets.") OrElse _
                        g.StartsWith("ubouquets.") Then
-                        If myftp.DeleteFTP(esito) Then
-                            DisplayInfo("delete " + esito.ToString)
+                        If myftp.DeleteFTP(nomeFile) Then
+                            DisplayInfo("delete " + nomeFile)
                         Else
-                            DisplayInfo(myftp.Errore + "  delete " + esito.ToString)
+                            DisplayInfo(myftp.Errore + "  delete " + nomeFile)
                             myftp.CloseFTP()
                             Return False
                         End If
@@ -507,10 +507,10 @@ Public Class frmSalvaFTP
                        g.StartsWith("ubouquets.") OrElse _
                        g.StartsWith("terrestrial.") OrElse _
                        g.StartsWith("webtv.") Then
-                        If myftp.DeleteFTP(esito) Then
-                            DisplayInfo("delete " + esito.ToString)
+                        If myftp.DeleteFTP(nomeFile) Then
+                            DisplayInfo("delete " + nomeFile)
                         Else
-                            DisplayInfo(myftp.Errore + "  delete " + esito.ToString)
+                            DisplayInfo(myftp.Errore + "  delete " + nomeFile)
                             myftp.CloseFTP()
                             Return False
                         End If
