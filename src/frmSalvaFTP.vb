@@ -71,8 +71,8 @@ Public Class frmSalvaFTP
 
     Private Sub btSalva_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btSalva.Click
         '
-        Dim dirs() As FileInfo
-        Dim directoryEn2 As DirectoryInfo
+        Dim files() As FileInfo
+        Dim tempDir As DirectoryInfo
 
 
         ' The message is sent to the inner ProgressBar's window handle, because the
@@ -210,16 +210,16 @@ Public Class frmSalvaFTP
                     Exit Sub
                 End If
 
-                directoryEn2 = New DirectoryInfo(pathTmp)
+                tempDir = New DirectoryInfo(pathTmp)
 
-                dirs = directoryEn2.GetFiles()
+                files = tempDir.GetFiles()
 
                 ' Every file in the temp folder is sent. For Enigma2, only satellites.xml goes to
                 ' Dir1 and all others go to Dir2. The first failed upload stops the loop, and
                 ' files already sent stay on the receiver.
-                For Each mydirectory As System.IO.FileInfo In dirs
-                    If mydirectory.Name.ToLower = "satellites.xml" Then
-                        If myftp.WriteFTP(mydirectory.FullName, prof.GetValue("Dir1").ToString + "/satellites.xml") Then
+                For Each myfile As System.IO.FileInfo In files
+                    If myfile.Name.ToLower = "satellites.xml" Then
+                        If myftp.WriteFTP(myfile.FullName, prof.GetValue("Dir1").ToString + "/satellites.xml") Then
                             DisplayInfo("satellites.xml")
                         Else
                             DisplayInfo(myftp.Errore + " /satellites.xml")
@@ -230,10 +230,10 @@ Public Class frmSalvaFTP
                             Exit Sub
                         End If
                     Else
-                        If myftp.WriteFTP(mydirectory.FullName, prof.GetValue("Dir2").ToString + "/" + mydirectory.Name) Then
-                            DisplayInfo(mydirectory.Name)
+                        If myftp.WriteFTP(myfile.FullName, prof.GetValue("Dir2").ToString + "/" + myfile.Name) Then
+                            DisplayInfo(myfile.Name)
                         Else
-                            DisplayInfo(myftp.Errore + " /" + mydirectory.Name)
+                            DisplayInfo(myftp.Errore + " /" + myfile.Name)
                             myftp.CloseFTP()
                             Me.Cursor = Cursors.Default
                             btSalva.Enabled = True
@@ -404,18 +404,18 @@ Public Class frmSalvaFTP
                     Exit Sub
                 End If
 
-                directoryEn2 = New DirectoryInfo(pathTmp)
+                tempDir = New DirectoryInfo(pathTmp)
 
-                dirs = directoryEn2.GetFiles()
+                files = tempDir.GetFiles()
 
                 ' For Neutrino the split is reversed: the three bouquet and service files go to
                 ' Dir2 and the rest go to Dir1. Remote names are always lowercased.
-                For Each mydirectory As System.IO.FileInfo In dirs
-                    If mydirectory.Name.ToLower = "bouquets.xml" Or mydirectory.Name.ToLower = "ubouquets.xml" Or mydirectory.Name.ToLower = "services.xml" Then
-                        If myftp.WriteFTP(mydirectory.FullName, prof.GetValue("Dir2").ToString + "/" + mydirectory.Name.ToLower) Then
-                            DisplayInfo(mydirectory.Name.ToLower)
+                For Each myfile As System.IO.FileInfo In files
+                    If myfile.Name.ToLower = "bouquets.xml" Or myfile.Name.ToLower = "ubouquets.xml" Or myfile.Name.ToLower = "services.xml" Then
+                        If myftp.WriteFTP(myfile.FullName, prof.GetValue("Dir2").ToString + "/" + myfile.Name.ToLower) Then
+                            DisplayInfo(myfile.Name.ToLower)
                         Else
-                            DisplayInfo(myftp.Errore + " /" + mydirectory.Name.ToLower)
+                            DisplayInfo(myftp.Errore + " /" + myfile.Name.ToLower)
                             myftp.CloseFTP()
                             Me.Cursor = Cursors.Default
                             btSalva.Enabled = True
@@ -423,10 +423,10 @@ Public Class frmSalvaFTP
                             Exit Sub
                         End If
                     Else
-                        If myftp.WriteFTP(mydirectory.FullName, prof.GetValue("Dir1").ToString + "/" + mydirectory.Name.ToLower) Then
-                            DisplayInfo(mydirectory.Name.ToLower)
+                        If myftp.WriteFTP(myfile.FullName, prof.GetValue("Dir1").ToString + "/" + myfile.Name.ToLower) Then
+                            DisplayInfo(myfile.Name.ToLower)
                         Else
-                            DisplayInfo(myftp.Errore + " /" + mydirectory.Name.ToLower)
+                            DisplayInfo(myftp.Errore + " /" + myfile.Name.ToLower)
                             myftp.CloseFTP()
                             Me.Cursor = Cursors.Default
                             btSalva.Enabled = True
