@@ -189,7 +189,7 @@ Public Class frmCaricaFTP
 
             Dim readerTV As String() = IO.File.ReadAllLines(IO.Path.Combine(pathTemp, "bouquets.tv"))
             Dim pos1, pos2 As Integer
-            Dim tmp1, stringa3 As String
+            Dim bouquetTV, bouquetRadio As String
 
             For Each testo As String In readerTV
                 If testo.StartsWith("#SERVICE") Then
@@ -201,13 +201,13 @@ Public Class frmCaricaFTP
                         ' The name runs from "userbouquet" through the last ".tv", and the +3
                         ' keeps the suffix. For example, FROM BOUQUET "userbouquet.fav.tv" yields
                         ' "userbouquet.fav.tv".
-                        tmp1 = testo.Substring(pos1, pos2 - pos1 + 3)
+                        bouquetTV = testo.Substring(pos1, pos2 - pos1 + 3)
                         ' Names that resolve outside pathTemp are never downloaded. A failed
                         ' bouquet is only logged, and the loop goes on.
-                        If IsInCartella(pathTemp, tmp1) AndAlso ftpclt.ReadFTP(prof.GetValue("Dir2").ToString + "/" & tmp1, pathTemp & tmp1) Then
-                            DisplayInfo(tmp1)
+                        If IsInCartella(pathTemp, bouquetTV) AndAlso ftpclt.ReadFTP(prof.GetValue("Dir2").ToString + "/" & bouquetTV, pathTemp & bouquetTV) Then
+                            DisplayInfo(bouquetTV)
                         Else
-                            DisplayInfo(ftpclt.Errore + " " + tmp1)
+                            DisplayInfo(ftpclt.Errore + " " + bouquetTV)
                         End If
                     End If
                 End If
@@ -225,20 +225,20 @@ Public Class frmCaricaFTP
 
             Dim readerR As String() = IO.File.ReadAllLines(IO.Path.Combine(pathTemp, "bouquets.radio"))
 
-            For Each tmp As String In readerR
-                If tmp.StartsWith("#SERVICE") Then
+            For Each testo As String In readerR
+                If testo.StartsWith("#SERVICE") Then
                     ' In this loop pos2 marks "userbouquet" and pos1 marks the last ".radio". The
                     ' +6 keeps the ".radio" suffix.
-                    pos2 = tmp.IndexOf("userbouquet")
-                    pos1 = tmp.LastIndexOf(".radio")
+                    pos2 = testo.IndexOf("userbouquet")
+                    pos1 = testo.LastIndexOf(".radio")
 
                     ' Leggi bouquet 
                     If pos1 <> -1 And pos2 <> -1 Then
-                        stringa3 = tmp.Substring(pos2, pos1 - pos2 + 6)
-                        If IsInCartella(pathTemp, stringa3) AndAlso ftpclt.ReadFTP(prof.GetValue("Dir2").ToString + "/" & stringa3, pathTemp & stringa3) Then
-                            DisplayInfo(stringa3)
+                        bouquetRadio = testo.Substring(pos2, pos1 - pos2 + 6)
+                        If IsInCartella(pathTemp, bouquetRadio) AndAlso ftpclt.ReadFTP(prof.GetValue("Dir2").ToString + "/" & bouquetRadio, pathTemp & bouquetRadio) Then
+                            DisplayInfo(bouquetRadio)
                         Else
-                            DisplayInfo(ftpclt.Errore + " " + stringa3)
+                            DisplayInfo(ftpclt.Errore + " " + bouquetRadio)
                         End If
                     End If
                 End If
