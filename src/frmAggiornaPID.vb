@@ -54,7 +54,6 @@ Public Class frmAggiornaPID
 
         ' The bar steps once per distinct satellite, including those with no server data.
         tsProgressBar1.Maximum = qSat.Count
-        Dim i As Integer = 1
         ' creo la progress bar
         For Each sat In qSat
             'prendo il nome del file
@@ -120,7 +119,6 @@ Public Class frmAggiornaPID
                     If tb1.Audio_num < 1 Then tb1.Audio_num = (Split(tb1.Audio_pid, ";")).Length - 1
 
                 Next
-                i += 1
             End If
         Next
 
