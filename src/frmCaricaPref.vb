@@ -68,12 +68,12 @@ Public Class frmCaricaPref
                     If .Name = "sat" And Not .GetAttribute("name") Is Nothing Then
 
                         Dim wsatellite As New spark_Sat
-                        ' Style 7 is NumberStyles.Integer, so surrounding spaces and a sign are
+                        ' With NumberStyles.Integer, surrounding spaces and a sign are
                         ' accepted. A value such as "12.5", or a missing attribute, leaves the
                         ' field at 0.
-                        Int32.TryParse(.GetAttribute("longitude"), 7, Globalization.CultureInfo.InvariantCulture, wsatellite.longitude)
+                        Int32.TryParse(.GetAttribute("longitude"), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, wsatellite.longitude)
                         wsatellite.sat_type = .GetAttribute("sat_type")
-                        Int32.TryParse(.GetAttribute("tuner_type_idex"), 7, Globalization.CultureInfo.InvariantCulture, wsatellite.tuner_type_idex)
+                        Int32.TryParse(.GetAttribute("tuner_type_idex"), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, wsatellite.tuner_type_idex)
                         wsatellite.lnb = .GetAttribute("lnb")
                         wsatellite.k22 = .GetAttribute("k22")
                         wsatellite.v12 = .GetAttribute("v12")
@@ -81,10 +81,10 @@ Public Class frmCaricaPref
                         wsatellite.diseqc1_1 = .GetAttribute("diseqc1.1")
                         wsatellite.power = .GetAttribute("power")
                         wsatellite.motor = .GetAttribute("motor")
-                        Int32.TryParse(.GetAttribute("UserFreq"), 7, Globalization.CultureInfo.InvariantCulture, wsatellite.UserFreq)
-                        Int32.TryParse(.GetAttribute("unicable_channel"), 7, Globalization.CultureInfo.InvariantCulture, wsatellite.unicable_channel)
-                        Int32.TryParse(.GetAttribute("unicable_freq"), 7, Globalization.CultureInfo.InvariantCulture, wsatellite.unicable_freq)
-                        Int32.TryParse(.GetAttribute("unicable_sat"), 7, Globalization.CultureInfo.InvariantCulture, wsatellite.unicable_sat)
+                        Int32.TryParse(.GetAttribute("UserFreq"), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, wsatellite.UserFreq)
+                        Int32.TryParse(.GetAttribute("unicable_channel"), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, wsatellite.unicable_channel)
+                        Int32.TryParse(.GetAttribute("unicable_freq"), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, wsatellite.unicable_freq)
+                        Int32.TryParse(.GetAttribute("unicable_sat"), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, wsatellite.unicable_sat)
 
                         wsatellite.lnb_2 = .GetAttribute("lnb_2")
                         wsatellite.k22_2 = .GetAttribute("k22_2")
@@ -93,10 +93,10 @@ Public Class frmCaricaPref
                         wsatellite.diseqc1_1_2 = .GetAttribute("diseqc1.1_2")
                         wsatellite.power_2 = .GetAttribute("power_2")
                         wsatellite.motor_2 = .GetAttribute("motor_2")
-                        Int32.TryParse(.GetAttribute("UserFreq_2"), 7, Globalization.CultureInfo.InvariantCulture, wsatellite.UserFreq_2)
-                        Int32.TryParse(.GetAttribute("unicable_channel_2"), 7, Globalization.CultureInfo.InvariantCulture, wsatellite.unicable_channel_2)
-                        Int32.TryParse(.GetAttribute("unicable_freq_2"), 7, Globalization.CultureInfo.InvariantCulture, wsatellite.unicable_freq_2)
-                        Int32.TryParse(.GetAttribute("unicable_sat_2"), 7, Globalization.CultureInfo.InvariantCulture, wsatellite.unicable_sat_2)
+                        Int32.TryParse(.GetAttribute("UserFreq_2"), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, wsatellite.UserFreq_2)
+                        Int32.TryParse(.GetAttribute("unicable_channel_2"), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, wsatellite.unicable_channel_2)
+                        Int32.TryParse(.GetAttribute("unicable_freq_2"), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, wsatellite.unicable_freq_2)
+                        Int32.TryParse(.GetAttribute("unicable_sat_2"), Globalization.NumberStyles.Integer, Globalization.CultureInfo.InvariantCulture, wsatellite.unicable_sat_2)
 
                         ' Field order is fixed: 3 header fields, then 12 for the first LNB set,
                         ' then 11 for the second. The last field has no trailing semicolon, 26
