@@ -52,7 +52,6 @@ Public Class frmCaricaPref
                     Exit Sub
                 End Try
 
-                Dim wetichetta_temp As New spark_Tp
                 With xmlIn
 
                     ' The header fields come first. A missing attribute adds an empty field, so
