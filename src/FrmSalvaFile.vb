@@ -662,10 +662,9 @@ Public Class frmSalvaFile
         Dim wProf As Microsoft.Win32.RegistryKey
 
         ' Every system is offered, so the list position equals the SettingType compared in btSalva_Click.
-        Dim w_tb_TipoSistema = (From tbapp1 In wtb_TipoSistema)
         Me.cbSettings.DisplayMember = "key"
         Me.cbSettings.ValueMember = "value"
-        For Each wRow As tabellaDati In w_tb_TipoSistema
+        For Each wRow As tabellaDati In wtb_TipoSistema
             cbSettings.Items.Add(New System.Collections.DictionaryEntry(wRow.Descrizione, wRow.key))
         Next
 

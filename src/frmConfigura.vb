@@ -13,10 +13,9 @@ Public Class frmConfigura
 
         ' The systems are listed as in frmSalvaFile, so the index chosen here is the one that
         ' frmSalvaFile, frmCaricaFTP and frmSalvaFTP read back from Settings and CodSettings.
-        Dim w_tb_TipoSistema = (From tbapp1 In wtb_TipoSistema)
         Me.cbSettings.DisplayMember = "key"
         Me.cbSettings.ValueMember = "value"
-        For Each wRow As tabellaDati In w_tb_TipoSistema
+        For Each wRow As tabellaDati In wtb_TipoSistema
             cbSettings.Items.Add(New System.Collections.DictionaryEntry(wRow.Descrizione, wRow.key))
         Next
     End Sub
