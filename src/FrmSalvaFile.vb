@@ -155,7 +155,6 @@ Public Class frmSalvaFile
         FillChildNodes(ndTreeNodeApp)
         TreeView1.Nodes(0).Expand()
 
-        Dim ndTreeNode As New TreeNode
         Dim temp As Object = Me.TreeView1
         Dim k As Integer = 0
         ' Same walk as in frmSalvaFile_Load, except that the last folder is expanded too. temp
@@ -631,7 +630,6 @@ Public Class frmSalvaFile
             FillChildNodes(ndTreeNodeApp)
             TreeView1.Nodes(0).Expand()
 
-            Dim ndTreeNode As New TreeNode
             Dim temp As Object = Me.TreeView1
             Dim k As Integer = 0
             ' Walks the tree one path segment per level. Children are loaded only when a node
@@ -685,7 +683,6 @@ Public Class frmSalvaFile
             ' Every profile whose "Settings" is Spark or Spark2 adds its "impostDecoder" value,
             ' listed under the profile's subkey name.
             If CByte(wProf.GetValue("Settings")) = SettingType.Spark Or CByte(wProf.GetValue("Settings")) = SettingType.Spark2 Then
-                Dim Wtb_Prfservice As Byte = wProf.GetValue("CodSettings")
                 Dim Wtb_impostDecoder = wProf.GetValue("impostDecoder")
 
                 cbImpostDecoder.Items.Add(New System.Collections.DictionaryEntry(wS.ToString, Wtb_impostDecoder))
