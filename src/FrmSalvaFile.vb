@@ -683,9 +683,7 @@ Public Class frmSalvaFile
             ' Every profile whose "Settings" is Spark or Spark2 adds its "impostDecoder" value,
             ' listed under the profile's subkey name.
             If CByte(wProf.GetValue("Settings")) = SettingType.Spark Or CByte(wProf.GetValue("Settings")) = SettingType.Spark2 Then
-                Dim Wtb_impostDecoder = wProf.GetValue("impostDecoder")
-
-                cbImpostDecoder.Items.Add(New System.Collections.DictionaryEntry(wS.ToString, Wtb_impostDecoder))
+                cbImpostDecoder.Items.Add(New System.Collections.DictionaryEntry(wS, wProf.GetValue("impostDecoder")))
             End If
             ' Resetting the index inside the loop leaves "---" selected by default.
             If cbImpostDecoder.Items.Count <> 0 Then cbImpostDecoder.SelectedIndex = 0
