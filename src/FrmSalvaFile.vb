@@ -29,7 +29,7 @@ Public Class frmSalvaFile
         Catch ex As Exception
             'typically this is thrown because you
             'don't have access to a directory
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -148,7 +148,7 @@ Public Class frmSalvaFile
 
         Dim FilePath As String()
         FilePath = Split(Replace(wStr, "\\", "\"), IO.Path.DirectorySeparatorChar)
-        cbDriver.Text = FilePath(0).ToString + IO.Path.DirectorySeparatorChar
+        cbDriver.Text = FilePath(0) + IO.Path.DirectorySeparatorChar
         TreeView1.Nodes.Clear()
         Dim ndTreeNodeApp As New TreeNode(FilePath(0) & IO.Path.DirectorySeparatorChar, 1, 1)
         TreeView1.Nodes.Add(ndTreeNodeApp)
@@ -623,7 +623,7 @@ Public Class frmSalvaFile
             myPath = Split(FilePath, IO.Path.DirectorySeparatorChar)
             ' Setting Text selects the drive entry whose display text matches, such as "C:\" or
             ' "/", hence the appended separator.
-            cbDriver.Text = myPath(0).ToString + IO.Path.DirectorySeparatorChar
+            cbDriver.Text = myPath(0) + IO.Path.DirectorySeparatorChar
             TreeView1.Nodes.Clear()
             Dim ndTreeNodeApp As New TreeNode(myPath(0) & IO.Path.DirectorySeparatorChar, 1, 1)
             TreeView1.Nodes.Add(ndTreeNodeApp)
