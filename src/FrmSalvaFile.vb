@@ -656,7 +656,6 @@ Public Class frmSalvaFile
         Me.ControlBox = False
         ' Runs after InitializeComponent because it sets texts on the controls created there.
         ImpostaLingua()
-        Me.ControlBox = False
         Dim wProf As Microsoft.Win32.RegistryKey
 
         ' Every system is offered, so the list position equals the SettingType compared in btSalva_Click.
