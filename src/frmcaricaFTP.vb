@@ -187,11 +187,11 @@ Public Class frmCaricaFTP
                 Exit Sub
             End If
 
-            Dim readerTV As String() = IO.File.ReadAllLines(IO.Path.Combine(pathTemp, "bouquets.tv"))
+            Dim righeTV As String() = IO.File.ReadAllLines(IO.Path.Combine(pathTemp, "bouquets.tv"))
             Dim pos1, pos2 As Integer
             Dim bouquetTV, bouquetRadio As String
 
-            For Each testo As String In readerTV
+            For Each testo As String In righeTV
                 If testo.StartsWith("#SERVICE") Then
                     pos1 = testo.IndexOf("userbouquet")
                     pos2 = testo.LastIndexOf(".tv")
@@ -223,9 +223,9 @@ Public Class frmCaricaFTP
                 Exit Sub
             End If
 
-            Dim readerR As String() = IO.File.ReadAllLines(IO.Path.Combine(pathTemp, "bouquets.radio"))
+            Dim righeRadio As String() = IO.File.ReadAllLines(IO.Path.Combine(pathTemp, "bouquets.radio"))
 
-            For Each testo As String In readerR
+            For Each testo As String In righeRadio
                 If testo.StartsWith("#SERVICE") Then
                     ' In this loop pos2 marks "userbouquet" and pos1 marks the last ".radio". The
                     ' +6 keeps the ".radio" suffix.
