@@ -29,7 +29,7 @@ Public Class frmSalvaFile
         Catch ex As Exception
             'typically this is thrown because you
             'don't have access to a directory
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -148,14 +148,13 @@ Public Class frmSalvaFile
 
         Dim FilePath As String()
         FilePath = Split(Replace(wStr, "\\", "\"), IO.Path.DirectorySeparatorChar)
-        cbDriver.Text = FilePath(0).ToString + IO.Path.DirectorySeparatorChar
+        cbDriver.Text = FilePath(0) + IO.Path.DirectorySeparatorChar
         TreeView1.Nodes.Clear()
         Dim ndTreeNodeApp As New TreeNode(FilePath(0) & IO.Path.DirectorySeparatorChar, 1, 1)
         TreeView1.Nodes.Add(ndTreeNodeApp)
         FillChildNodes(ndTreeNodeApp)
         TreeView1.Nodes(0).Expand()
 
-        Dim ndTreeNode As New TreeNode
         Dim temp As Object = Me.TreeView1
         Dim k As Integer = 0
         ' Same walk as in frmSalvaFile_Load, except that the last folder is expanded too. temp
@@ -624,14 +623,13 @@ Public Class frmSalvaFile
             myPath = Split(FilePath, IO.Path.DirectorySeparatorChar)
             ' Setting Text selects the drive entry whose display text matches, such as "C:\" or
             ' "/", hence the appended separator.
-            cbDriver.Text = myPath(0).ToString + IO.Path.DirectorySeparatorChar
+            cbDriver.Text = myPath(0) + IO.Path.DirectorySeparatorChar
             TreeView1.Nodes.Clear()
             Dim ndTreeNodeApp As New TreeNode(myPath(0) & IO.Path.DirectorySeparatorChar, 1, 1)
             TreeView1.Nodes.Add(ndTreeNodeApp)
             FillChildNodes(ndTreeNodeApp)
             TreeView1.Nodes(0).Expand()
 
-            Dim ndTreeNode As New TreeNode
             Dim temp As Object = Me.TreeView1
             Dim k As Integer = 0
             ' Walks the tree one path segment per level. Children are loaded only when a node
@@ -658,14 +656,12 @@ Public Class frmSalvaFile
         Me.ControlBox = False
         ' Runs after InitializeComponent because it sets texts on the controls created there.
         ImpostaLingua()
-        Me.ControlBox = False
         Dim wProf As Microsoft.Win32.RegistryKey
 
         ' Every system is offered, so the list position equals the SettingType compared in btSalva_Click.
-        Dim w_tb_TipoSistema = (From tbapp1 In wtb_TipoSistema)
         Me.cbSettings.DisplayMember = "key"
         Me.cbSettings.ValueMember = "value"
-        For Each wRow As tabellaDati In w_tb_TipoSistema
+        For Each wRow As tabellaDati In wtb_TipoSistema
             cbSettings.Items.Add(New System.Collections.DictionaryEntry(wRow.Descrizione, wRow.key))
         Next
 
@@ -686,10 +682,7 @@ Public Class frmSalvaFile
             ' Every profile whose "Settings" is Spark or Spark2 adds its "impostDecoder" value,
             ' listed under the profile's subkey name.
             If CByte(wProf.GetValue("Settings")) = SettingType.Spark Or CByte(wProf.GetValue("Settings")) = SettingType.Spark2 Then
-                Dim Wtb_Prfservice As Byte = wProf.GetValue("CodSettings")
-                Dim Wtb_impostDecoder = wProf.GetValue("impostDecoder")
-
-                cbImpostDecoder.Items.Add(New System.Collections.DictionaryEntry(wS.ToString, Wtb_impostDecoder))
+                cbImpostDecoder.Items.Add(New System.Collections.DictionaryEntry(wS, wProf.GetValue("impostDecoder")))
             End If
             ' Resetting the index inside the loop leaves "---" selected by default.
             If cbImpostDecoder.Items.Count <> 0 Then cbImpostDecoder.SelectedIndex = 0

@@ -13,10 +13,9 @@ Public Class frmConfigura
 
         ' The systems are listed as in frmSalvaFile, so the index chosen here is the one that
         ' frmSalvaFile, frmCaricaFTP and frmSalvaFTP read back from Settings and CodSettings.
-        Dim w_tb_TipoSistema = (From tbapp1 In wtb_TipoSistema)
         Me.cbSettings.DisplayMember = "key"
         Me.cbSettings.ValueMember = "value"
-        For Each wRow As tabellaDati In w_tb_TipoSistema
+        For Each wRow As tabellaDati In wtb_TipoSistema
             cbSettings.Items.Add(New System.Collections.DictionaryEntry(wRow.Descrizione, wRow.key))
         Next
     End Sub
@@ -200,32 +199,32 @@ Public Class frmConfigura
         Dim vecchioSettings As Byte = DefaultSettings()
 
         Dim prof As RegistryKey = regKey.CreateSubKey(wProf.Profilo)
-        prof.SetValue("Indirizzo", CStr(wProf.indirizzo))
-        prof.SetValue("User", CStr(wProf.user))
-        prof.SetValue("Password", CStr(wProf.password))
+        prof.SetValue("Indirizzo", wProf.indirizzo)
+        prof.SetValue("User", wProf.user)
+        prof.SetValue("Password", wProf.password)
         prof.SetValue("PortaFTP", CInt(wProf.portaFTP))
         prof.SetValue("PortaTelnet", CInt(wProf.portaTelnet))
         prof.SetValue("FTPPassivo", CStr(wProf.ftpPassivo))
-        prof.SetValue("Dir1", CStr(wProf.dir1))
-        prof.SetValue("Dir2", CStr(wProf.dir2))
+        prof.SetValue("Dir1", wProf.dir1)
+        prof.SetValue("Dir2", wProf.dir2)
         ' Both hold the SettingType code: Settings is read at start and for the Spark list of
         ' frmSalvaFile, CodSettings by the FTP dialogs and as the format of frmSalvaFile.
         prof.SetValue("Settings", CInt(wProf.settings))
         prof.SetValue("CodSettings", CInt(wProf.codSetting))
-        prof.SetValue("impostDecoder", CStr(wProf.impostDecoder))
+        prof.SetValue("impostDecoder", wProf.impostDecoder)
         prof.SetValue("ProxyUrl", "" & wProxyUrl)
         prof.SetValue("UserProxy", "" & wUserProxy)
         prof.SetValue("PasswordProxy", "" & wPasswordProxy)
         prof.Close()
 
-        If wOpz.Lingua <> "" Then regKey.SetValue("Lingua", CStr(wOpz.Lingua))
-        If wOpz.profDefault <> "" Then regKey.SetValue("Default", CStr(wOpz.profDefault))
+        If wOpz.Lingua <> "" Then regKey.SetValue("Lingua", wOpz.Lingua)
+        If wOpz.profDefault <> "" Then regKey.SetValue("Default", wOpz.profDefault)
         regKey.SetValue("numerapreferiti", CStr(wOpz.numerapreferiti))
         regKey.SetValue("Proxy", CStr(wOpz.Proxy))
-        regKey.SetValue("urlProxy", CStr(wOpz.urlProxy))
+        regKey.SetValue("urlProxy", wOpz.urlProxy)
         regKey.SetValue("portProxy", CInt(wOpz.portProxy))
-        regKey.SetValue("userProxy", CStr(wOpz.userProxy))
-        regKey.SetValue("passwordProxy", CStr(wOpz.passwordProxy))
+        regKey.SetValue("userProxy", wOpz.userProxy)
+        regKey.SetValue("passwordProxy", wOpz.passwordProxy)
 
         ' As in Form1_Load: the default profile's Settings gives the current system.
         Dim wSettings As Byte = DefaultSettings()

@@ -16,16 +16,16 @@ Public Class frmSalvaFTP
   ByVal wParam As Integer, _
   ByVal lParam As Integer) As Integer
 
-    Private Sub frmCaricaFTP_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim mys() As String
+    Private Sub frmSalvaFTP_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim profili() As String
 
-        mys = regKey.GetSubKeyNames()
+        profili = regKey.GetSubKeyNames()
         ' Binding the data source raises SelectedIndexChanged, so prof is already opened for the
         ' first profile before the default is selected.
-        cbProfilo.DataSource = mys
+        cbProfilo.DataSource = profili
         cbProfilo.SelectedIndex = Math.Max(cbProfilo.SelectedIndex, cbProfilo.FindStringExact("" & regKey.GetValue("Default")))
 
-        If mys.Length = 0 Then
+        If profili.Length = 0 Then
             btSalva.Enabled = False
             Exit Sub
         End If
@@ -63,16 +63,16 @@ Public Class frmSalvaFTP
         ' With no language set, the designer texts stay as they are.
         If s_Lingua = "" Then Exit Sub
 
-        lblProfilo.Text = CType(CercaTraduzione("profilo", s_Lingua), String)
-        btSalva.Text = CType(CercaTraduzione("scrivi", s_Lingua), String)
-        btChiudi.Text = CType(CercaTraduzione("chiudi", s_Lingua), String)
-        Me.Text = CType(CercaTraduzione("scrividecoder", s_Lingua), String)
+        lblProfilo.Text = CercaTraduzione("profilo", s_Lingua)
+        btSalva.Text = CercaTraduzione("scrivi", s_Lingua)
+        btChiudi.Text = CercaTraduzione("chiudi", s_Lingua)
+        Me.Text = CercaTraduzione("scrividecoder", s_Lingua)
     End Sub
 
     Private Sub btSalva_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btSalva.Click
         '
-        Dim dirs() As FileInfo
-        Dim directoryEn2 As DirectoryInfo
+        Dim files() As FileInfo
+        Dim tempDir As DirectoryInfo
 
 
         ' The message is sent to the inner ProgressBar's window handle, because the
@@ -210,16 +210,16 @@ Public Class frmSalvaFTP
                     Exit Sub
                 End If
 
-                directoryEn2 = New DirectoryInfo(pathTmp)
+                tempDir = New DirectoryInfo(pathTmp)
 
-                dirs = directoryEn2.GetFiles()
+                files = tempDir.GetFiles()
 
                 ' Every file in the temp folder is sent. For Enigma2, only satellites.xml goes to
                 ' Dir1 and all others go to Dir2. The first failed upload stops the loop, and
                 ' files already sent stay on the receiver.
-                For Each mydirectory As System.IO.FileInfo In dirs
-                    If mydirectory.Name.ToLower = "satellites.xml" Then
-                        If myftp.WriteFTP(mydirectory.FullName, prof.GetValue("Dir1").ToString + "/satellites.xml") Then
+                For Each myfile As System.IO.FileInfo In files
+                    If myfile.Name.ToLower = "satellites.xml" Then
+                        If myftp.WriteFTP(myfile.FullName, prof.GetValue("Dir1").ToString + "/satellites.xml") Then
                             DisplayInfo("satellites.xml")
                         Else
                             DisplayInfo(myftp.Errore + " /satellites.xml")
@@ -230,10 +230,10 @@ Public Class frmSalvaFTP
                             Exit Sub
                         End If
                     Else
-                        If myftp.WriteFTP(mydirectory.FullName, prof.GetValue("Dir2").ToString + "/" + mydirectory.Name) Then
-                            DisplayInfo(mydirectory.Name)
+                        If myftp.WriteFTP(myfile.FullName, prof.GetValue("Dir2").ToString + "/" + myfile.Name) Then
+                            DisplayInfo(myfile.Name)
                         Else
-                            DisplayInfo(myftp.Errore + " /" + mydirectory.Name)
+                            DisplayInfo(myftp.Errore + " /" + myfile.Name)
                             myftp.CloseFTP()
                             Me.Cursor = Cursors.Default
                             btSalva.Enabled = True
@@ -404,18 +404,18 @@ Public Class frmSalvaFTP
                     Exit Sub
                 End If
 
-                directoryEn2 = New DirectoryInfo(pathTmp)
+                tempDir = New DirectoryInfo(pathTmp)
 
-                dirs = directoryEn2.GetFiles()
+                files = tempDir.GetFiles()
 
                 ' For Neutrino the split is reversed: the three bouquet and service files go to
                 ' Dir2 and the rest go to Dir1. Remote names are always lowercased.
-                For Each mydirectory As System.IO.FileInfo In dirs
-                    If mydirectory.Name.ToLower = "bouquets.xml" Or mydirectory.Name.ToLower = "ubouquets.xml" Or mydirectory.Name.ToLower = "services.xml" Then
-                        If myftp.WriteFTP(mydirectory.FullName, prof.GetValue("Dir2").ToString + "/" + mydirectory.Name.ToLower) Then
-                            DisplayInfo(mydirectory.Name.ToLower)
+                For Each myfile As System.IO.FileInfo In files
+                    If myfile.Name.ToLower = "bouquets.xml" Or myfile.Name.ToLower = "ubouquets.xml" Or myfile.Name.ToLower = "services.xml" Then
+                        If myftp.WriteFTP(myfile.FullName, prof.GetValue("Dir2").ToString + "/" + myfile.Name.ToLower) Then
+                            DisplayInfo(myfile.Name.ToLower)
                         Else
-                            DisplayInfo(myftp.Errore + " /" + mydirectory.Name.ToLower)
+                            DisplayInfo(myftp.Errore + " /" + myfile.Name.ToLower)
                             myftp.CloseFTP()
                             Me.Cursor = Cursors.Default
                             btSalva.Enabled = True
@@ -423,10 +423,10 @@ Public Class frmSalvaFTP
                             Exit Sub
                         End If
                     Else
-                        If myftp.WriteFTP(mydirectory.FullName, prof.GetValue("Dir1").ToString + "/" + mydirectory.Name.ToLower) Then
-                            DisplayInfo(mydirectory.Name.ToLower)
+                        If myftp.WriteFTP(myfile.FullName, prof.GetValue("Dir1").ToString + "/" + myfile.Name.ToLower) Then
+                            DisplayInfo(myfile.Name.ToLower)
                         Else
-                            DisplayInfo(myftp.Errore + " /" + mydirectory.Name.ToLower)
+                            DisplayInfo(myftp.Errore + " /" + myfile.Name.ToLower)
                             myftp.CloseFTP()
                             Me.Cursor = Cursors.Default
                             btSalva.Enabled = True
@@ -479,8 +479,8 @@ Public Class frmSalvaFTP
         If myftp.Errore <> "" Then
             Return False
         Else
-            For Each esito As String In elenco
-                Dim g As String = esito.ToLower
+            For Each nomeFile As String In elenco
+                Dim g As String = nomeFile.ToLower
                 If tipoSistema = Decoder.Enigma2 Then
                     ' Names are compared lowercased, so the prefixes match regardless of case on
                     ' the receiver.
@@ -491,10 +491,10 @@ Public Class frmSalvaFTP
                        g.StartsWith("userbouquet.") OrElse _
                        g.StartsWith("bouquets.") OrElse _
                        g.StartsWith("ubouquets.") Then
-                        If myftp.DeleteFTP(esito) Then
-                            DisplayInfo("delete " + esito.ToString)
+                        If myftp.DeleteFTP(nomeFile) Then
+                            DisplayInfo("delete " + nomeFile)
                         Else
-                            DisplayInfo(myftp.Errore + "  delete " + esito.ToString)
+                            DisplayInfo(myftp.Errore + "  delete " + nomeFile)
                             myftp.CloseFTP()
                             Return False
                         End If
@@ -507,10 +507,10 @@ Public Class frmSalvaFTP
                        g.StartsWith("ubouquets.") OrElse _
                        g.StartsWith("terrestrial.") OrElse _
                        g.StartsWith("webtv.") Then
-                        If myftp.DeleteFTP(esito) Then
-                            DisplayInfo("delete " + esito.ToString)
+                        If myftp.DeleteFTP(nomeFile) Then
+                            DisplayInfo("delete " + nomeFile)
                         Else
-                            DisplayInfo(myftp.Errore + "  delete " + esito.ToString)
+                            DisplayInfo(myftp.Errore + "  delete " + nomeFile)
                             myftp.CloseFTP()
                             Return False
                         End If
