@@ -395,14 +395,14 @@ Module Modulo_NeutrinoHD
     ''' as a second element.
     ''' </summary>
     Public Sub WriteServicesNeutrino(strFolder As String)
-        Dim ID_Bouquet As Integer = -1
-        Dim ID_Preferiti As Integer = -1
+        Dim ID_Position As Integer = -1
+        Dim ID_Pol As Integer = -1
         Dim ID_NID As Integer = -1
         Dim ID_TID As Integer = -1
-        Dim ID_BandWidth As Integer = -1
+        Dim ID_SymRate As Integer = -1
         Dim ID_frequency As Integer = -1
         Dim ID_inv As Integer = -1
-        Dim service_tv_definition As Integer = -1
+        Dim ID_FEC As Integer = -1
 
         Dim xmlDoc As New XmlDocument()
 
@@ -425,7 +425,7 @@ Module Modulo_NeutrinoHD
 
             ' The tracker starts at -1, so the first service opens an element unless its own
             ' position is -1.
-            If ID_Bouquet <> wSat.position Then
+            If ID_Position <> wSat.position Then
 
                 If wSat.position = 3584 Then
 
@@ -444,10 +444,10 @@ Module Modulo_NeutrinoHD
                     elSat.SetAttribute("uncommited", CStr(wSat.uncommited))
 
                 End If
-                ID_Bouquet = wSat.position
+                ID_Position = wSat.position
             End If
 
-            If ID_NID <> wSat.NID Or ID_TID <> wSat.TID Or ID_frequency <> wSat.frequency Or ID_inv <> wSat.inv Or ID_BandWidth <> wSat.symbol_rate Or service_tv_definition <> wSat.fec_inner Or ID_Preferiti <> wSat.polarization Then
+            If ID_NID <> wSat.NID Or ID_TID <> wSat.TID Or ID_frequency <> wSat.frequency Or ID_inv <> wSat.inv Or ID_SymRate <> wSat.symbol_rate Or ID_FEC <> wSat.fec_inner Or ID_Pol <> wSat.polarization Then
 
                 elTS = xmlDoc.CreateElement("TS")
                 elSat.AppendChild(elTS)
@@ -491,9 +491,9 @@ Module Modulo_NeutrinoHD
                 ID_TID = wSat.TID
                 ID_frequency = CInt(wSat.frequency)
                 ID_inv = wSat.inv
-                ID_BandWidth = CInt(wSat.symbol_rate)
-                service_tv_definition = wSat.fec_inner
-                ID_Preferiti = wSat.polarization
+                ID_SymRate = CInt(wSat.symbol_rate)
+                ID_FEC = wSat.fec_inner
+                ID_Pol = wSat.polarization
             End If
 
             elCH = xmlDoc.CreateElement("S")
