@@ -982,13 +982,10 @@ Module Modulo_NeutrinoHD
 
         Next
 
-        Dim nChWeb As Integer = 0
-
         For Each xwebtv As NeutrinoHD_webtv In w_tb_NeutrinoHD_webtv
             With xwebtv
 
                 Dim tb_ch As New ListaCanali
-                nChWeb += 1
                 tb_ch.id = wTotali
                 tb_ch.url = .url
                 tb_ch.IPTV = True
