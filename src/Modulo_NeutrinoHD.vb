@@ -1192,16 +1192,16 @@ Module Modulo_NeutrinoHD
         ' Every non-IPTV channel becomes a provider bouquet entry. Sorting by position then
         ' provider keeps each generated name contiguous.
         Dim wcElenco = From f In w_tb_ListaCanaliGenerali Where f.satPos <> 9999 Order By f.satPos, f.Provider
-        For Each wfav In wcElenco
-            With wfav
+        For Each wcanale In wcElenco
+            With wcanale
                 Dim tb_neutrino As New NeutrinoHD_Bouquets
                 ' Positions are in tenths of a degree: 192 gives "[19.2E] ", -50 gives "[5.0W] ",
                 ' and terrestrial gives "[DVB-T] ". E and W stay literal because no digit follows
                 ' them in the format.
-                Dim wdou1 As String = If(.satPos = 8888, "[DVB-T] ", (Math.Abs(.satPos) / 10).ToString("[##0.0" & If(.satPos < 0, "W] ", "E] "), System.Globalization.CultureInfo.InvariantCulture))
+                Dim wPrefisso As String = If(.satPos = 8888, "[DVB-T] ", (Math.Abs(.satPos) / 10).ToString("[##0.0" & If(.satPos < 0, "W] ", "E] "), System.Globalization.CultureInfo.InvariantCulture))
                 ' Channels without a provider share one bouquet per position, named with msg049
                 ' after the prefix.
-                tb_neutrino.name = If(.Provider = "", wdou1 & msg049, wdou1 & .Provider)
+                tb_neutrino.name = If(.Provider = "", wPrefisso & msg049, wPrefisso & .Provider)
                 tb_neutrino.hidden = 0
                 tb_neutrino.locked = 0
 
