@@ -289,7 +289,7 @@ Module Modulo_NeutrinoHD
                     tb.NomeCanale = xmlr.GetAttribute("n")
                     Integer.TryParse(xmlr.GetAttribute("t"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.TID)
                     Integer.TryParse(xmlr.GetAttribute("on"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.NID)
-                    tb.idBrodcaster = CShort(xmlr.GetAttribute("s"))
+                    tb.position = CShort(xmlr.GetAttribute("s"))
                     tb.frequency = CUInt(xmlr.GetAttribute("frq"))
                     tb.lock = CByte(xmlr.GetAttribute("l"))
                     tb.name = bouquet_name
@@ -299,7 +299,7 @@ Module Modulo_NeutrinoHD
                     ' A non-empty u attribute marks a web TV entry. 9999 replaces the "s" value so
                     ' NeutrinoHD_to_Generic resolves it by URL rather than by SID/TID/NID.
                     If tb.url <> "" Then
-                        tb.idBrodcaster = 9999
+                        tb.position = 9999
                     End If
                     w_tb_NeutrinoHD_uBouquets.Add(tb)
                 End If
@@ -341,7 +341,7 @@ Module Modulo_NeutrinoHD
                     tb.NomeCanale = xmlr.GetAttribute("n")
                     Integer.TryParse(xmlr.GetAttribute("t"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.TID)
                     Integer.TryParse(xmlr.GetAttribute("on"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.NID)
-                    tb.idBrodcaster = CShort(xmlr.GetAttribute("s"))
+                    tb.position = CShort(xmlr.GetAttribute("s"))
                     tb.frequency = CUInt(xmlr.GetAttribute("frq"))
                     tb.lock = CByte(xmlr.GetAttribute("l"))
                     tb.name = bouquet_name
@@ -570,7 +570,7 @@ Module Modulo_NeutrinoHD
                 elCH.SetAttribute("n", wSat.NomeCanale)
                 elCH.SetAttribute("t", (String.Format("{0:x4}", wSat.TID)).ToLower)
                 elCH.SetAttribute("on", (String.Format("{0:x4}", wSat.NID)).ToLower)
-                elCH.SetAttribute("s", CStr(wSat.idBrodcaster))
+                elCH.SetAttribute("s", CStr(wSat.position))
                 elCH.SetAttribute("frq", CStr(wSat.frequency))
                 elCH.SetAttribute("l", CStr(wSat.lock))
 
@@ -625,7 +625,7 @@ Module Modulo_NeutrinoHD
             elCH.SetAttribute("n", wSat.NomeCanale)
             elCH.SetAttribute("t", (String.Format("{0:x4}", wSat.TID)).ToLower)
             elCH.SetAttribute("on", (String.Format("{0:x4}", wSat.NID)).ToLower)
-            elCH.SetAttribute("s", CStr(wSat.idBrodcaster))
+            elCH.SetAttribute("s", CStr(wSat.position))
             elCH.SetAttribute("frq", CStr(wSat.frequency))
             elCH.SetAttribute("l", CStr(wSat.lock))
         Next
@@ -877,7 +877,7 @@ Module Modulo_NeutrinoHD
         ' and lock False.
         For Each no_servizio In (From tb1 In w_tb_NeutrinoHD_Services _
                                  Group Join tb2 In w_tb_NeutrinoHD_Bouquets _
-                                 On tb1.SID Equals tb2.SID And tb1.TID Equals tb2.TID And tb1.NID Equals tb2.NID And tb1.position Equals tb2.idBrodcaster _
+                                 On tb1.SID Equals tb2.SID And tb1.TID Equals tb2.TID And tb1.NID Equals tb2.NID And tb1.position Equals tb2.position _
                                  Into tbList = Group _
                                  Distinct _
                                  From tb3 In tbList.DefaultIfEmpty.Take(1) _
@@ -1017,7 +1017,7 @@ Module Modulo_NeutrinoHD
         ' single row whose tb_ch is Nothing.
         For Each no_ubouquet In (From tb1 In w_tb_NeutrinoHD_uBouquets _
                                  Group Join tb2 In w_tb_ListaCanaliGenerali _
-                                 On tb1.SID Equals tb2.SID And tb1.TID Equals tb2.TID And tb1.NID Equals tb2.NID And If(tb1.idBrodcaster = 3584, 8888, tb1.idBrodcaster) Equals tb2.satPos And tb1.NomeCanale Equals tb2.NomeCanale _
+                                 On tb1.SID Equals tb2.SID And tb1.TID Equals tb2.TID And tb1.NID Equals tb2.NID And If(tb1.position = 3584, 8888, tb1.position) Equals tb2.satPos And tb1.NomeCanale Equals tb2.NomeCanale _
                                  Into tbList = Group _
                                  Distinct _
                                  From tb3 In tbList.DefaultIfEmpty _
@@ -1048,9 +1048,9 @@ Module Modulo_NeutrinoHD
                 w_tb_ListaPreferiti.Add(tb_pr)
             End If
             ' An unmatched favourite is kept only when ReaduBouquetsNeutrino tagged it as web TV
-            ' (idBrodcaster 9999). Unmatched DVB favourites are dropped.
+            ' (position 9999). Unmatched DVB favourites are dropped.
             If no_ubouquet.tb_ch Is Nothing Then
-                If no_ubouquet.tb_pr.idBrodcaster = 9999 Then
+                If no_ubouquet.tb_pr.position = 9999 Then
                     Dim tb_pr As New ListaPreferiti
                     ID_pr += 1
                     tb_pr.IDBouquet = ID_bq
@@ -1178,7 +1178,7 @@ Module Modulo_NeutrinoHD
                 tb_neutrino.NomeCanale = PrefM.tb_pref.CanaleName
                 tb_neutrino.TID = If(PrefM.tb_ch.TID = -1, 0, PrefM.tb_ch.TID)
                 tb_neutrino.NID = If(PrefM.tb_ch.NID = -1, 0, PrefM.tb_ch.NID)
-                tb_neutrino.idBrodcaster = If(PrefM.tb_pref.satPos = 8888, 3584, PrefM.tb_pref.satPos)
+                tb_neutrino.position = If(PrefM.tb_pref.satPos = 8888, 3584, PrefM.tb_pref.satPos)
                 wCampoSingle = PrefM.tb_ch.frequency
                 ' Terrestrial frequencies are divided by 100 and satellite ones by 1000, dropping
                 ' the remainder. 11747000 becomes 11747, and terrestrial 474000 becomes 4740.
@@ -1209,7 +1209,7 @@ Module Modulo_NeutrinoHD
                 tb_neutrino.NomeCanale = .NomeCanale
                 tb_neutrino.TID = If(.TID = -1, 0, .TID)
                 tb_neutrino.NID = If(.NID = -1, 0, .NID)
-                tb_neutrino.idBrodcaster = If(.satPos = 8888, 3584, .satPos)
+                tb_neutrino.position = If(.satPos = 8888, 3584, .satPos)
                 wCampoSingle = .frequency
                 tb_neutrino.frequency = CUInt(If(.satPos = 8888, Math.Truncate(wCampoSingle / 100), Math.Truncate(wCampoSingle / 1000)))
                 tb_neutrino.lock = CByte(If(.lock = True, 1, 0))

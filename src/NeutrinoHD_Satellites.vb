@@ -62,7 +62,7 @@ Public Class NeutrinoHD_Bouquets
     ''' This is Int16, unlike TID and NID. The sample "13e" is 318, but a value above 32767 does not
     ''' fit.
     ''' </summary>
-    Public Property idBrodcaster As Int16 = 0 '=318
+    Public Property position As Int16 = 0 '=318
     Public Property frequency As UInt32 = 0 '=4080
     Public Property lock As Byte = 0 '=0
 
@@ -94,7 +94,7 @@ Public Class NeutrinoHD_uBouquets
     '<S t="00c8" u="1460" o="13e" f="fa0" h="0" 
     Public Property TID As UInt16 = 0 '=200
     Public Property NID As UInt16 = 0 '=5216
-    Public Property idBrodcaster As Int16 = 0 '=318
+    Public Property position As Int16 = 0 '=318
     Public Property frequency As UInt32 = 0 '=4080
     Public Property url As String = String.Empty
     Public Property lock As Byte = 0 '=0
