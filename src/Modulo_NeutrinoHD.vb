@@ -126,7 +126,7 @@ Module Modulo_NeutrinoHD
                         Integer.TryParse(xmlr.GetAttribute("i"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.SID)
                         tb.NomeCanale = xmlr.GetAttribute("n")
                         Integer.TryParse(xmlr.GetAttribute("t"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.TipoServ)
-                        Integer.TryParse(xmlr.GetAttribute("s"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.serv_free)
+                        Integer.TryParse(xmlr.GetAttribute("s"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.serv_criptato)
                         Integer.TryParse(xmlr.GetAttribute("v"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.VideoPid)
                         Integer.TryParse(xmlr.GetAttribute("a"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.AudioPid)
                         Integer.TryParse(xmlr.GetAttribute("tx"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.TXTPid)
@@ -513,7 +513,7 @@ Module Modulo_NeutrinoHD
             If wSat.TXTPid > -1 Then elCH.SetAttribute("tx", (String.Format("{0:x4}", wSat.TXTPid)).ToLower())
             If wSat.serv_HD > -1 Then elCH.SetAttribute("vt", Hex(wSat.serv_HD).ToLower)
 
-            elCH.SetAttribute("s", CStr(wSat.serv_free))
+            elCH.SetAttribute("s", CStr(wSat.serv_criptato))
             elCH.SetAttribute("num", CStr(wSat.ch_key))
 
             elCH.SetAttribute("f", CStr(wSat.f))
@@ -962,7 +962,7 @@ Module Modulo_NeutrinoHD
             tb_ListaCanali.Audio_type = ";"
             tb_ListaCanali.Audio_Lang = ";"
             tb_ListaCanali.HD = no_servizio.tb_ch.serv_HD = 1
-            tb_ListaCanali.criptato = no_servizio.tb_ch.serv_free = 1
+            tb_ListaCanali.criptato = no_servizio.tb_ch.serv_criptato = 1
             tb_ListaCanali.dati = tb_ListaCanali.typeCanale = 2
             tb_ListaCanali.blocked = False
             tb_ListaCanali.lock = CBool(no_servizio.lock)
@@ -1303,7 +1303,7 @@ Module Modulo_NeutrinoHD
                 tb_service.TXTPid = If(.TeletextPID = -1, 0, .TeletextPID)
                 tb_service.serv_HD = CUShort(If(.HD = True, 1, 0))
                 tb_service.TipoServ = CByte(.Servicetype)
-                tb_service.serv_free = CByte(If(.criptato = True, 1, 0))
+                tb_service.serv_criptato = CByte(If(.criptato = True, 1, 0))
                 ' f is always 4 for converted services.
                 tb_service.f = 4
                 w_tb_NeutrinoHD_Services.Add(tb_service)

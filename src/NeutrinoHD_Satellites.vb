@@ -160,7 +160,7 @@ Public Class NeutrinoHD_Services
     ''' Starts at 0, which is neither radio nor TV until it is set.
     ''' </summary>
     Public Property TipoServ As Byte = 0 '1=RADIO, 2=TV
-    Public Property serv_free As Byte = 0
+    Public Property serv_criptato As Byte = 0
     ''' <summary>
     ''' Starts at 4, not 0 like the other service fields.
     ''' </summary>
