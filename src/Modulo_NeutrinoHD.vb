@@ -1102,15 +1102,15 @@ Module Modulo_NeutrinoHD
         ' contiguous for WriteSatellitesNeutrino.
         For Each tb_sat In (From tb1 In w_tb_ListaSatelliti Where tb1.position <> 9999 Order By tb1.position, tb1.frequency)
             With tb_sat
-                Dim no_services As New NeutrinoHD_Satellites
+                Dim sat_neutrino As New NeutrinoHD_Satellites
                 Dim wRec As Object
-                no_services.Name = .SatName
+                sat_neutrino.Name = .SatName
                 ' Terrestrial (8888) maps back to position 3584 with flags 5; satellites get flags
                 ' 0.
-                no_services.flags = If(.position = 8888, 5, 0)
-                no_services.position = If(.position = 8888, 3584, .position)
-                no_services.frequency = CUInt(.frequency)
-                no_services.symbol_rate = CInt(.symbol_rate)
+                sat_neutrino.flags = If(.position = 8888, 5, 0)
+                sat_neutrino.position = If(.position = 8888, 3584, .position)
+                sat_neutrino.frequency = CUInt(.frequency)
+                sat_neutrino.symbol_rate = CInt(.symbol_rate)
                 If tb_sat.position <> 8888 Then
 
                     If tb_sat.system = "DVB-S" Then
@@ -1119,40 +1119,40 @@ Module Modulo_NeutrinoHD
                         ' This mirrors the ranges in NeutrinoHD_to_Generic, and an unknown
                         ' description falls back to key 0.
                         wRec = (From tb_ch1 In wtb_NeutrinoHD_FEC Where tb_ch1.Descrizione = tb_sat.fec_inner And tb_ch1.key < 10).FirstOrDefault
-                        no_services.fec_inner = CByte(If(wRec Is Nothing, 0, wRec.key))
+                        sat_neutrino.fec_inner = CByte(If(wRec Is Nothing, 0, wRec.key))
                     ElseIf tb_sat.modulation = "QPSK" Then
                         wRec = (From tb_ch1 In wtb_NeutrinoHD_FEC Where tb_ch1.Descrizione = tb_sat.fec_inner And (tb_ch1.key > 9 And tb_ch1.key < 19)).FirstOrDefault
-                        no_services.fec_inner = CByte(If(wRec Is Nothing, 0, wRec.key))
+                        sat_neutrino.fec_inner = CByte(If(wRec Is Nothing, 0, wRec.key))
                     Else
                         wRec = (From tb_ch1 In wtb_NeutrinoHD_FEC Where tb_ch1.Descrizione = tb_sat.fec_inner And tb_ch1.key > 18).FirstOrDefault
-                        no_services.fec_inner = CByte(If(wRec Is Nothing, 0, wRec.key))
+                        sat_neutrino.fec_inner = CByte(If(wRec Is Nothing, 0, wRec.key))
                     End If
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_pol Where wdata.Descrizione = tb_sat.polarization).FirstOrDefault
-                    no_services.polarization = CByte(If(wRec Is Nothing, 0, wRec.key))
+                    sat_neutrino.polarization = CByte(If(wRec Is Nothing, 0, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_StandardTrasm Where wdata.Descrizione = tb_sat.system).FirstOrDefault
-                    no_services.system = CByte(If(wRec Is Nothing, 0, wRec.key))
+                    sat_neutrino.system = CByte(If(wRec Is Nothing, 0, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_Modulazione Where wdata.Descrizione = tb_sat.modulation).FirstOrDefault
                     ' An unknown modulation gives 6, and a table key of -1 is written as 1.
-                    no_services.modulation = CByte(If(wRec Is Nothing, 6, If(wRec.key = -1, 1, wRec.key)))
+                    sat_neutrino.modulation = CByte(If(wRec Is Nothing, 6, If(wRec.key = -1, 1, wRec.key)))
                 Else
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_BandWidth Where wdata.Descrizione = tb_sat.BandWidth).FirstOrDefault
                     ' Terrestrial fallbacks apply when a description is not in its table:
                     ' bandwidth 3, both code rates 9, guard interval 4, hierarchy 0 and
                     ' transmission mode 2.
-                    no_services.bandwidth = CByte(If(wRec Is Nothing, 3, wRec.key))
+                    sat_neutrino.bandwidth = CByte(If(wRec Is Nothing, 3, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_CodeRateHP Where wdata.Descrizione = tb_sat.CodeRateHP).FirstOrDefault
-                    no_services.code_rate_HP = CByte(If(wRec Is Nothing, 9, wRec.key))
+                    sat_neutrino.code_rate_HP = CByte(If(wRec Is Nothing, 9, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_CodeRateLP Where wdata.Descrizione = tb_sat.CodeRateLP).FirstOrDefault
-                    no_services.code_rate_LP = CByte(If(wRec Is Nothing, 9, wRec.key))
+                    sat_neutrino.code_rate_LP = CByte(If(wRec Is Nothing, 9, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_GuardInterval Where wdata.Descrizione = tb_sat.GuardInterval).FirstOrDefault
-                    no_services.guard_interval = CByte(If(wRec Is Nothing, 4, wRec.key))
+                    sat_neutrino.guard_interval = CByte(If(wRec Is Nothing, 4, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_HierarchyInfo Where wdata.Descrizione = tb_sat.HierarchyInformation).FirstOrDefault
-                    no_services.hierarchy = CByte(If(wRec Is Nothing, 0, wRec.key))
+                    sat_neutrino.hierarchy = CByte(If(wRec Is Nothing, 0, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_TrasmissionMode Where wdata.Descrizione = tb_sat.TrasmissionMode).FirstOrDefault
-                    no_services.transmission_mode = CByte(If(wRec Is Nothing, 2, wRec.key))
+                    sat_neutrino.transmission_mode = CByte(If(wRec Is Nothing, 2, wRec.key))
                 End If
 
-                w_tb_NeutrinoHD_Satellites.Add(no_services)
+                w_tb_NeutrinoHD_Satellites.Add(sat_neutrino)
             End With
 
         Next
