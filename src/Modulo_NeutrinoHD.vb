@@ -752,13 +752,13 @@ Module Modulo_NeutrinoHD
         Dim elWebtvs As XmlElement = xmlDoc.CreateElement("webtvs")
         xmlDoc.AppendChild(elWebtvs)
 
-        For Each wPiatto As NeutrinoHD_webtv In w_tb_NeutrinoHD_webtv
+        For Each wWebtv As NeutrinoHD_webtv In w_tb_NeutrinoHD_webtv
             Dim elWebtv As XmlElement = xmlDoc.CreateElement("webtv")
             elWebtvs.AppendChild(elWebtv)
-            elWebtv.SetAttribute("title", wPiatto.title)
-            elWebtv.SetAttribute("urlkey", wPiatto.urlkey.ToString)
-            elWebtv.SetAttribute("url", wPiatto.url)
-            elWebtv.SetAttribute("description", wPiatto.description)
+            elWebtv.SetAttribute("title", wWebtv.title)
+            elWebtv.SetAttribute("urlkey", wWebtv.urlkey.ToString)
+            elWebtv.SetAttribute("url", wWebtv.url)
+            elWebtv.SetAttribute("description", wWebtv.description)
             ' type is always written as "0".
             elWebtv.SetAttribute("type", "0")
         Next
@@ -1313,16 +1313,16 @@ Module Modulo_NeutrinoHD
 
         Dim wlistChannelsW = From f In w_tb_ListaCanaliGenerali Where f.satPos = 9999
         For Each wcanale In wlistChannelsW
-            Dim tb_service As New NeutrinoHD_webtv
+            Dim tb_webtv As New NeutrinoHD_webtv
             With wcanale
-                tb_service.title = .NomeCanale
-                tb_service.url = wcanale.url
+                tb_webtv.title = .NomeCanale
+                tb_webtv.url = wcanale.url
                 ' urlkey is reset to 0 and description left empty; the values read from webtv.xml
                 ' are not carried back.
-                tb_service.urlkey = 0
-                tb_service.description = ""
+                tb_webtv.urlkey = 0
+                tb_webtv.description = ""
             End With
-            w_tb_NeutrinoHD_webtv.Add(tb_service)
+            w_tb_NeutrinoHD_webtv.Add(tb_webtv)
         Next
 
         Return whdtv
