@@ -520,9 +520,8 @@ Module Modulo_NeutrinoHD
 
         Next
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
-        Dim root As XmlElement = xmlDoc.DocumentElement
         ' Places the generator comment between the declaration and the root element.
-        xmlDoc.InsertBefore(elComment, root)
+        xmlDoc.InsertBefore(elComment, xmlDoc.DocumentElement)
         xmlDoc.Save(IO.Path.Combine(strFolder, sFileName))
     End Sub
 #End Region
@@ -582,8 +581,7 @@ Module Modulo_NeutrinoHD
         Next
 
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
-        Dim root As XmlElement = xmlDoc.DocumentElement
-        xmlDoc.InsertBefore(elComment, root)
+        xmlDoc.InsertBefore(elComment, xmlDoc.DocumentElement)
         xmlDoc.Save(IO.Path.Combine(strFolder, sFileName))
 
     End Sub
@@ -631,8 +629,7 @@ Module Modulo_NeutrinoHD
         Next
 
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
-        Dim root As XmlElement = xmlDoc.DocumentElement
-        xmlDoc.InsertBefore(elComment, root)
+        xmlDoc.InsertBefore(elComment, xmlDoc.DocumentElement)
         xmlDoc.Save(IO.Path.Combine(strFolder, sFileName))
 
     End Sub
@@ -683,8 +680,7 @@ Module Modulo_NeutrinoHD
 
         Next
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
-        Dim root As XmlElement = xmlDoc.DocumentElement
-        xmlDoc.InsertBefore(elComment, root)
+        xmlDoc.InsertBefore(elComment, xmlDoc.DocumentElement)
         xmlDoc.Save(IO.Path.Combine(strFolder, sFileName))
     End Sub
 #End Region
@@ -731,8 +727,7 @@ Module Modulo_NeutrinoHD
         Next
 
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
-        Dim root As XmlElement = xmlDoc.DocumentElement
-        xmlDoc.InsertBefore(elComment, root)
+        xmlDoc.InsertBefore(elComment, xmlDoc.DocumentElement)
         xmlDoc.Save(IO.Path.Combine(strFolder, sFileName))
     End Sub
 #End Region
@@ -764,8 +759,7 @@ Module Modulo_NeutrinoHD
         Next
 
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
-        Dim root As XmlElement = xmlDoc.DocumentElement
-        xmlDoc.InsertBefore(elComment, root)
+        xmlDoc.InsertBefore(elComment, xmlDoc.DocumentElement)
         xmlDoc.Save(IO.Path.Combine(strFolder, sFileName))
 
     End Sub
