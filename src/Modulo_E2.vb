@@ -354,8 +354,7 @@ Public Module Modulo_E2
             TuningDaTrasponder(tp, ch)
             righeSat.Add(SatDaCanale(ch))
         Next
-        For Each tb As E2_Satelliti In w_tb_E2_Satelliti
-            Dim s As E2_Satelliti = tb
+        For Each s As E2_Satelliti In w_tb_E2_Satelliti
             Dim wPol As String = TestoE2(wtb_pol, s.polarization)
             If righeSat.Exists(Function(f) f.position = s.position And f.polarization = wPol And Math.Abs(f.frequency - s.frequency) <= 2000) Then Continue For
             Dim tb_sat As New ListaSatelliti
@@ -363,7 +362,7 @@ Public Module Modulo_E2
             tb_sat.position = s.position
             tb_sat.frequency = s.frequency
             tb_sat.symbol_rate = s.symbol_rate
-            tb_sat.polarization = TestoE2(wtb_pol, s.polarization)
+            tb_sat.polarization = wPol
             tb_sat.fec_inner = TestoE2(wtb_E2_FEC, s.fec_inner)
             tb_sat.inversion = TestoE2(wtb_Inversion, s.inversion)
             tb_sat.modulation = TestoE2(wtb_Modulazione, s.modulation)
@@ -374,8 +373,7 @@ Public Module Modulo_E2
         Next
         For Each tb_sat As ListaSatelliti In righeSat.OrderBy(Function(f) f.position).ThenBy(Function(f) f.frequency)
             tb_sat.id = CUInt(w_tb_ListaSatelliti.Count)
-            Dim wPos As Integer = tb_sat.position
-            Dim wSat As E2_Satelliti = w_tb_E2_Satelliti.FirstOrDefault(Function(f) f.position = wPos)
+            Dim wSat As E2_Satelliti = w_tb_E2_Satelliti.FirstOrDefault(Function(f) f.position = tb_sat.position)
             tb_sat.flags = If(wSat Is Nothing, 0, wSat.flags)
             w_tb_ListaSatelliti.Add(tb_sat)
         Next
@@ -599,8 +597,7 @@ Public Module Modulo_E2
         w_tb_E2_Service.Clear()
         w_tb_E2_preferiti.Clear()
 
-        For Each tb_sat As ListaSatelliti In (From tb1 In w_tb_ListaSatelliti Where tb1.position <> 7777 And tb1.position <> 8888 And tb1.position <> 9999 Order By tb1.position, tb1.frequency)
-            Dim s As ListaSatelliti = tb_sat
+        For Each s As ListaSatelliti In (From tb1 In w_tb_ListaSatelliti Where tb1.position <> 7777 And tb1.position <> 8888 And tb1.position <> 9999 Order By tb1.position, tb1.frequency)
             Dim wPol As Integer = CodiceE2(wtb_pol, s.polarization, 0)
             If s.frequency > 0 AndAlso w_tb_E2_Satelliti.Exists(Function(f) f.position = s.position And f.frequency = s.frequency And f.polarization = wPol) Then Continue For
             Dim tb As New E2_Satelliti
@@ -672,8 +669,7 @@ Public Module Modulo_E2
         Dim ID_pr As Integer = -1
         Dim nomiFile As New List(Of String)
         For Each idB As Integer In w_tb_ListaPreferiti.Select(Function(f) f.IDBouquet).Distinct.ToList
-            Dim wIdB As Integer = idB
-            Dim righe As List(Of ListaPreferiti) = w_tb_ListaPreferiti.Where(Function(f) f.IDBouquet = wIdB).ToList
+            Dim righe As List(Of ListaPreferiti) = w_tb_ListaPreferiti.Where(Function(f) f.IDBouquet = idB).ToList
             Dim wTipo As Integer = If(righe(0).TypeBouquet = 1, 1, 0)
             ID_pr += 1
             Dim testa As New E2_Preferiti With {.IDBouquet = idB, .IDPreferiti = ID_pr, .BouquetName = righe(0).BouquetName, .TypeBouquet = wTipo,
@@ -923,8 +919,7 @@ Public Module Modulo_E2
                 indice.Append(String.Format("#SERVICE 1:7:{0}:0:0:0:0:0:0:0:FROM BOUQUET ""{1}"" ORDER BY bouquet", tipo + 1, testa.url) & vbLf)
                 Dim sb As New System.Text.StringBuilder
                 sb.Append("#NAME " & testa.BouquetName & vbLf)
-                Dim wIdB As Integer = testa.IDBouquet
-                For Each pr As E2_Preferiti In w_tb_E2_preferiti.Where(Function(f) f.IDBouquet = wIdB And f.IdentService <> 7)
+                For Each pr As E2_Preferiti In w_tb_E2_preferiti.Where(Function(f) f.IDBouquet = testa.IDBouquet And f.IdentService <> 7)
                     sb.Append("#SERVICE " & RifServizioE2(pr.FavoriteType, pr.IdentService, pr.ServiceType, pr.SID, pr.TID, pr.NID, pr.NameSpaces))
                     If pr.url <> "" Then sb.Append(pr.url.Replace(":", "%3a") & ":" & pr.Description)
                     sb.Append(vbLf)
