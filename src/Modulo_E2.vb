@@ -84,7 +84,7 @@ Public Module Modulo_E2
     ''' w_tb_E2_Satelliti, one row per transponder; a sat without transponders gives one row with
     ''' frequency -1. Attributes left out keep the -1 of E2_Satelliti.
     ''' </summary>
-    Public Sub ReadSatelite(ByVal wpath As String)
+    Public Sub ReadSatellitesXML(ByVal wpath As String)
         If Not File.Exists(wpath & "satellites.xml") Then Exit Sub
         Dim wNome As String = ""
         Dim wFlags As Integer = 0

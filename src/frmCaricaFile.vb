@@ -175,7 +175,7 @@ Public Class frmCaricaFile
                 Case SettingType.Enigma2
                     tsProgressBar1.Maximum = 5
                     Passo("ReadSatellite")
-                    ReadSatelite(cartella)
+                    ReadSatellitesXML(cartella)
                     Passo("ReadLameDB")
                     ReadLameDB(cartella)
                     Passo("ReadBlacklist")

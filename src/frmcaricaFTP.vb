@@ -264,7 +264,7 @@ Public Class frmCaricaFTP
             lblInfo.Text = "ReadSatellite"
             tsProgressBar1.Increment(1)
             Application.DoEvents()
-            ReadSatelite(pathTemp)
+            ReadSatellitesXML(pathTemp)
 
             lblInfo.Text = "ReadLameDB"
             tsProgressBar1.Increment(1)

@@ -18,7 +18,7 @@ Public Class Enigma2Tests
     Private Shared Sub Carica(cartella As String)
         PulisciTabelleBuffer()
         PulisciTabelleServizio()
-        ReadSatelite(cartella)
+        ReadSatellitesXML(cartella)
         ReadLameDB(cartella)
         ReadBlacklist(cartella)
         ReadBouquets(cartella)
