@@ -550,32 +550,32 @@ Module Modulo_NeutrinoHD
         xmlDoc.AppendChild(elRoot)
         elRoot.SetAttribute("api", "4")
 
-        For Each wSat As NeutrinoHD_uBouquets In w_tb_NeutrinoHD_uBouquets
-            If wSat.name <> wName Then
+        For Each wEntry As NeutrinoHD_uBouquets In w_tb_NeutrinoHD_uBouquets
+            If wEntry.name <> wName Then
                 elBouq = xmlDoc.CreateElement("Bouquet")
                 elRoot.AppendChild(elBouq)
-                elBouq.SetAttribute("name", wSat.name)
-                elBouq.SetAttribute("hidden", wSat.hidden.ToString)
-                elBouq.SetAttribute("locked", wSat.locked.ToString)
-                wName = wSat.name
+                elBouq.SetAttribute("name", wEntry.name)
+                elBouq.SetAttribute("hidden", wEntry.hidden.ToString)
+                elBouq.SetAttribute("locked", wEntry.locked.ToString)
+                wName = wEntry.name
 
             End If
             elCH = xmlDoc.CreateElement("S")
             elBouq.AppendChild(elCH)
             ' Web entries are written with only u and n. DVB entries get ids, position in s,
             ' frequency and lock.
-            If wSat.url = "" Then
-                elCH.SetAttribute("i", (String.Format("{0:x4}", wSat.SID)).ToLower)
-                elCH.SetAttribute("n", wSat.NomeCanale)
-                elCH.SetAttribute("t", (String.Format("{0:x4}", wSat.TID)).ToLower)
-                elCH.SetAttribute("on", (String.Format("{0:x4}", wSat.NID)).ToLower)
-                elCH.SetAttribute("s", CStr(wSat.position))
-                elCH.SetAttribute("frq", CStr(wSat.frequency))
-                elCH.SetAttribute("l", CStr(wSat.lock))
+            If wEntry.url = "" Then
+                elCH.SetAttribute("i", (String.Format("{0:x4}", wEntry.SID)).ToLower)
+                elCH.SetAttribute("n", wEntry.NomeCanale)
+                elCH.SetAttribute("t", (String.Format("{0:x4}", wEntry.TID)).ToLower)
+                elCH.SetAttribute("on", (String.Format("{0:x4}", wEntry.NID)).ToLower)
+                elCH.SetAttribute("s", CStr(wEntry.position))
+                elCH.SetAttribute("frq", CStr(wEntry.frequency))
+                elCH.SetAttribute("l", CStr(wEntry.lock))
 
             Else
-                elCH.SetAttribute("u", wSat.url)
-                elCH.SetAttribute("n", wSat.NomeCanale)
+                elCH.SetAttribute("u", wEntry.url)
+                elCH.SetAttribute("n", wEntry.NomeCanale)
 
             End If
         Next
@@ -606,26 +606,26 @@ Module Modulo_NeutrinoHD
         xmlDoc.AppendChild(elRoot)
         elRoot.SetAttribute("api", "4")
 
-        For Each wSat As NeutrinoHD_Bouquets In w_tb_NeutrinoHD_Bouquets
-            If wSat.name <> wName Then
+        For Each wEntry As NeutrinoHD_Bouquets In w_tb_NeutrinoHD_Bouquets
+            If wEntry.name <> wName Then
                 elBouq = xmlDoc.CreateElement("Bouquet")
                 elRoot.AppendChild(elBouq)
-                elBouq.SetAttribute("name", wSat.name)
-                elBouq.SetAttribute("hidden", wSat.hidden.ToString)
-                elBouq.SetAttribute("locked", wSat.locked.ToString)
-                wName = wSat.name
+                elBouq.SetAttribute("name", wEntry.name)
+                elBouq.SetAttribute("hidden", wEntry.hidden.ToString)
+                elBouq.SetAttribute("locked", wEntry.locked.ToString)
+                wName = wEntry.name
 
             End If
             elCH = xmlDoc.CreateElement("S")
             elBouq.AppendChild(elCH)
 
-            elCH.SetAttribute("i", (String.Format("{0:x4}", wSat.SID)).ToLower)
-            elCH.SetAttribute("n", wSat.NomeCanale)
-            elCH.SetAttribute("t", (String.Format("{0:x4}", wSat.TID)).ToLower)
-            elCH.SetAttribute("on", (String.Format("{0:x4}", wSat.NID)).ToLower)
-            elCH.SetAttribute("s", CStr(wSat.position))
-            elCH.SetAttribute("frq", CStr(wSat.frequency))
-            elCH.SetAttribute("l", CStr(wSat.lock))
+            elCH.SetAttribute("i", (String.Format("{0:x4}", wEntry.SID)).ToLower)
+            elCH.SetAttribute("n", wEntry.NomeCanale)
+            elCH.SetAttribute("t", (String.Format("{0:x4}", wEntry.TID)).ToLower)
+            elCH.SetAttribute("on", (String.Format("{0:x4}", wEntry.NID)).ToLower)
+            elCH.SetAttribute("s", CStr(wEntry.position))
+            elCH.SetAttribute("frq", CStr(wEntry.frequency))
+            elCH.SetAttribute("l", CStr(wEntry.lock))
         Next
 
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
