@@ -126,7 +126,7 @@ Module Modulo_NeutrinoHD
                         Integer.TryParse(xmlr.GetAttribute("i"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.SID)
                         tb.NomeCanale = xmlr.GetAttribute("n")
                         Integer.TryParse(xmlr.GetAttribute("t"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.TipoServ)
-                        Integer.TryParse(xmlr.GetAttribute("s"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.serv_free)
+                        Integer.TryParse(xmlr.GetAttribute("s"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.serv_criptato)
                         Integer.TryParse(xmlr.GetAttribute("v"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.VideoPid)
                         Integer.TryParse(xmlr.GetAttribute("a"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.AudioPid)
                         Integer.TryParse(xmlr.GetAttribute("tx"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.TXTPid)
@@ -289,7 +289,7 @@ Module Modulo_NeutrinoHD
                     tb.NomeCanale = xmlr.GetAttribute("n")
                     Integer.TryParse(xmlr.GetAttribute("t"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.TID)
                     Integer.TryParse(xmlr.GetAttribute("on"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.NID)
-                    tb.idBrodcaster = CShort(xmlr.GetAttribute("s"))
+                    tb.position = CShort(xmlr.GetAttribute("s"))
                     tb.frequency = CUInt(xmlr.GetAttribute("frq"))
                     tb.lock = CByte(xmlr.GetAttribute("l"))
                     tb.name = bouquet_name
@@ -299,7 +299,7 @@ Module Modulo_NeutrinoHD
                     ' A non-empty u attribute marks a web TV entry. 9999 replaces the "s" value so
                     ' NeutrinoHD_to_Generic resolves it by URL rather than by SID/TID/NID.
                     If tb.url <> "" Then
-                        tb.idBrodcaster = 9999
+                        tb.position = 9999
                     End If
                     w_tb_NeutrinoHD_uBouquets.Add(tb)
                 End If
@@ -341,7 +341,7 @@ Module Modulo_NeutrinoHD
                     tb.NomeCanale = xmlr.GetAttribute("n")
                     Integer.TryParse(xmlr.GetAttribute("t"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.TID)
                     Integer.TryParse(xmlr.GetAttribute("on"), Globalization.NumberStyles.HexNumber, Globalization.CultureInfo.InvariantCulture, tb.NID)
-                    tb.idBrodcaster = CShort(xmlr.GetAttribute("s"))
+                    tb.position = CShort(xmlr.GetAttribute("s"))
                     tb.frequency = CUInt(xmlr.GetAttribute("frq"))
                     tb.lock = CByte(xmlr.GetAttribute("l"))
                     tb.name = bouquet_name
@@ -395,14 +395,14 @@ Module Modulo_NeutrinoHD
     ''' as a second element.
     ''' </summary>
     Public Sub WriteServicesNeutrino(strFolder As String)
-        Dim ID_Bouquet As Integer = -1
-        Dim ID_Preferiti As Integer = -1
+        Dim ID_Position As Integer = -1
+        Dim ID_Pol As Integer = -1
         Dim ID_NID As Integer = -1
         Dim ID_TID As Integer = -1
-        Dim ID_BandWidth As Integer = -1
+        Dim ID_SymRate As Integer = -1
         Dim ID_frequency As Integer = -1
         Dim ID_inv As Integer = -1
-        Dim service_tv_definition As Integer = -1
+        Dim ID_FEC As Integer = -1
 
         Dim xmlDoc As New XmlDocument()
 
@@ -425,7 +425,7 @@ Module Modulo_NeutrinoHD
 
             ' The tracker starts at -1, so the first service opens an element unless its own
             ' position is -1.
-            If ID_Bouquet <> wSat.position Then
+            If ID_Position <> wSat.position Then
 
                 If wSat.position = 3584 Then
 
@@ -444,10 +444,10 @@ Module Modulo_NeutrinoHD
                     elSat.SetAttribute("uncommited", CStr(wSat.uncommited))
 
                 End If
-                ID_Bouquet = wSat.position
+                ID_Position = wSat.position
             End If
 
-            If ID_NID <> wSat.NID Or ID_TID <> wSat.TID Or ID_frequency <> wSat.frequency Or ID_inv <> wSat.inv Or ID_BandWidth <> wSat.symbol_rate Or service_tv_definition <> wSat.fec_inner Or ID_Preferiti <> wSat.polarization Then
+            If ID_NID <> wSat.NID Or ID_TID <> wSat.TID Or ID_frequency <> wSat.frequency Or ID_inv <> wSat.inv Or ID_SymRate <> wSat.symbol_rate Or ID_FEC <> wSat.fec_inner Or ID_Pol <> wSat.polarization Then
 
                 elTS = xmlDoc.CreateElement("TS")
                 elSat.AppendChild(elTS)
@@ -491,9 +491,9 @@ Module Modulo_NeutrinoHD
                 ID_TID = wSat.TID
                 ID_frequency = CInt(wSat.frequency)
                 ID_inv = wSat.inv
-                ID_BandWidth = CInt(wSat.symbol_rate)
-                service_tv_definition = wSat.fec_inner
-                ID_Preferiti = wSat.polarization
+                ID_SymRate = CInt(wSat.symbol_rate)
+                ID_FEC = wSat.fec_inner
+                ID_Pol = wSat.polarization
             End If
 
             elCH = xmlDoc.CreateElement("S")
@@ -513,16 +513,15 @@ Module Modulo_NeutrinoHD
             If wSat.TXTPid > -1 Then elCH.SetAttribute("tx", (String.Format("{0:x4}", wSat.TXTPid)).ToLower())
             If wSat.serv_HD > -1 Then elCH.SetAttribute("vt", Hex(wSat.serv_HD).ToLower)
 
-            elCH.SetAttribute("s", CStr(wSat.serv_free))
+            elCH.SetAttribute("s", CStr(wSat.serv_criptato))
             elCH.SetAttribute("num", CStr(wSat.ch_key))
 
             elCH.SetAttribute("f", CStr(wSat.f))
 
         Next
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
-        Dim root As XmlElement = xmlDoc.DocumentElement
         ' Places the generator comment between the declaration and the root element.
-        xmlDoc.InsertBefore(elComment, root)
+        xmlDoc.InsertBefore(elComment, xmlDoc.DocumentElement)
         xmlDoc.Save(IO.Path.Combine(strFolder, sFileName))
     End Sub
 #End Region
@@ -551,39 +550,38 @@ Module Modulo_NeutrinoHD
         xmlDoc.AppendChild(elRoot)
         elRoot.SetAttribute("api", "4")
 
-        For Each wSat As NeutrinoHD_uBouquets In w_tb_NeutrinoHD_uBouquets
-            If wSat.name <> wName Then
+        For Each wEntry As NeutrinoHD_uBouquets In w_tb_NeutrinoHD_uBouquets
+            If wEntry.name <> wName Then
                 elBouq = xmlDoc.CreateElement("Bouquet")
                 elRoot.AppendChild(elBouq)
-                elBouq.SetAttribute("name", wSat.name)
-                elBouq.SetAttribute("hidden", wSat.hidden.ToString)
-                elBouq.SetAttribute("locked", wSat.locked.ToString)
-                wName = wSat.name
+                elBouq.SetAttribute("name", wEntry.name)
+                elBouq.SetAttribute("hidden", wEntry.hidden.ToString)
+                elBouq.SetAttribute("locked", wEntry.locked.ToString)
+                wName = wEntry.name
 
             End If
             elCH = xmlDoc.CreateElement("S")
             elBouq.AppendChild(elCH)
             ' Web entries are written with only u and n. DVB entries get ids, position in s,
             ' frequency and lock.
-            If wSat.url = "" Then
-                elCH.SetAttribute("i", (String.Format("{0:x4}", wSat.SID)).ToLower)
-                elCH.SetAttribute("n", wSat.NomeCanale)
-                elCH.SetAttribute("t", (String.Format("{0:x4}", wSat.TID)).ToLower)
-                elCH.SetAttribute("on", (String.Format("{0:x4}", wSat.NID)).ToLower)
-                elCH.SetAttribute("s", CStr(wSat.idBrodcaster))
-                elCH.SetAttribute("frq", CStr(wSat.frequency))
-                elCH.SetAttribute("l", CStr(wSat.lock))
+            If wEntry.url = "" Then
+                elCH.SetAttribute("i", (String.Format("{0:x4}", wEntry.SID)).ToLower)
+                elCH.SetAttribute("n", wEntry.NomeCanale)
+                elCH.SetAttribute("t", (String.Format("{0:x4}", wEntry.TID)).ToLower)
+                elCH.SetAttribute("on", (String.Format("{0:x4}", wEntry.NID)).ToLower)
+                elCH.SetAttribute("s", CStr(wEntry.position))
+                elCH.SetAttribute("frq", CStr(wEntry.frequency))
+                elCH.SetAttribute("l", CStr(wEntry.lock))
 
             Else
-                elCH.SetAttribute("u", wSat.url)
-                elCH.SetAttribute("n", wSat.NomeCanale)
+                elCH.SetAttribute("u", wEntry.url)
+                elCH.SetAttribute("n", wEntry.NomeCanale)
 
             End If
         Next
 
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
-        Dim root As XmlElement = xmlDoc.DocumentElement
-        xmlDoc.InsertBefore(elComment, root)
+        xmlDoc.InsertBefore(elComment, xmlDoc.DocumentElement)
         xmlDoc.Save(IO.Path.Combine(strFolder, sFileName))
 
     End Sub
@@ -608,31 +606,30 @@ Module Modulo_NeutrinoHD
         xmlDoc.AppendChild(elRoot)
         elRoot.SetAttribute("api", "4")
 
-        For Each wSat As NeutrinoHD_Bouquets In w_tb_NeutrinoHD_Bouquets
-            If wSat.name <> wName Then
+        For Each wEntry As NeutrinoHD_Bouquets In w_tb_NeutrinoHD_Bouquets
+            If wEntry.name <> wName Then
                 elBouq = xmlDoc.CreateElement("Bouquet")
                 elRoot.AppendChild(elBouq)
-                elBouq.SetAttribute("name", wSat.name)
-                elBouq.SetAttribute("hidden", wSat.hidden.ToString)
-                elBouq.SetAttribute("locked", wSat.locked.ToString)
-                wName = wSat.name
+                elBouq.SetAttribute("name", wEntry.name)
+                elBouq.SetAttribute("hidden", wEntry.hidden.ToString)
+                elBouq.SetAttribute("locked", wEntry.locked.ToString)
+                wName = wEntry.name
 
             End If
             elCH = xmlDoc.CreateElement("S")
             elBouq.AppendChild(elCH)
 
-            elCH.SetAttribute("i", (String.Format("{0:x4}", wSat.SID)).ToLower)
-            elCH.SetAttribute("n", wSat.NomeCanale)
-            elCH.SetAttribute("t", (String.Format("{0:x4}", wSat.TID)).ToLower)
-            elCH.SetAttribute("on", (String.Format("{0:x4}", wSat.NID)).ToLower)
-            elCH.SetAttribute("s", CStr(wSat.idBrodcaster))
-            elCH.SetAttribute("frq", CStr(wSat.frequency))
-            elCH.SetAttribute("l", CStr(wSat.lock))
+            elCH.SetAttribute("i", (String.Format("{0:x4}", wEntry.SID)).ToLower)
+            elCH.SetAttribute("n", wEntry.NomeCanale)
+            elCH.SetAttribute("t", (String.Format("{0:x4}", wEntry.TID)).ToLower)
+            elCH.SetAttribute("on", (String.Format("{0:x4}", wEntry.NID)).ToLower)
+            elCH.SetAttribute("s", CStr(wEntry.position))
+            elCH.SetAttribute("frq", CStr(wEntry.frequency))
+            elCH.SetAttribute("l", CStr(wEntry.lock))
         Next
 
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
-        Dim root As XmlElement = xmlDoc.DocumentElement
-        xmlDoc.InsertBefore(elComment, root)
+        xmlDoc.InsertBefore(elComment, xmlDoc.DocumentElement)
         xmlDoc.Save(IO.Path.Combine(strFolder, sFileName))
 
     End Sub
@@ -683,8 +680,7 @@ Module Modulo_NeutrinoHD
 
         Next
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
-        Dim root As XmlElement = xmlDoc.DocumentElement
-        xmlDoc.InsertBefore(elComment, root)
+        xmlDoc.InsertBefore(elComment, xmlDoc.DocumentElement)
         xmlDoc.Save(IO.Path.Combine(strFolder, sFileName))
     End Sub
 #End Region
@@ -731,8 +727,7 @@ Module Modulo_NeutrinoHD
         Next
 
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
-        Dim root As XmlElement = xmlDoc.DocumentElement
-        xmlDoc.InsertBefore(elComment, root)
+        xmlDoc.InsertBefore(elComment, xmlDoc.DocumentElement)
         xmlDoc.Save(IO.Path.Combine(strFolder, sFileName))
     End Sub
 #End Region
@@ -752,20 +747,19 @@ Module Modulo_NeutrinoHD
         Dim elWebtvs As XmlElement = xmlDoc.CreateElement("webtvs")
         xmlDoc.AppendChild(elWebtvs)
 
-        For Each wPiatto As NeutrinoHD_webtv In w_tb_NeutrinoHD_webtv
+        For Each wWebtv As NeutrinoHD_webtv In w_tb_NeutrinoHD_webtv
             Dim elWebtv As XmlElement = xmlDoc.CreateElement("webtv")
             elWebtvs.AppendChild(elWebtv)
-            elWebtv.SetAttribute("title", wPiatto.title)
-            elWebtv.SetAttribute("urlkey", wPiatto.urlkey.ToString)
-            elWebtv.SetAttribute("url", wPiatto.url)
-            elWebtv.SetAttribute("description", wPiatto.description)
+            elWebtv.SetAttribute("title", wWebtv.title)
+            elWebtv.SetAttribute("urlkey", wWebtv.urlkey.ToString)
+            elWebtv.SetAttribute("url", wWebtv.url)
+            elWebtv.SetAttribute("description", wWebtv.description)
             ' type is always written as "0".
             elWebtv.SetAttribute("type", "0")
         Next
 
         elComment = xmlDoc.CreateComment("generated with eSettings+   by IxvoVo")
-        Dim root As XmlElement = xmlDoc.DocumentElement
-        xmlDoc.InsertBefore(elComment, root)
+        xmlDoc.InsertBefore(elComment, xmlDoc.DocumentElement)
         xmlDoc.Save(IO.Path.Combine(strFolder, sFileName))
 
     End Sub
@@ -877,7 +871,7 @@ Module Modulo_NeutrinoHD
         ' and lock False.
         For Each no_servizio In (From tb1 In w_tb_NeutrinoHD_Services _
                                  Group Join tb2 In w_tb_NeutrinoHD_Bouquets _
-                                 On tb1.SID Equals tb2.SID And tb1.TID Equals tb2.TID And tb1.NID Equals tb2.NID And tb1.position Equals tb2.idBrodcaster _
+                                 On tb1.SID Equals tb2.SID And tb1.TID Equals tb2.TID And tb1.NID Equals tb2.NID And tb1.position Equals tb2.position _
                                  Into tbList = Group _
                                  Distinct _
                                  From tb3 In tbList.DefaultIfEmpty.Take(1) _
@@ -962,7 +956,7 @@ Module Modulo_NeutrinoHD
             tb_ListaCanali.Audio_type = ";"
             tb_ListaCanali.Audio_Lang = ";"
             tb_ListaCanali.HD = no_servizio.tb_ch.serv_HD = 1
-            tb_ListaCanali.criptato = no_servizio.tb_ch.serv_free = 1
+            tb_ListaCanali.criptato = no_servizio.tb_ch.serv_criptato = 1
             tb_ListaCanali.dati = tb_ListaCanali.typeCanale = 2
             tb_ListaCanali.blocked = False
             tb_ListaCanali.lock = CBool(no_servizio.lock)
@@ -982,13 +976,10 @@ Module Modulo_NeutrinoHD
 
         Next
 
-        Dim nChWeb As Integer = 0
-
         For Each xwebtv As NeutrinoHD_webtv In w_tb_NeutrinoHD_webtv
             With xwebtv
 
                 Dim tb_ch As New ListaCanali
-                nChWeb += 1
                 tb_ch.id = wTotali
                 tb_ch.url = .url
                 tb_ch.IPTV = True
@@ -1020,7 +1011,7 @@ Module Modulo_NeutrinoHD
         ' single row whose tb_ch is Nothing.
         For Each no_ubouquet In (From tb1 In w_tb_NeutrinoHD_uBouquets _
                                  Group Join tb2 In w_tb_ListaCanaliGenerali _
-                                 On tb1.SID Equals tb2.SID And tb1.TID Equals tb2.TID And tb1.NID Equals tb2.NID And If(tb1.idBrodcaster = 3584, 8888, tb1.idBrodcaster) Equals tb2.satPos And tb1.NomeCanale Equals tb2.NomeCanale _
+                                 On tb1.SID Equals tb2.SID And tb1.TID Equals tb2.TID And tb1.NID Equals tb2.NID And If(tb1.position = 3584, 8888, tb1.position) Equals tb2.satPos And tb1.NomeCanale Equals tb2.NomeCanale _
                                  Into tbList = Group _
                                  Distinct _
                                  From tb3 In tbList.DefaultIfEmpty _
@@ -1051,9 +1042,9 @@ Module Modulo_NeutrinoHD
                 w_tb_ListaPreferiti.Add(tb_pr)
             End If
             ' An unmatched favourite is kept only when ReaduBouquetsNeutrino tagged it as web TV
-            ' (idBrodcaster 9999). Unmatched DVB favourites are dropped.
+            ' (position 9999). Unmatched DVB favourites are dropped.
             If no_ubouquet.tb_ch Is Nothing Then
-                If no_ubouquet.tb_pr.idBrodcaster = 9999 Then
+                If no_ubouquet.tb_pr.position = 9999 Then
                     Dim tb_pr As New ListaPreferiti
                     ID_pr += 1
                     tb_pr.IDBouquet = ID_bq
@@ -1105,15 +1096,15 @@ Module Modulo_NeutrinoHD
         ' contiguous for WriteSatellitesNeutrino.
         For Each tb_sat In (From tb1 In w_tb_ListaSatelliti Where tb1.position <> 9999 Order By tb1.position, tb1.frequency)
             With tb_sat
-                Dim no_services As New NeutrinoHD_Satellites
+                Dim sat_neutrino As New NeutrinoHD_Satellites
                 Dim wRec As Object
-                no_services.Name = .SatName
+                sat_neutrino.Name = .SatName
                 ' Terrestrial (8888) maps back to position 3584 with flags 5; satellites get flags
                 ' 0.
-                no_services.flags = If(.position = 8888, 5, 0)
-                no_services.position = If(.position = 8888, 3584, .position)
-                no_services.frequency = CUInt(.frequency)
-                no_services.symbol_rate = CInt(.symbol_rate)
+                sat_neutrino.flags = If(.position = 8888, 5, 0)
+                sat_neutrino.position = If(.position = 8888, 3584, .position)
+                sat_neutrino.frequency = CUInt(.frequency)
+                sat_neutrino.symbol_rate = CInt(.symbol_rate)
                 If tb_sat.position <> 8888 Then
 
                     If tb_sat.system = "DVB-S" Then
@@ -1122,40 +1113,40 @@ Module Modulo_NeutrinoHD
                         ' This mirrors the ranges in NeutrinoHD_to_Generic, and an unknown
                         ' description falls back to key 0.
                         wRec = (From tb_ch1 In wtb_NeutrinoHD_FEC Where tb_ch1.Descrizione = tb_sat.fec_inner And tb_ch1.key < 10).FirstOrDefault
-                        no_services.fec_inner = CByte(If(wRec Is Nothing, 0, wRec.key))
+                        sat_neutrino.fec_inner = CByte(If(wRec Is Nothing, 0, wRec.key))
                     ElseIf tb_sat.modulation = "QPSK" Then
                         wRec = (From tb_ch1 In wtb_NeutrinoHD_FEC Where tb_ch1.Descrizione = tb_sat.fec_inner And (tb_ch1.key > 9 And tb_ch1.key < 19)).FirstOrDefault
-                        no_services.fec_inner = CByte(If(wRec Is Nothing, 0, wRec.key))
+                        sat_neutrino.fec_inner = CByte(If(wRec Is Nothing, 0, wRec.key))
                     Else
                         wRec = (From tb_ch1 In wtb_NeutrinoHD_FEC Where tb_ch1.Descrizione = tb_sat.fec_inner And tb_ch1.key > 18).FirstOrDefault
-                        no_services.fec_inner = CByte(If(wRec Is Nothing, 0, wRec.key))
+                        sat_neutrino.fec_inner = CByte(If(wRec Is Nothing, 0, wRec.key))
                     End If
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_pol Where wdata.Descrizione = tb_sat.polarization).FirstOrDefault
-                    no_services.polarization = CByte(If(wRec Is Nothing, 0, wRec.key))
+                    sat_neutrino.polarization = CByte(If(wRec Is Nothing, 0, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_StandardTrasm Where wdata.Descrizione = tb_sat.system).FirstOrDefault
-                    no_services.system = CByte(If(wRec Is Nothing, 0, wRec.key))
+                    sat_neutrino.system = CByte(If(wRec Is Nothing, 0, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_Modulazione Where wdata.Descrizione = tb_sat.modulation).FirstOrDefault
                     ' An unknown modulation gives 6, and a table key of -1 is written as 1.
-                    no_services.modulation = CByte(If(wRec Is Nothing, 6, If(wRec.key = -1, 1, wRec.key)))
+                    sat_neutrino.modulation = CByte(If(wRec Is Nothing, 6, If(wRec.key = -1, 1, wRec.key)))
                 Else
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_BandWidth Where wdata.Descrizione = tb_sat.BandWidth).FirstOrDefault
                     ' Terrestrial fallbacks apply when a description is not in its table:
                     ' bandwidth 3, both code rates 9, guard interval 4, hierarchy 0 and
                     ' transmission mode 2.
-                    no_services.bandwidth = CByte(If(wRec Is Nothing, 3, wRec.key))
+                    sat_neutrino.bandwidth = CByte(If(wRec Is Nothing, 3, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_CodeRateHP Where wdata.Descrizione = tb_sat.CodeRateHP).FirstOrDefault
-                    no_services.code_rate_HP = CByte(If(wRec Is Nothing, 9, wRec.key))
+                    sat_neutrino.code_rate_HP = CByte(If(wRec Is Nothing, 9, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_CodeRateLP Where wdata.Descrizione = tb_sat.CodeRateLP).FirstOrDefault
-                    no_services.code_rate_LP = CByte(If(wRec Is Nothing, 9, wRec.key))
+                    sat_neutrino.code_rate_LP = CByte(If(wRec Is Nothing, 9, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_GuardInterval Where wdata.Descrizione = tb_sat.GuardInterval).FirstOrDefault
-                    no_services.guard_interval = CByte(If(wRec Is Nothing, 4, wRec.key))
+                    sat_neutrino.guard_interval = CByte(If(wRec Is Nothing, 4, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_HierarchyInfo Where wdata.Descrizione = tb_sat.HierarchyInformation).FirstOrDefault
-                    no_services.hierarchy = CByte(If(wRec Is Nothing, 0, wRec.key))
+                    sat_neutrino.hierarchy = CByte(If(wRec Is Nothing, 0, wRec.key))
                     wRec = (From wdata As tabellaDati In wtb_NeutrinoHD_TrasmissionMode Where wdata.Descrizione = tb_sat.TrasmissionMode).FirstOrDefault
-                    no_services.transmission_mode = CByte(If(wRec Is Nothing, 2, wRec.key))
+                    sat_neutrino.transmission_mode = CByte(If(wRec Is Nothing, 2, wRec.key))
                 End If
 
-                w_tb_NeutrinoHD_Satellites.Add(no_services)
+                w_tb_NeutrinoHD_Satellites.Add(sat_neutrino)
             End With
 
         Next
@@ -1181,7 +1172,7 @@ Module Modulo_NeutrinoHD
                 tb_neutrino.NomeCanale = PrefM.tb_pref.CanaleName
                 tb_neutrino.TID = If(PrefM.tb_ch.TID = -1, 0, PrefM.tb_ch.TID)
                 tb_neutrino.NID = If(PrefM.tb_ch.NID = -1, 0, PrefM.tb_ch.NID)
-                tb_neutrino.idBrodcaster = If(PrefM.tb_pref.satPos = 8888, 3584, PrefM.tb_pref.satPos)
+                tb_neutrino.position = If(PrefM.tb_pref.satPos = 8888, 3584, PrefM.tb_pref.satPos)
                 wCampoSingle = PrefM.tb_ch.frequency
                 ' Terrestrial frequencies are divided by 100 and satellite ones by 1000, dropping
                 ' the remainder. 11747000 becomes 11747, and terrestrial 474000 becomes 4740.
@@ -1195,16 +1186,16 @@ Module Modulo_NeutrinoHD
         ' Every non-IPTV channel becomes a provider bouquet entry. Sorting by position then
         ' provider keeps each generated name contiguous.
         Dim wcElenco = From f In w_tb_ListaCanaliGenerali Where f.satPos <> 9999 Order By f.satPos, f.Provider
-        For Each wfav In wcElenco
-            With wfav
+        For Each wcanale In wcElenco
+            With wcanale
                 Dim tb_neutrino As New NeutrinoHD_Bouquets
                 ' Positions are in tenths of a degree: 192 gives "[19.2E] ", -50 gives "[5.0W] ",
                 ' and terrestrial gives "[DVB-T] ". E and W stay literal because no digit follows
                 ' them in the format.
-                Dim wdou1 As String = If(.satPos = 8888, "[DVB-T] ", (Math.Abs(.satPos) / 10).ToString("[##0.0" & If(.satPos < 0, "W] ", "E] "), System.Globalization.CultureInfo.InvariantCulture))
+                Dim wPrefisso As String = If(.satPos = 8888, "[DVB-T] ", (Math.Abs(.satPos) / 10).ToString("[##0.0" & If(.satPos < 0, "W] ", "E] "), System.Globalization.CultureInfo.InvariantCulture))
                 ' Channels without a provider share one bouquet per position, named with msg049
                 ' after the prefix.
-                tb_neutrino.name = If(.Provider = "", wdou1 & msg049, wdou1 & .Provider)
+                tb_neutrino.name = If(.Provider = "", wPrefisso & msg049, wPrefisso & .Provider)
                 tb_neutrino.hidden = 0
                 tb_neutrino.locked = 0
 
@@ -1212,7 +1203,7 @@ Module Modulo_NeutrinoHD
                 tb_neutrino.NomeCanale = .NomeCanale
                 tb_neutrino.TID = If(.TID = -1, 0, .TID)
                 tb_neutrino.NID = If(.NID = -1, 0, .NID)
-                tb_neutrino.idBrodcaster = If(.satPos = 8888, 3584, .satPos)
+                tb_neutrino.position = If(.satPos = 8888, 3584, .satPos)
                 wCampoSingle = .frequency
                 tb_neutrino.frequency = CUInt(If(.satPos = 8888, Math.Truncate(wCampoSingle / 100), Math.Truncate(wCampoSingle / 1000)))
                 tb_neutrino.lock = CByte(If(.lock = True, 1, 0))
@@ -1306,7 +1297,7 @@ Module Modulo_NeutrinoHD
                 tb_service.TXTPid = If(.TeletextPID = -1, 0, .TeletextPID)
                 tb_service.serv_HD = CUShort(If(.HD = True, 1, 0))
                 tb_service.TipoServ = CByte(.Servicetype)
-                tb_service.serv_free = CByte(If(.criptato = True, 1, 0))
+                tb_service.serv_criptato = CByte(If(.criptato = True, 1, 0))
                 ' f is always 4 for converted services.
                 tb_service.f = 4
                 w_tb_NeutrinoHD_Services.Add(tb_service)
@@ -1316,16 +1307,16 @@ Module Modulo_NeutrinoHD
 
         Dim wlistChannelsW = From f In w_tb_ListaCanaliGenerali Where f.satPos = 9999
         For Each wcanale In wlistChannelsW
-            Dim tb_service As New NeutrinoHD_webtv
+            Dim tb_webtv As New NeutrinoHD_webtv
             With wcanale
-                tb_service.title = .NomeCanale
-                tb_service.url = wcanale.url
+                tb_webtv.title = .NomeCanale
+                tb_webtv.url = wcanale.url
                 ' urlkey is reset to 0 and description left empty; the values read from webtv.xml
                 ' are not carried back.
-                tb_service.urlkey = 0
-                tb_service.description = ""
+                tb_webtv.urlkey = 0
+                tb_webtv.description = ""
             End With
-            w_tb_NeutrinoHD_webtv.Add(tb_service)
+            w_tb_NeutrinoHD_webtv.Add(tb_webtv)
         Next
 
         Return whdtv
