@@ -1,5 +1,3 @@
-Imports ESettings_.Common
-Imports ESettings_.XMLG
 Public Class ListaPreferiti
     ''' <summary>
     ''' The -1 defaults let a field that was never filled be told apart from one set to 0.
