@@ -267,7 +267,7 @@ Module Modulo_Spark
         doc.AppendChild(xmld)
         xmlnode = doc.CreateElement("satellites")
         doc.AppendChild(xmlnode)
-        If tipoSistema = 2 Then
+        If tipoSistema = SettingType.Spark Then
             xmlnode.SetAttribute("progdb_version", "1.0.0")
         Else
             xmlnode.SetAttribute("progdb_version", "2.0.54")
@@ -364,7 +364,7 @@ Module Modulo_Spark
         doc.AppendChild(xmld)
         xmlnode = doc.CreateElement("satellites")
         doc.AppendChild(xmlnode)
-        If tipoSistema = 2 Then
+        If tipoSistema = SettingType.Spark Then
             xmlnode.SetAttribute("progdb_version", "1.0.0")
         Else
             xmlnode.SetAttribute("progdb_version", "2.0.54")
@@ -417,7 +417,7 @@ Module Modulo_Spark
         doc.AppendChild(xmld)
         xmlnode = doc.CreateElement("programs")
         doc.AppendChild(xmlnode)
-        If tipoSistema = 2 Then
+        If tipoSistema = SettingType.Spark Then
             xmlnode.SetAttribute("progdb_version", "1.0.0")
         Else
             xmlnode.SetAttribute("progdb_version", "2.0.54")
@@ -461,7 +461,7 @@ Module Modulo_Spark
     End Sub
 
 
-    Public Sub WriteRadioProgXML(strFolder As String, tipo As Integer)
+    Public Sub WriteRadioProgXML(strFolder As String, tipoSistema As Integer)
         'radio_prog.xml'
         Dim doc As New Xml.XmlDocument()
         Dim xmld As XmlDeclaration
@@ -472,7 +472,7 @@ Module Modulo_Spark
         doc.AppendChild(xmld)
         xmlnode = doc.CreateElement("programs")
         doc.AppendChild(xmlnode)
-        If tipo = 2 Then
+        If tipoSistema = SettingType.Spark Then
             xmlnode.SetAttribute("progdb_version", "1.0.0")
         Else
             xmlnode.SetAttribute("progdb_version", "2.0.54")
@@ -523,7 +523,7 @@ Module Modulo_Spark
         doc.AppendChild(xmld)
         xmlnode = doc.CreateElement("favourites")
         doc.AppendChild(xmlnode)
-        If tipoSistema = 2 Then
+        If tipoSistema = SettingType.Spark Then
             xmlnode.SetAttribute("progdb_version", "1.0.0")
         Else
             xmlnode.SetAttribute("progdb_version", "2.0.54")
@@ -567,7 +567,7 @@ Module Modulo_Spark
         doc.AppendChild(xmld)
         xmlnode = doc.CreateElement("favourites")
         doc.AppendChild(xmlnode)
-        If tipoSistema = 2 Then
+        If tipoSistema = SettingType.Spark Then
             xmlnode.SetAttribute("progdb_version", "1.0.0")
         Else
             xmlnode.SetAttribute("progdb_version", "2.0.54")
