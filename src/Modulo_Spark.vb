@@ -33,7 +33,6 @@ Module Modulo_Spark
     Public Sub ReadSatXML(wpath As String)
 
         Dim reader As XmlReader
-        Dim wversion As String = String.Empty
 
         Dim wtunernum As Integer = 0
         Dim wsat_key As Integer = 0
@@ -53,12 +52,10 @@ Module Modulo_Spark
                 wstrm.Close()
                 Exit Sub
             End Try
-            Dim tb_TP As New spark_Tp
             ' End tags have the same Name as their start tags. Without this skip, every closing
             ' sat tag would add a second, empty record.
             If reader.NodeType = XmlNodeType.EndElement Then GoTo 10
             If reader.Name = "satellites" Then
-                wversion = reader.GetAttribute("progdb_version")
                 wtunernum = reader.GetAttribute("tuner_num")
                 wlongitude = reader.GetAttribute("longitude")
                 wlatitude = reader.GetAttribute("latitude")
@@ -139,9 +136,6 @@ Module Modulo_Spark
     Public Sub ReadProgXML(wpath As String, service_type As Integer)
 
         Dim reader As XmlReader
-        Dim wprogdbversion As String = String.Empty
-        Dim wtunernum As Integer = 0
-        Dim wsat_key As Integer = 0
 
 
         Dim strm As New StreamReader(wpath, System.Text.Encoding.GetEncoding("UTF-8"))
@@ -154,8 +148,6 @@ Module Modulo_Spark
                 strm.Close()
                 Exit Sub
             End Try
-            Dim tb_TP As New spark_Tp
-            If reader.Name = "programs" Then wprogdbversion = reader.GetAttribute("progdb_version")
 
             If reader.Name = "prog" Then
                 Dim newTb_a As New Spark_Ch
@@ -261,7 +253,6 @@ Module Modulo_Spark
         Dim xmlnode As XmlElement
         Dim xmlSat As XmlElement = Nothing
         Dim xmltransponder As XmlElement = Nothing
-        Dim xmltp As XmlElement = Nothing
         Dim ws_sat_key As Integer = -1
         xmld = doc.CreateXmlDeclaration("1.0", "", String.Empty)
         doc.AppendChild(xmld)
@@ -358,7 +349,6 @@ Module Modulo_Spark
         Dim xmlnode As XmlElement
         Dim xmlSat As XmlElement = Nothing
         Dim xmltransponder As XmlElement = Nothing
-        Dim xmltp As XmlElement = Nothing
         Dim ws_sat_key As Integer = -1
         xmld = doc.CreateXmlDeclaration("1.0", "", String.Empty)
         doc.AppendChild(xmld)
@@ -517,7 +507,6 @@ Module Modulo_Spark
         Dim xmlnode As XmlElement
         Dim xmlFavo As XmlElement = Nothing
         Dim xmlProg As XmlElement = Nothing
-        Dim xmltp As XmlElement = Nothing
 
         xmld = doc.CreateXmlDeclaration("1.0", "", String.Empty)
         doc.AppendChild(xmld)
@@ -561,7 +550,6 @@ Module Modulo_Spark
         Dim xmlnode As XmlElement
         Dim xmlFavo As XmlElement = Nothing
         Dim xmlProg As XmlElement = Nothing
-        Dim xmltp As XmlElement = Nothing
 
         xmld = doc.CreateXmlDeclaration("1.0", "", String.Empty)
         doc.AppendChild(xmld)
