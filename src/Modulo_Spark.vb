@@ -743,7 +743,6 @@ Module Modulo_Spark
                     .AC3Delay = -1
                     .PCMDelay = -1
                     .SubtitlePD = -1
-                    .TeletextPID = -1
                     .SFlags = -1
                     .ServiceNumber = 0
                     ' Spark's 0 TV / 1 radio becomes the DVB service type the other readers store.
@@ -774,14 +773,12 @@ Module Modulo_Spark
                     .bNoPMT = 0
                 End With
                 w_tb_ListaCanaliGenerali.Add(ListaCanale)
-                w_IDSattCorrente += 1
             Next
 
             w_tb_ListaPreferiti.Clear()
 
             'Sposta preferiti' sposto i preferiti
 
-            Dim w_nomePreferito As String = ""
             Dim w_IDFav As Integer = 0
             Dim w_IDBouquet As Integer = -1
 
@@ -816,7 +813,6 @@ Module Modulo_Spark
                         tbFav.CanaleName = ""
                         tbFav.IDPreferiti = w_IDFav
                         tbFav.TypeBouquet = .tb_FAV.service_type
-                        w_nomePreferito = .tb_FAV.name
                         w_tb_ListaPreferiti.Add(tbFav)
                         w_IDFav += 1
                     Else
@@ -826,7 +822,6 @@ Module Modulo_Spark
                         tbFav.IDBouquet = w_IDBouquet
                         tbFav.satPos = If(.tb_SAT.longitude = 0, 8888, .tb_SAT.longitude)
                         tbFav.NomeSatellite = .tb_SAT.name
-                        tbFav.satPos = If(.tb_SAT.longitude = 0, 8888, .tb_SAT.longitude)
                         tbFav.SID = .tb_CH.service_id
                         tbFav.idChannel = .tb_FAV.service_key
                         tbFav.CanaleName = .tb_CH.name
