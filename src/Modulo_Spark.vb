@@ -857,17 +857,17 @@ Module Modulo_Spark
         Dim w_sat_key As Integer = 0
         Dim w_tp_key As Integer = 0
         Dim tmpCampo As Object
-        Dim w_DatiCorrotto As Boolean = False
+        Dim w_ImpostCompleta As Boolean = False
         wData = Split(impost, ";")
         If impost = "" Or wData.Length <> 26 Then
-            w_DatiCorrotto = False
+            w_ImpostCompleta = False
             w_tuner_num = 2
             w_longitude = 0
             w_latitude = 0
         Else
-            ' w_DatiCorrotto is True when all 26 fields are present. In that case every satellite
+            ' w_ImpostCompleta is True when all 26 fields are present. In that case every satellite
             ' gets the same settings from impost.
-            w_DatiCorrotto = True
+            w_ImpostCompleta = True
             w_tuner_num = wData(0)
             w_longitude = wData(1)
             w_latitude = wData(2)
@@ -891,7 +891,7 @@ Module Modulo_Spark
                 newTB_Sat.name = tbSat.SatName
                 newTB_Sat.longitude = tbSat.position
                 newTB_Sat.sat_type = If(tbSat.position <> 8888, "S2", "T")
-                If Not w_DatiCorrotto Then
+                If Not w_ImpostCompleta Then
                     newTB_Sat.tuner_type_idex = 1
                     ' lnb_generic_to_spark also sets UserFreq through its ByRef argument, before
                     ' UserFreq is copied to UserFreq_2 below.
