@@ -1080,7 +1080,7 @@ Module Modulo_Spark
                 w_tb_spark_Fav.Add(tb_Sparkpreferiti)
             End If
         Next
-        Return 1
+        Return True
     End Function
 
     ''' <summary>
@@ -1361,7 +1361,7 @@ Module Modulo_Spark
             GoTo ritorno
         End If
 ritorno:
-        Return 1
+        Return True
     End Function
 
     ''' <summary>
