@@ -1099,8 +1099,8 @@ Module Modulo_Spark
         ' count is then set at its 300 limit.
         Dim wNumeroBouquettTV = 1
         Dim wNumeroBouquettRadio = 1
-        Dim wwrc As Integer = 0
-        Dim wwrr As Integer = 0
+        Dim wCanaliBouquetTV As Integer = 0
+        Dim wCanaliBouquetRadio As Integer = 0
 
         'li adeguo'
 
@@ -1114,27 +1114,27 @@ Module Modulo_Spark
         For Each tb In From tbapp In tb_ListaPreferiti Where tbapp.satPos <> 9999
             If tb.FavoriteType = -1 And tb.CanaleName = "" Then
                 If tb.TypeBouquet = 0 Then
-                    If wNumeroBouquettTV > 32 Then wwrc = 300 : Continue For
+                    If wNumeroBouquettTV > 32 Then wCanaliBouquetTV = 300 : Continue For
                     wNumeroBouquettTV += 1
                     ' The channel count restarts at each kept header, so the 300 limit applies to
                     ' each bouquet separately.
-                    wwrc = 0
+                    wCanaliBouquetTV = 0
                     w_tb_ListaPreferiti.Add(tb)
                 Else
-                    If wNumeroBouquettRadio > 32 Then wwrr = 300 : Continue For
+                    If wNumeroBouquettRadio > 32 Then wCanaliBouquetRadio = 300 : Continue For
                     wNumeroBouquettRadio += 1
-                    wwrr = 0
+                    wCanaliBouquetRadio = 0
                     w_tb_ListaPreferiti.Add(tb)
                 End If
             End If
             If tb.FavoriteType = 1 And tb.idChannel <> -1 Then
                 If tb.TypeBouquet = 0 Then
-                    If wwrc >= 300 Then Continue For
-                    wwrc += 1
+                    If wCanaliBouquetTV >= 300 Then Continue For
+                    wCanaliBouquetTV += 1
                     w_tb_ListaPreferiti.Add(tb)
                 Else
-                    If wwrr >= 300 Then Continue For
-                    wwrr += 1
+                    If wCanaliBouquetRadio >= 300 Then Continue For
+                    wCanaliBouquetRadio += 1
                     w_tb_ListaPreferiti.Add(tb)
                 End If
             End If
