@@ -1186,12 +1186,6 @@ Module Modulo_Spark
                              From emp In w_tb_ListaPreferiti Select emp.idChannel)
 
 
-        Dim numeroCanaliGen As Integer = TuttiCanali.Count
-        Dim numeroCanaliNOPref As Integer = InNoPreferiti.Count
-        Dim numeroCanaliPrefTV As Integer = InPreferitiC.Count
-        Dim numeroCanaliPrefRadio As Integer = InPreferitiR.Count
-
-
         'Adesso costruisco la lista canali GENERALI che andranno sul decoder'
         'prima i canali nei preferiti'
         w_tb_ListaCanaliGenerali.Clear()
@@ -1235,8 +1229,6 @@ Module Modulo_Spark
                 w_tb_ListaCanaliGenerali.Add(ChTP)
             End If
         Next
-        Dim numeroCanaliFinaliTV As Integer = (From tb1 In w_tb_ListaCanaliGenerali Where tb1.TV = True).Count
-        Dim numeroCanaliFinaliRadio As Integer = (From tb1 In w_tb_ListaCanaliGenerali Where tb1.TV = False).Count
 
         'adeguo satelliti
         Dim wNumeroSatUscente As Integer = 0
