@@ -1281,11 +1281,9 @@ Module Modulo_Spark
         uscente.Close()
         entrante.Close()
         If Not sostituito Then
-            Dim tstm As New StreamReader(filepath, encod)
-            Return tstm
+            Return New StreamReader(filepath, encod)
         Else
-            Dim tstm As New StreamReader(Application.StartupPath + "\file.tmp", encod)
-            Return tstm
+            Return New StreamReader(Application.StartupPath + "\file.tmp", encod)
         End If
 
     End Function
