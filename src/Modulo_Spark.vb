@@ -685,31 +685,31 @@ Module Modulo_Spark
                            Select tb_CH = tb1, tb_TP = tb3, tb_SAT = tb5
 
             'Ciclo tutti i canali e li aggiungo alla w_tb_ListaCanaliGenerali'
-            For Each qq In myDataCh.Distinct
+            For Each riga In myDataCh.Distinct
                 Dim ListaCanale As New ListaCanali
                 With ListaCanale
                     ' The generic channel id is the receiver service_key. Favourites below and
                     ' Generic_to_Spark both link channels to favourites through it.
-                    .id = qq.tb_CH.service_key
-                    .typeCanale = qq.tb_CH.service_type
+                    .id = riga.tb_CH.service_key
+                    .typeCanale = riga.tb_CH.service_type
                     .NameSpaces = ""
-                    .NomeCanale = qq.tb_CH.name
-                    .Provider = qq.tb_CH.provider
-                    .NomeSatellite = qq.tb_SAT.name
-                    .TID = qq.tb_TP.transport_stream_id
-                    .NID = qq.tb_TP.original_network_id
-                    .SID = qq.tb_CH.service_id
-                    .satPos = qq.tb_SAT.longitude
+                    .NomeCanale = riga.tb_CH.name
+                    .Provider = riga.tb_CH.provider
+                    .NomeSatellite = riga.tb_SAT.name
+                    .TID = riga.tb_TP.transport_stream_id
+                    .NID = riga.tb_TP.original_network_id
+                    .SID = riga.tb_CH.service_id
+                    .satPos = riga.tb_SAT.longitude
 
                     ' Here terrestrial is recognised by longitude 0 alone, without checking
                     ' sat_type.
-                    If qq.tb_SAT.longitude = 0 Then
+                    If riga.tb_SAT.longitude = 0 Then
                         .satPos = 8888
                     End If
-                    If qq.tb_SAT.longitude = 0 Then
-                        .frequency = qq.tb_TP.frequency
-                        .SymRate = qq.tb_TP.symbol_rate
-                        .BandWidth = qq.tb_TP.band
+                    If riga.tb_SAT.longitude = 0 Then
+                        .frequency = riga.tb_TP.frequency
+                        .SymRate = riga.tb_TP.symbol_rate
+                        .BandWidth = riga.tb_TP.band
                         .CodeRateHP = wtb_CodeRateHP.First(Function(f) f.key = 5).Descrizione
                         .CodeRateLP = wtb_CodeRateLP.First(Function(f) f.key = 5).Descrizione
                         .TrasmissionMode = wtb_TrasmissionMode.First(Function(f) f.key = 2).Descrizione
@@ -721,24 +721,24 @@ Module Modulo_Spark
                         .TrasponderFlag = -1
 
                     Else
-                        .frequency = qq.tb_TP.frequency * 1000
-                        .SymRate = qq.tb_TP.symbol_rate * 1000
-                        .Polarization = qq.tb_TP.polarization
-                        .FEC = qq.tb_TP.fec
+                        .frequency = riga.tb_TP.frequency * 1000
+                        .SymRate = riga.tb_TP.symbol_rate * 1000
+                        .Polarization = riga.tb_TP.polarization
+                        .FEC = riga.tb_TP.fec
                         .Inversion = wtb_Inversion.First(Function(f) f.key = 2).Descrizione
-                        .Modulation = wtb_Modulazione.First(Function(f) f.key = If(qq.tb_TP.fec > "7/8", 2, 0)).Descrizione
-                        .StandardTrasm = wtb_StandardTrasm.First(Function(f) f.key = If(qq.tb_TP.fec > "7/8", 1, 0)).Descrizione
-                        .pilot = wtb_Pilot.First(Function(f) f.key = If(qq.tb_TP.fec > "7/8", 1, 0)).Descrizione
-                        .RollOff = wtb_E2_RollOff.First(Function(f) f.key = If(qq.tb_TP.fec > "7/8", 3, -1)).Descrizione
+                        .Modulation = wtb_Modulazione.First(Function(f) f.key = If(riga.tb_TP.fec > "7/8", 2, 0)).Descrizione
+                        .StandardTrasm = wtb_StandardTrasm.First(Function(f) f.key = If(riga.tb_TP.fec > "7/8", 1, 0)).Descrizione
+                        .pilot = wtb_Pilot.First(Function(f) f.key = If(riga.tb_TP.fec > "7/8", 1, 0)).Descrizione
+                        .RollOff = wtb_E2_RollOff.First(Function(f) f.key = If(riga.tb_TP.fec > "7/8", 3, -1)).Descrizione
                         .TpFTAflag = ""
                         .TrasponderFlag = 0
                     End If
-                    .VPID = qq.tb_CH.video_pid
+                    .VPID = riga.tb_CH.video_pid
                     .TeletextPID = -1
-                    .PCRPID = qq.tb_CH.pcr_pid
-                    .PMTPID = qq.tb_CH.pmt_pid
+                    .PCRPID = riga.tb_CH.pcr_pid
+                    .PMTPID = riga.tb_CH.pmt_pid
                     .AC3PID = -1
-                    .VType = wtb_Spark_TypeVideo.First(Function(f) f.key = qq.tb_CH.video_type).Descrizione
+                    .VType = wtb_Spark_TypeVideo.First(Function(f) f.key = riga.tb_CH.video_type).Descrizione
                     .AudioChannel = -1
                     .AC3Delay = -1
                     .PCMDelay = -1
@@ -746,28 +746,28 @@ Module Modulo_Spark
                     .SFlags = -1
                     .ServiceNumber = 0
                     ' Spark's 0 TV / 1 radio becomes the DVB service type the other readers store.
-                    .Servicetype = If(qq.tb_CH.service_type = 1, 2, If(qq.tb_CH.hd = 1, 25, 1))
+                    .Servicetype = If(riga.tb_CH.service_type = 1, 2, If(riga.tb_CH.hd = 1, 25, 1))
                     .Genere = -1
                     .Audio_num = 1
-                    .Audio_pid = qq.tb_CH.audio_pid.ToString & ";"
+                    .Audio_pid = riga.tb_CH.audio_pid.ToString & ";"
 
-                    Dim wtmp As tabellaDati = wtb_Spark_TypeAudio.FirstOrDefault(Function(f) f.key = qq.tb_CH.audio_type)
+                    Dim wtmp As tabellaDati = wtb_Spark_TypeAudio.FirstOrDefault(Function(f) f.key = riga.tb_CH.audio_type)
                     .Audio_type = If(wtmp Is Nothing, "", wtmp.Descrizione) & ";"
-                    .Audio_Lang = If(qq.tb_CH.audio_lang = "NULL", "", qq.tb_CH.audio_lang) & ";"
-                    .HD = If(qq.tb_CH.hd = 1, True, False)
+                    .Audio_Lang = If(riga.tb_CH.audio_lang = "NULL", "", riga.tb_CH.audio_lang) & ";"
+                    .HD = If(riga.tb_CH.hd = 1, True, False)
                     ' Any encrypt value other than "NULL", in any case, counts as encrypted. This
                     ' matches the "0x0000" written by Generic_to_Spark.
-                    .criptato = If(qq.tb_CH.encrypt.ToUpper = "NULL", False, True)
+                    .criptato = If(riga.tb_CH.encrypt.ToUpper = "NULL", False, True)
                     .dati = False
                     .blocked = False
-                    .lock = If(qq.tb_CH.block = 0, False, True)
+                    .lock = If(riga.tb_CH.block = 0, False, True)
                     .newServ = False
-                    .radio = If(qq.tb_CH.service_type = 1, True, False)
-                    .skip = If(qq.tb_CH.bskip = 0, False, True)
+                    .radio = If(riga.tb_CH.service_type = 1, True, False)
+                    .skip = If(riga.tb_CH.bskip = 0, False, True)
                     ' Terrestrial channels go to tunerA and satellite channels to tunerB.
-                    .tunerA = If(qq.tb_SAT.longitude <> 0, False, True)
-                    .tunerB = If(qq.tb_SAT.longitude = 0, False, True)
-                    .TV = If(qq.tb_CH.service_type = 1, False, True)
+                    .tunerA = If(riga.tb_SAT.longitude <> 0, False, True)
+                    .tunerB = If(riga.tb_SAT.longitude = 0, False, True)
+                    .TV = If(riga.tb_CH.service_type = 1, False, True)
 
                     .bNoSDT = 0
                     .bNoPMT = 0
@@ -795,8 +795,8 @@ Module Modulo_Spark
                             Select tb_FAV = tb1, tb_CH = tb3, tb_SAT = tb5
 
 
-            For Each qq In myDataFav
-                With qq
+            For Each riga In myDataFav
+                With riga
                     If .tb_CH Is Nothing Then
                         Dim tbFav As New ListaPreferiti
                         ' w_IDBouquet starts at -1, so the first header gets bouquet 0. Each
