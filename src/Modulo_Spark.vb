@@ -369,25 +369,25 @@ Module Modulo_Spark
                      Order By tb_SAT.sat_key, tb_TP.tp_key
 
 
-        For Each tsk In myData
-            If tsk.tb_SAT.sat_type <> "T" Then Continue For
-            If ws_sat_key <> tsk.tb_SAT.sat_key Then
+        For Each tb_a In myData
+            If tb_a.tb_SAT.sat_type <> "T" Then Continue For
+            If ws_sat_key <> tb_a.tb_SAT.sat_key Then
                 xmlSat = doc.CreateElement("sat")
                 xmlnode.AppendChild(xmlSat)
-                xmlSat.SetAttribute("sat_key", tsk.tb_SAT.sat_key)
-                xmlSat.SetAttribute("name", tsk.tb_SAT.name)
-                xmlSat.SetAttribute("sat_type", tsk.tb_SAT.sat_type)
-                xmlSat.SetAttribute("tuner_type_idex", tsk.tb_SAT.tuner_type_idex)
-                ws_sat_key = tsk.tb_SAT.sat_key
+                xmlSat.SetAttribute("sat_key", tb_a.tb_SAT.sat_key)
+                xmlSat.SetAttribute("name", tb_a.tb_SAT.name)
+                xmlSat.SetAttribute("sat_type", tb_a.tb_SAT.sat_type)
+                xmlSat.SetAttribute("tuner_type_idex", tb_a.tb_SAT.tuner_type_idex)
+                ws_sat_key = tb_a.tb_SAT.sat_key
             End If
             xmltransponder = doc.CreateElement("transponder")
             xmlSat.AppendChild(xmltransponder)
 
-            xmltransponder.SetAttribute("tp_key", tsk.tb_TP.tp_key)
-            xmltransponder.SetAttribute("sat_key", tsk.tb_TP.sat_key)
-            xmltransponder.SetAttribute("frequency", tsk.tb_TP.frequency)
-            xmltransponder.SetAttribute("band", tsk.tb_TP.band)
-            xmltransponder.SetAttribute("channel_no", tsk.tb_TP.channel_no)
+            xmltransponder.SetAttribute("tp_key", tb_a.tb_TP.tp_key)
+            xmltransponder.SetAttribute("sat_key", tb_a.tb_TP.sat_key)
+            xmltransponder.SetAttribute("frequency", tb_a.tb_TP.frequency)
+            xmltransponder.SetAttribute("band", tb_a.tb_TP.band)
+            xmltransponder.SetAttribute("channel_no", tb_a.tb_TP.channel_no)
 
 
         Next
