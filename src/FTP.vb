@@ -252,7 +252,7 @@ Public Class ftp
     ''' </summary>
     Function GetDirectoryFtp(ByVal dir As String, ByVal filtro As String) As List(Of String)
         Dim ris As Integer
-        Dim loop_Renamed As Boolean
+        Dim hasNext As Boolean
         Dim stInternetError, stTemp As String
         Dim ffData As New WIN32_FIND_DATA
         Dim stElenco As New List(Of String)
@@ -292,9 +292,9 @@ Public Class ftp
 
         Do
             ffData.cFileName = New String(CChar(vbNullChar), MAX_PATH)
-            loop_Renamed = InternetFindNextFile(ris, ffData)
+            hasNext = InternetFindNextFile(ris, ffData)
 
-            If loop_Renamed = False Then
+            If hasNext = False Then
                 ' Error 18 is ERROR_NO_MORE_FILES, the normal end of the enumeration. Any other
                 ' failure throws away the names gathered so far.
                 If Err.LastDllError = 18 Then Exit Do
