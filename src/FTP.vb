@@ -224,7 +224,7 @@ Public Class ftp
     ''' <summary>
     ''' An empty or Nothing name leaves the current remote directory unchanged and returns True.
     ''' </summary>
-    Function ChangeDiretoryFTP(ByVal sDirname As String) As Boolean
+    Function ChangeDirectoryFTP(ByVal sDirname As String) As Boolean
         Try
             Dim ris As Boolean
             Dim stInternetError As String
@@ -276,7 +276,7 @@ Public Class ftp
         INetConn = InternetConnect(INet, IP, port, user, password, INTERNET_SERVICE_FTP, If(passive, INTERNET_FLAG_PASSIVE, 0), 0)
 
         'sposto la cartella 
-        If ChangeDiretoryFTP(dir) = False Then Return Nothing
+        If ChangeDirectoryFTP(dir) = False Then Return Nothing
 
         ffData.cFileName = New String(CChar(vbNullChar), MAX_PATH)
         ris = FtpFindFirstFile(INetConn, filtro, ffData, 0, 0)
@@ -338,7 +338,7 @@ Public Class ftp
     ''' True when dir is empty or can be entered. On success the session stays in that directory.
     ''' </summary>
     Public Function isSystemOK(dir As String) As Boolean
-        If ChangeDiretoryFTP(dir) = False Then
+        If ChangeDirectoryFTP(dir) = False Then
             Return False
         End If
         Return True
