@@ -164,15 +164,13 @@ Public Class ftp
     Function ReadFTP(ByVal fileServer As String, ByVal fileClient As String) As Boolean
         Try
             Dim risCode As Boolean
-            Dim stInternetError As String
 
             ' -1 sets fail-if-exists, so the download fails when fileClient already exists. 32 is
             ' the archive attribute for the new file. 0 is FTP_TRANSFER_TYPE_UNKNOWN, which
             ' WinINet treats as binary.
             risCode = FtpGetFile(INetConn, fileServer, fileClient, -1, 32, 0, 0)
             If risCode = False Then
-                stInternetError = New Win32Exception(Marshal.GetLastWin32Error()).Message
-                Errore = stInternetError
+                Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
                 Return False
             End If
             Return True
@@ -186,13 +184,11 @@ Public Class ftp
     Function WriteFTP(ByVal fileClient As String, ByVal fileServer As String) As Boolean
         Try
             Dim ris As Boolean
-            Dim stInternetError As String
 
             ' Flags 0 is FTP_TRANSFER_TYPE_UNKNOWN, the same transfer type that ReadFTP uses.
             ris = FtpPutFile(INetConn, fileClient, fileServer, 0, 0)
             If ris = False Then
-                stInternetError = New Win32Exception(Marshal.GetLastWin32Error()).Message
-                Errore = stInternetError
+                Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
                 Return False
             End If
             Return True
@@ -205,13 +201,11 @@ Public Class ftp
     Function DeleteFTP(ByVal fileClient As String) As Boolean
         Try
             Dim ris As Boolean
-            Dim stInternetError As String
 
             ris = FtpDeleteFile(INetConn, fileClient)
 
             If ris = False Then
-                stInternetError = New Win32Exception(Marshal.GetLastWin32Error()).Message
-                Errore = stInternetError
+                Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
                 Return False
             End If
             Return True
@@ -227,13 +221,11 @@ Public Class ftp
     Function ChangeDirectoryFTP(ByVal sDirname As String) As Boolean
         Try
             Dim ris As Boolean
-            Dim stInternetError As String
 
             If sDirname <> "" Then
                 ris = FtpSetCurrentDirectory(INetConn, sDirname)
                 If ris = False Then
-                    stInternetError = New Win32Exception(Marshal.GetLastWin32Error()).Message
-                    Errore = stInternetError
+                    Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
                     Return False
                 End If
                 Return True
@@ -253,7 +245,6 @@ Public Class ftp
     Function GetDirectoryFtp(ByVal dir As String, ByVal filtro As String) As List(Of String)
         Dim ris As Integer
         Dim hasNext As Boolean
-        Dim stInternetError, stTemp As String
         Dim ffData As New WIN32_FIND_DATA
         Dim stElenco As New List(Of String)
 
@@ -284,8 +275,7 @@ Public Class ftp
         ' A zero handle covers both a failure and no matching entries.
         If ris = 0 Then
             'No file or dir here
-            stInternetError = New Win32Exception(Marshal.GetLastWin32Error()).Message
-            Errore = stInternetError
+            Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
             Return Nothing
         End If
         stElenco.Add(ffData.cFileName)
@@ -299,8 +289,7 @@ Public Class ftp
                 ' failure throws away the names gathered so far.
                 If Err.LastDllError = 18 Then Exit Do
 
-                stTemp = New Win32Exception(Marshal.GetLastWin32Error()).Message
-                Errore = stTemp
+                Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
                 InternetCloseHandle(ris)
                 Return Nothing
             End If
