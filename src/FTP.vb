@@ -243,7 +243,7 @@ Public Class ftp
     ''' returns Nothing, because FtpFindFirstFile fails when nothing matches.
     ''' </summary>
     Function GetDirectoryFtp(ByVal dir As String, ByVal filtro As String) As List(Of String)
-        Dim ris As Integer
+        Dim hFind As Integer
         Dim hasNext As Boolean
         Dim ffData As New WIN32_FIND_DATA
         Dim stElenco As New List(Of String)
@@ -270,10 +270,10 @@ Public Class ftp
         If ChangeDirectoryFTP(dir) = False Then Return Nothing
 
         ffData.cFileName = New String(CChar(vbNullChar), MAX_PATH)
-        ris = FtpFindFirstFile(INetConn, filtro, ffData, 0, 0)
+        hFind = FtpFindFirstFile(INetConn, filtro, ffData, 0, 0)
 
         ' A zero handle covers both a failure and no matching entries.
-        If ris = 0 Then
+        If hFind = 0 Then
             'No file or dir here
             Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
             Return Nothing
@@ -282,7 +282,7 @@ Public Class ftp
 
         Do
             ffData.cFileName = New String(CChar(vbNullChar), MAX_PATH)
-            hasNext = InternetFindNextFile(ris, ffData)
+            hasNext = InternetFindNextFile(hFind, ffData)
 
             If hasNext = False Then
                 ' Error 18 is ERROR_NO_MORE_FILES, the normal end of the enumeration. Any other
@@ -290,7 +290,7 @@ Public Class ftp
                 If Err.LastDllError = 18 Then Exit Do
 
                 Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
-                InternetCloseHandle(ris)
+                InternetCloseHandle(hFind)
                 Return Nothing
             End If
 
@@ -298,7 +298,7 @@ Public Class ftp
         Loop
 
         ' The session stays busy until the find handle is closed.
-        InternetCloseHandle(ris)
+        InternetCloseHandle(hFind)
         Return stElenco
     End Function
 
