@@ -75,7 +75,7 @@ Public Class Buff
     Public Property tipo As Integer = 0
     Public Property valoriRif As Object = Nothing
     Public Property Nota As String = ""
-    Public Property Abiltato As Boolean = True
+    Public Property Abilitato As Boolean = True
     Public Property ordGroup As Integer = 0
     ''' <summary>
     ''' Every property, Gruppo included, is assigned here, so Gruppo is set in every instance.
@@ -87,7 +87,7 @@ Public Class Buff
         tipo = wtipo
         valoriRif = wlistavalori
         Nota = wnota
-        Abiltato = wabilitato
+        Abilitato = wabilitato
         ordGroup = wordGroup
     End Sub
 

@@ -177,9 +177,9 @@ Public Class frmModificaCanale
         olvListaField.ShowGroups = True
         olvListaField.PrimarySortOrder = SortOrder.None
         olvListaField.SortGroupItemsByPrimaryColumn = False
-        ' Rows whose Abiltato is False are disabled and cannot be edited. TID and NID are the only
+        ' Rows whose Abilitato is False are disabled and cannot be edited. TID and NID are the only
         ' entries built with False.
-        olvListaField.DisableObjects((From tb1 In tb_buff Where tb1.Abiltato = False))
+        olvListaField.DisableObjects((From tb1 In tb_buff Where tb1.Abilitato = False))
 
         'Imposta il comparatore x gruppo
         olvListaField.AlwaysGroupByColumn = OlvGroup
