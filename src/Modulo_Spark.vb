@@ -958,9 +958,9 @@ Module Modulo_Spark
                 'se trt
                 newTB.frequency = tbSat.frequency
                 newTB.symbol_rate = tbSat.symbol_rate
-                Dim w As String = tbSat.BandWidth
+                Dim wBandWidth As String = tbSat.BandWidth
 
-                tmpCampo = wtb_Spark_BandWidth.FirstOrDefault(Function(f) f.Descrizione.ToUpper = w.ToUpper)
+                tmpCampo = wtb_Spark_BandWidth.FirstOrDefault(Function(f) f.Descrizione.ToUpper = wBandWidth.ToUpper)
                 ' Band width is matched by description, ignoring case. An unknown value leaves
                 ' band empty.
                 newTB.band = If(tmpCampo Is Nothing, "", tmpCampo.key)
