@@ -1,5 +1,3 @@
-Imports ESettings_.Common
-Imports ESettings_.XMLG
 Public Class ListaPreferiti
     ''' <summary>
     ''' The -1 defaults let a field that was never filled be told apart from one set to 0.
@@ -77,7 +75,7 @@ Public Class Buff
     Public Property tipo As Integer = 0
     Public Property valoriRif As Object = Nothing
     Public Property Nota As String = ""
-    Public Property Abiltato As Boolean = True
+    Public Property Abilitato As Boolean = True
     Public Property ordGroup As Integer = 0
     ''' <summary>
     ''' Every property, Gruppo included, is assigned here, so Gruppo is set in every instance.
@@ -89,7 +87,7 @@ Public Class Buff
         tipo = wtipo
         valoriRif = wlistavalori
         Nota = wnota
-        Abiltato = wabilitato
+        Abilitato = wabilitato
         ordGroup = wordGroup
     End Sub
 

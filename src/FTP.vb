@@ -164,15 +164,13 @@ Public Class ftp
     Function ReadFTP(ByVal fileServer As String, ByVal fileClient As String) As Boolean
         Try
             Dim risCode As Boolean
-            Dim stInternetError As String
 
             ' -1 sets fail-if-exists, so the download fails when fileClient already exists. 32 is
             ' the archive attribute for the new file. 0 is FTP_TRANSFER_TYPE_UNKNOWN, which
             ' WinINet treats as binary.
-            risCode = FtpGetFile(INetConn, fileServer, fileClient, -1, 32, 0, 0)
+            risCode = FtpGetFile(INetConn, fileServer, fileClient, -1, 32, FTP_TRANSFER_TYPE_UNKNOWN, 0)
             If risCode = False Then
-                stInternetError = New Win32Exception(Marshal.GetLastWin32Error()).Message
-                Errore = stInternetError
+                Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
                 Return False
             End If
             Return True
@@ -186,13 +184,11 @@ Public Class ftp
     Function WriteFTP(ByVal fileClient As String, ByVal fileServer As String) As Boolean
         Try
             Dim ris As Boolean
-            Dim stInternetError As String
 
             ' Flags 0 is FTP_TRANSFER_TYPE_UNKNOWN, the same transfer type that ReadFTP uses.
-            ris = FtpPutFile(INetConn, fileClient, fileServer, 0, 0)
+            ris = FtpPutFile(INetConn, fileClient, fileServer, FTP_TRANSFER_TYPE_UNKNOWN, 0)
             If ris = False Then
-                stInternetError = New Win32Exception(Marshal.GetLastWin32Error()).Message
-                Errore = stInternetError
+                Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
                 Return False
             End If
             Return True
@@ -205,13 +201,11 @@ Public Class ftp
     Function DeleteFTP(ByVal fileClient As String) As Boolean
         Try
             Dim ris As Boolean
-            Dim stInternetError As String
 
             ris = FtpDeleteFile(INetConn, fileClient)
 
             If ris = False Then
-                stInternetError = New Win32Exception(Marshal.GetLastWin32Error()).Message
-                Errore = stInternetError
+                Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
                 Return False
             End If
             Return True
@@ -224,16 +218,14 @@ Public Class ftp
     ''' <summary>
     ''' An empty or Nothing name leaves the current remote directory unchanged and returns True.
     ''' </summary>
-    Function ChangeDiretoryFTP(ByVal sDirname As String) As Boolean
+    Function ChangeDirectoryFTP(ByVal sDirname As String) As Boolean
         Try
             Dim ris As Boolean
-            Dim stInternetError As String
 
             If sDirname <> "" Then
                 ris = FtpSetCurrentDirectory(INetConn, sDirname)
                 If ris = False Then
-                    stInternetError = New Win32Exception(Marshal.GetLastWin32Error()).Message
-                    Errore = stInternetError
+                    Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
                     Return False
                 End If
                 Return True
@@ -251,9 +243,8 @@ Public Class ftp
     ''' returns Nothing, because FtpFindFirstFile fails when nothing matches.
     ''' </summary>
     Function GetDirectoryFtp(ByVal dir As String, ByVal filtro As String) As List(Of String)
-        Dim ris As Integer
-        Dim loop_Renamed As Boolean
-        Dim stInternetError, stTemp As String
+        Dim hFind As Integer
+        Dim hasNext As Boolean
         Dim ffData As New WIN32_FIND_DATA
         Dim stElenco As New List(Of String)
 
@@ -276,32 +267,30 @@ Public Class ftp
         INetConn = InternetConnect(INet, IP, port, user, password, INTERNET_SERVICE_FTP, If(passive, INTERNET_FLAG_PASSIVE, 0), 0)
 
         'sposto la cartella 
-        If ChangeDiretoryFTP(dir) = False Then Return Nothing
+        If ChangeDirectoryFTP(dir) = False Then Return Nothing
 
         ffData.cFileName = New String(CChar(vbNullChar), MAX_PATH)
-        ris = FtpFindFirstFile(INetConn, filtro, ffData, 0, 0)
+        hFind = FtpFindFirstFile(INetConn, filtro, ffData, 0, 0)
 
         ' A zero handle covers both a failure and no matching entries.
-        If ris = 0 Then
+        If hFind = 0 Then
             'No file or dir here
-            stInternetError = New Win32Exception(Marshal.GetLastWin32Error()).Message
-            Errore = stInternetError
+            Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
             Return Nothing
         End If
         stElenco.Add(ffData.cFileName)
 
         Do
             ffData.cFileName = New String(CChar(vbNullChar), MAX_PATH)
-            loop_Renamed = InternetFindNextFile(ris, ffData)
+            hasNext = InternetFindNextFile(hFind, ffData)
 
-            If loop_Renamed = False Then
+            If hasNext = False Then
                 ' Error 18 is ERROR_NO_MORE_FILES, the normal end of the enumeration. Any other
                 ' failure throws away the names gathered so far.
                 If Err.LastDllError = 18 Then Exit Do
 
-                stTemp = New Win32Exception(Marshal.GetLastWin32Error()).Message
-                Errore = stTemp
-                InternetCloseHandle(ris)
+                Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
+                InternetCloseHandle(hFind)
                 Return Nothing
             End If
 
@@ -309,7 +298,7 @@ Public Class ftp
         Loop
 
         ' The session stays busy until the find handle is closed.
-        InternetCloseHandle(ris)
+        InternetCloseHandle(hFind)
         Return stElenco
     End Function
 
@@ -338,7 +327,7 @@ Public Class ftp
     ''' True when dir is empty or can be entered. On success the session stays in that directory.
     ''' </summary>
     Public Function isSystemOK(dir As String) As Boolean
-        If ChangeDiretoryFTP(dir) = False Then
+        If ChangeDirectoryFTP(dir) = False Then
             Return False
         End If
         Return True

@@ -33,7 +33,6 @@ Module Modulo_Spark
     Public Sub ReadSatXML(wpath As String)
 
         Dim reader As XmlReader
-        Dim wversion As String = String.Empty
 
         Dim wtunernum As Integer = 0
         Dim wsat_key As Integer = 0
@@ -53,12 +52,10 @@ Module Modulo_Spark
                 wstrm.Close()
                 Exit Sub
             End Try
-            Dim tb_TP As New spark_Tp
             ' End tags have the same Name as their start tags. Without this skip, every closing
             ' sat tag would add a second, empty record.
             If reader.NodeType = XmlNodeType.EndElement Then GoTo 10
             If reader.Name = "satellites" Then
-                wversion = reader.GetAttribute("progdb_version")
                 wtunernum = reader.GetAttribute("tuner_num")
                 wlongitude = reader.GetAttribute("longitude")
                 wlatitude = reader.GetAttribute("latitude")
@@ -139,9 +136,6 @@ Module Modulo_Spark
     Public Sub ReadProgXML(wpath As String, service_type As Integer)
 
         Dim reader As XmlReader
-        Dim wprogdbversion As String = String.Empty
-        Dim wtunernum As Integer = 0
-        Dim wsat_key As Integer = 0
 
 
         Dim strm As New StreamReader(wpath, System.Text.Encoding.GetEncoding("UTF-8"))
@@ -154,8 +148,6 @@ Module Modulo_Spark
                 strm.Close()
                 Exit Sub
             End Try
-            Dim tb_TP As New spark_Tp
-            If reader.Name = "programs" Then wprogdbversion = reader.GetAttribute("progdb_version")
 
             If reader.Name = "prog" Then
                 Dim newTb_a As New Spark_Ch
@@ -261,13 +253,12 @@ Module Modulo_Spark
         Dim xmlnode As XmlElement
         Dim xmlSat As XmlElement = Nothing
         Dim xmltransponder As XmlElement = Nothing
-        Dim xmltp As XmlElement = Nothing
         Dim ws_sat_key As Integer = -1
         xmld = doc.CreateXmlDeclaration("1.0", "", String.Empty)
         doc.AppendChild(xmld)
         xmlnode = doc.CreateElement("satellites")
         doc.AppendChild(xmlnode)
-        If tipoSistema = 2 Then
+        If tipoSistema = SettingType.Spark Then
             xmlnode.SetAttribute("progdb_version", "1.0.0")
         Else
             xmlnode.SetAttribute("progdb_version", "2.0.54")
@@ -358,13 +349,12 @@ Module Modulo_Spark
         Dim xmlnode As XmlElement
         Dim xmlSat As XmlElement = Nothing
         Dim xmltransponder As XmlElement = Nothing
-        Dim xmltp As XmlElement = Nothing
         Dim ws_sat_key As Integer = -1
         xmld = doc.CreateXmlDeclaration("1.0", "", String.Empty)
         doc.AppendChild(xmld)
         xmlnode = doc.CreateElement("satellites")
         doc.AppendChild(xmlnode)
-        If tipoSistema = 2 Then
+        If tipoSistema = SettingType.Spark Then
             xmlnode.SetAttribute("progdb_version", "1.0.0")
         Else
             xmlnode.SetAttribute("progdb_version", "2.0.54")
@@ -379,25 +369,25 @@ Module Modulo_Spark
                      Order By tb_SAT.sat_key, tb_TP.tp_key
 
 
-        For Each tsk In myData
-            If tsk.tb_SAT.sat_type <> "T" Then Continue For
-            If ws_sat_key <> tsk.tb_SAT.sat_key Then
+        For Each tb_a In myData
+            If tb_a.tb_SAT.sat_type <> "T" Then Continue For
+            If ws_sat_key <> tb_a.tb_SAT.sat_key Then
                 xmlSat = doc.CreateElement("sat")
                 xmlnode.AppendChild(xmlSat)
-                xmlSat.SetAttribute("sat_key", tsk.tb_SAT.sat_key)
-                xmlSat.SetAttribute("name", tsk.tb_SAT.name)
-                xmlSat.SetAttribute("sat_type", tsk.tb_SAT.sat_type)
-                xmlSat.SetAttribute("tuner_type_idex", tsk.tb_SAT.tuner_type_idex)
-                ws_sat_key = tsk.tb_SAT.sat_key
+                xmlSat.SetAttribute("sat_key", tb_a.tb_SAT.sat_key)
+                xmlSat.SetAttribute("name", tb_a.tb_SAT.name)
+                xmlSat.SetAttribute("sat_type", tb_a.tb_SAT.sat_type)
+                xmlSat.SetAttribute("tuner_type_idex", tb_a.tb_SAT.tuner_type_idex)
+                ws_sat_key = tb_a.tb_SAT.sat_key
             End If
             xmltransponder = doc.CreateElement("transponder")
             xmlSat.AppendChild(xmltransponder)
 
-            xmltransponder.SetAttribute("tp_key", tsk.tb_TP.tp_key)
-            xmltransponder.SetAttribute("sat_key", tsk.tb_TP.sat_key)
-            xmltransponder.SetAttribute("frequency", tsk.tb_TP.frequency)
-            xmltransponder.SetAttribute("band", tsk.tb_TP.band)
-            xmltransponder.SetAttribute("channel_no", tsk.tb_TP.channel_no)
+            xmltransponder.SetAttribute("tp_key", tb_a.tb_TP.tp_key)
+            xmltransponder.SetAttribute("sat_key", tb_a.tb_TP.sat_key)
+            xmltransponder.SetAttribute("frequency", tb_a.tb_TP.frequency)
+            xmltransponder.SetAttribute("band", tb_a.tb_TP.band)
+            xmltransponder.SetAttribute("channel_no", tb_a.tb_TP.channel_no)
 
 
         Next
@@ -417,7 +407,7 @@ Module Modulo_Spark
         doc.AppendChild(xmld)
         xmlnode = doc.CreateElement("programs")
         doc.AppendChild(xmlnode)
-        If tipoSistema = 2 Then
+        If tipoSistema = SettingType.Spark Then
             xmlnode.SetAttribute("progdb_version", "1.0.0")
         Else
             xmlnode.SetAttribute("progdb_version", "2.0.54")
@@ -461,7 +451,7 @@ Module Modulo_Spark
     End Sub
 
 
-    Public Sub WriteRadioProgXML(strFolder As String, tipo As Integer)
+    Public Sub WriteRadioProgXML(strFolder As String, tipoSistema As Integer)
         'radio_prog.xml'
         Dim doc As New Xml.XmlDocument()
         Dim xmld As XmlDeclaration
@@ -472,7 +462,7 @@ Module Modulo_Spark
         doc.AppendChild(xmld)
         xmlnode = doc.CreateElement("programs")
         doc.AppendChild(xmlnode)
-        If tipo = 2 Then
+        If tipoSistema = SettingType.Spark Then
             xmlnode.SetAttribute("progdb_version", "1.0.0")
         Else
             xmlnode.SetAttribute("progdb_version", "2.0.54")
@@ -517,13 +507,12 @@ Module Modulo_Spark
         Dim xmlnode As XmlElement
         Dim xmlFavo As XmlElement = Nothing
         Dim xmlProg As XmlElement = Nothing
-        Dim xmltp As XmlElement = Nothing
 
         xmld = doc.CreateXmlDeclaration("1.0", "", String.Empty)
         doc.AppendChild(xmld)
         xmlnode = doc.CreateElement("favourites")
         doc.AppendChild(xmlnode)
-        If tipoSistema = 2 Then
+        If tipoSistema = SettingType.Spark Then
             xmlnode.SetAttribute("progdb_version", "1.0.0")
         Else
             xmlnode.SetAttribute("progdb_version", "2.0.54")
@@ -561,13 +550,12 @@ Module Modulo_Spark
         Dim xmlnode As XmlElement
         Dim xmlFavo As XmlElement = Nothing
         Dim xmlProg As XmlElement = Nothing
-        Dim xmltp As XmlElement = Nothing
 
         xmld = doc.CreateXmlDeclaration("1.0", "", String.Empty)
         doc.AppendChild(xmld)
         xmlnode = doc.CreateElement("favourites")
         doc.AppendChild(xmlnode)
-        If tipoSistema = 2 Then
+        If tipoSistema = SettingType.Spark Then
             xmlnode.SetAttribute("progdb_version", "1.0.0")
         Else
             xmlnode.SetAttribute("progdb_version", "2.0.54")
@@ -697,31 +685,31 @@ Module Modulo_Spark
                            Select tb_CH = tb1, tb_TP = tb3, tb_SAT = tb5
 
             'Ciclo tutti i canali e li aggiungo alla w_tb_ListaCanaliGenerali'
-            For Each qq In myDataCh.Distinct
+            For Each riga In myDataCh.Distinct
                 Dim ListaCanale As New ListaCanali
                 With ListaCanale
                     ' The generic channel id is the receiver service_key. Favourites below and
                     ' Generic_to_Spark both link channels to favourites through it.
-                    .id = qq.tb_CH.service_key
-                    .typeCanale = qq.tb_CH.service_type
+                    .id = riga.tb_CH.service_key
+                    .typeCanale = riga.tb_CH.service_type
                     .NameSpaces = ""
-                    .NomeCanale = qq.tb_CH.name
-                    .Provider = qq.tb_CH.provider
-                    .NomeSatellite = qq.tb_SAT.name
-                    .TID = qq.tb_TP.transport_stream_id
-                    .NID = qq.tb_TP.original_network_id
-                    .SID = qq.tb_CH.service_id
-                    .satPos = qq.tb_SAT.longitude
+                    .NomeCanale = riga.tb_CH.name
+                    .Provider = riga.tb_CH.provider
+                    .NomeSatellite = riga.tb_SAT.name
+                    .TID = riga.tb_TP.transport_stream_id
+                    .NID = riga.tb_TP.original_network_id
+                    .SID = riga.tb_CH.service_id
+                    .satPos = riga.tb_SAT.longitude
 
                     ' Here terrestrial is recognised by longitude 0 alone, without checking
                     ' sat_type.
-                    If qq.tb_SAT.longitude = 0 Then
+                    If riga.tb_SAT.longitude = 0 Then
                         .satPos = 8888
                     End If
-                    If qq.tb_SAT.longitude = 0 Then
-                        .frequency = qq.tb_TP.frequency
-                        .SymRate = qq.tb_TP.symbol_rate
-                        .BandWidth = qq.tb_TP.band
+                    If riga.tb_SAT.longitude = 0 Then
+                        .frequency = riga.tb_TP.frequency
+                        .SymRate = riga.tb_TP.symbol_rate
+                        .BandWidth = riga.tb_TP.band
                         .CodeRateHP = wtb_CodeRateHP.First(Function(f) f.key = 5).Descrizione
                         .CodeRateLP = wtb_CodeRateLP.First(Function(f) f.key = 5).Descrizione
                         .TrasmissionMode = wtb_TrasmissionMode.First(Function(f) f.key = 2).Descrizione
@@ -733,67 +721,64 @@ Module Modulo_Spark
                         .TrasponderFlag = -1
 
                     Else
-                        .frequency = qq.tb_TP.frequency * 1000
-                        .SymRate = qq.tb_TP.symbol_rate * 1000
-                        .Polarization = qq.tb_TP.polarization
-                        .FEC = qq.tb_TP.fec
+                        .frequency = riga.tb_TP.frequency * 1000
+                        .SymRate = riga.tb_TP.symbol_rate * 1000
+                        .Polarization = riga.tb_TP.polarization
+                        .FEC = riga.tb_TP.fec
                         .Inversion = wtb_Inversion.First(Function(f) f.key = 2).Descrizione
-                        .Modulation = wtb_Modulazione.First(Function(f) f.key = If(qq.tb_TP.fec > "7/8", 2, 0)).Descrizione
-                        .StandardTrasm = wtb_StandardTrasm.First(Function(f) f.key = If(qq.tb_TP.fec > "7/8", 1, 0)).Descrizione
-                        .pilot = wtb_Pilot.First(Function(f) f.key = If(qq.tb_TP.fec > "7/8", 1, 0)).Descrizione
-                        .RollOff = wtb_E2_RollOff.First(Function(f) f.key = If(qq.tb_TP.fec > "7/8", 3, -1)).Descrizione
+                        .Modulation = wtb_Modulazione.First(Function(f) f.key = If(riga.tb_TP.fec > "7/8", 2, 0)).Descrizione
+                        .StandardTrasm = wtb_StandardTrasm.First(Function(f) f.key = If(riga.tb_TP.fec > "7/8", 1, 0)).Descrizione
+                        .pilot = wtb_Pilot.First(Function(f) f.key = If(riga.tb_TP.fec > "7/8", 1, 0)).Descrizione
+                        .RollOff = wtb_E2_RollOff.First(Function(f) f.key = If(riga.tb_TP.fec > "7/8", 3, -1)).Descrizione
                         .TpFTAflag = ""
                         .TrasponderFlag = 0
                     End If
-                    .VPID = qq.tb_CH.video_pid
+                    .VPID = riga.tb_CH.video_pid
                     .TeletextPID = -1
-                    .PCRPID = qq.tb_CH.pcr_pid
-                    .PMTPID = qq.tb_CH.pmt_pid
+                    .PCRPID = riga.tb_CH.pcr_pid
+                    .PMTPID = riga.tb_CH.pmt_pid
                     .AC3PID = -1
-                    .VType = wtb_Spark_TypeVideo.First(Function(f) f.key = qq.tb_CH.video_type).Descrizione
+                    .VType = wtb_Spark_TypeVideo.First(Function(f) f.key = riga.tb_CH.video_type).Descrizione
                     .AudioChannel = -1
                     .AC3Delay = -1
                     .PCMDelay = -1
                     .SubtitlePD = -1
-                    .TeletextPID = -1
                     .SFlags = -1
                     .ServiceNumber = 0
                     ' Spark's 0 TV / 1 radio becomes the DVB service type the other readers store.
-                    .Servicetype = If(qq.tb_CH.service_type = 1, 2, If(qq.tb_CH.hd = 1, 25, 1))
+                    .Servicetype = If(riga.tb_CH.service_type = 1, 2, If(riga.tb_CH.hd = 1, 25, 1))
                     .Genere = -1
                     .Audio_num = 1
-                    .Audio_pid = qq.tb_CH.audio_pid.ToString & ";"
+                    .Audio_pid = riga.tb_CH.audio_pid.ToString & ";"
 
-                    Dim wtmp As tabellaDati = wtb_Spark_TypeAudio.FirstOrDefault(Function(f) f.key = qq.tb_CH.audio_type)
+                    Dim wtmp As tabellaDati = wtb_Spark_TypeAudio.FirstOrDefault(Function(f) f.key = riga.tb_CH.audio_type)
                     .Audio_type = If(wtmp Is Nothing, "", wtmp.Descrizione) & ";"
-                    .Audio_Lang = If(qq.tb_CH.audio_lang = "NULL", "", qq.tb_CH.audio_lang) & ";"
-                    .HD = If(qq.tb_CH.hd = 1, True, False)
+                    .Audio_Lang = If(riga.tb_CH.audio_lang = "NULL", "", riga.tb_CH.audio_lang) & ";"
+                    .HD = If(riga.tb_CH.hd = 1, True, False)
                     ' Any encrypt value other than "NULL", in any case, counts as encrypted. This
                     ' matches the "0x0000" written by Generic_to_Spark.
-                    .criptato = If(qq.tb_CH.encrypt.ToUpper = "NULL", False, True)
+                    .criptato = If(riga.tb_CH.encrypt.ToUpper = "NULL", False, True)
                     .dati = False
                     .blocked = False
-                    .lock = If(qq.tb_CH.block = 0, False, True)
+                    .lock = If(riga.tb_CH.block = 0, False, True)
                     .newServ = False
-                    .radio = If(qq.tb_CH.service_type = 1, True, False)
-                    .skip = If(qq.tb_CH.bskip = 0, False, True)
+                    .radio = If(riga.tb_CH.service_type = 1, True, False)
+                    .skip = If(riga.tb_CH.bskip = 0, False, True)
                     ' Terrestrial channels go to tunerA and satellite channels to tunerB.
-                    .tunerA = If(qq.tb_SAT.longitude <> 0, False, True)
-                    .tunerB = If(qq.tb_SAT.longitude = 0, False, True)
-                    .TV = If(qq.tb_CH.service_type = 1, False, True)
+                    .tunerA = If(riga.tb_SAT.longitude <> 0, False, True)
+                    .tunerB = If(riga.tb_SAT.longitude = 0, False, True)
+                    .TV = If(riga.tb_CH.service_type = 1, False, True)
 
                     .bNoSDT = 0
                     .bNoPMT = 0
                 End With
                 w_tb_ListaCanaliGenerali.Add(ListaCanale)
-                w_IDSattCorrente += 1
             Next
 
             w_tb_ListaPreferiti.Clear()
 
             'Sposta preferiti' sposto i preferiti
 
-            Dim w_nomePreferito As String = ""
             Dim w_IDFav As Integer = 0
             Dim w_IDBouquet As Integer = -1
 
@@ -810,8 +795,8 @@ Module Modulo_Spark
                             Select tb_FAV = tb1, tb_CH = tb3, tb_SAT = tb5
 
 
-            For Each qq In myDataFav
-                With qq
+            For Each riga In myDataFav
+                With riga
                     If .tb_CH Is Nothing Then
                         Dim tbFav As New ListaPreferiti
                         ' w_IDBouquet starts at -1, so the first header gets bouquet 0. Each
@@ -828,7 +813,6 @@ Module Modulo_Spark
                         tbFav.CanaleName = ""
                         tbFav.IDPreferiti = w_IDFav
                         tbFav.TypeBouquet = .tb_FAV.service_type
-                        w_nomePreferito = .tb_FAV.name
                         w_tb_ListaPreferiti.Add(tbFav)
                         w_IDFav += 1
                     Else
@@ -838,7 +822,6 @@ Module Modulo_Spark
                         tbFav.IDBouquet = w_IDBouquet
                         tbFav.satPos = If(.tb_SAT.longitude = 0, 8888, .tb_SAT.longitude)
                         tbFav.NomeSatellite = .tb_SAT.name
-                        tbFav.satPos = If(.tb_SAT.longitude = 0, 8888, .tb_SAT.longitude)
                         tbFav.SID = .tb_CH.service_id
                         tbFav.idChannel = .tb_FAV.service_key
                         tbFav.CanaleName = .tb_CH.name
@@ -874,17 +857,17 @@ Module Modulo_Spark
         Dim w_sat_key As Integer = 0
         Dim w_tp_key As Integer = 0
         Dim tmpCampo As Object
-        Dim w_DatiCorrotto As Boolean = False
+        Dim w_ImpostCompleta As Boolean = False
         wData = Split(impost, ";")
         If impost = "" Or wData.Length <> 26 Then
-            w_DatiCorrotto = False
+            w_ImpostCompleta = False
             w_tuner_num = 2
             w_longitude = 0
             w_latitude = 0
         Else
-            ' w_DatiCorrotto is True when all 26 fields are present. In that case every satellite
+            ' w_ImpostCompleta is True when all 26 fields are present. In that case every satellite
             ' gets the same settings from impost.
-            w_DatiCorrotto = True
+            w_ImpostCompleta = True
             w_tuner_num = wData(0)
             w_longitude = wData(1)
             w_latitude = wData(2)
@@ -908,7 +891,7 @@ Module Modulo_Spark
                 newTB_Sat.name = tbSat.SatName
                 newTB_Sat.longitude = tbSat.position
                 newTB_Sat.sat_type = If(tbSat.position <> 8888, "S2", "T")
-                If Not w_DatiCorrotto Then
+                If Not w_ImpostCompleta Then
                     newTB_Sat.tuner_type_idex = 1
                     ' lnb_generic_to_spark also sets UserFreq through its ByRef argument, before
                     ' UserFreq is copied to UserFreq_2 below.
@@ -975,9 +958,9 @@ Module Modulo_Spark
                 'se trt
                 newTB.frequency = tbSat.frequency
                 newTB.symbol_rate = tbSat.symbol_rate
-                Dim w As String = tbSat.BandWidth
+                Dim wBandWidth As String = tbSat.BandWidth
 
-                tmpCampo = wtb_Spark_BandWidth.FirstOrDefault(Function(f) f.Descrizione.ToUpper = w.ToUpper)
+                tmpCampo = wtb_Spark_BandWidth.FirstOrDefault(Function(f) f.Descrizione.ToUpper = wBandWidth.ToUpper)
                 ' Band width is matched by description, ignoring case. An unknown value leaves
                 ' band empty.
                 newTB.band = If(tmpCampo Is Nothing, "", tmpCampo.key)
@@ -1097,7 +1080,7 @@ Module Modulo_Spark
                 w_tb_spark_Fav.Add(tb_Sparkpreferiti)
             End If
         Next
-        Return 1
+        Return True
     End Function
 
     ''' <summary>
@@ -1116,8 +1099,8 @@ Module Modulo_Spark
         ' count is then set at its 300 limit.
         Dim wNumeroBouquettTV = 1
         Dim wNumeroBouquettRadio = 1
-        Dim wwrc As Integer = 0
-        Dim wwrr As Integer = 0
+        Dim wCanaliBouquetTV As Integer = 0
+        Dim wCanaliBouquetRadio As Integer = 0
 
         'li adeguo'
 
@@ -1131,27 +1114,27 @@ Module Modulo_Spark
         For Each tb In From tbapp In tb_ListaPreferiti Where tbapp.satPos <> 9999
             If tb.FavoriteType = -1 And tb.CanaleName = "" Then
                 If tb.TypeBouquet = 0 Then
-                    If wNumeroBouquettTV > 32 Then wwrc = 300 : Continue For
+                    If wNumeroBouquettTV > 32 Then wCanaliBouquetTV = 300 : Continue For
                     wNumeroBouquettTV += 1
                     ' The channel count restarts at each kept header, so the 300 limit applies to
                     ' each bouquet separately.
-                    wwrc = 0
+                    wCanaliBouquetTV = 0
                     w_tb_ListaPreferiti.Add(tb)
                 Else
-                    If wNumeroBouquettRadio > 32 Then wwrr = 300 : Continue For
+                    If wNumeroBouquettRadio > 32 Then wCanaliBouquetRadio = 300 : Continue For
                     wNumeroBouquettRadio += 1
-                    wwrr = 0
+                    wCanaliBouquetRadio = 0
                     w_tb_ListaPreferiti.Add(tb)
                 End If
             End If
             If tb.FavoriteType = 1 And tb.idChannel <> -1 Then
                 If tb.TypeBouquet = 0 Then
-                    If wwrc >= 300 Then Continue For
-                    wwrc += 1
+                    If wCanaliBouquetTV >= 300 Then Continue For
+                    wCanaliBouquetTV += 1
                     w_tb_ListaPreferiti.Add(tb)
                 Else
-                    If wwrr >= 300 Then Continue For
-                    wwrr += 1
+                    If wCanaliBouquetRadio >= 300 Then Continue For
+                    wCanaliBouquetRadio += 1
                     w_tb_ListaPreferiti.Add(tb)
                 End If
             End If
@@ -1203,12 +1186,6 @@ Module Modulo_Spark
                              From emp In w_tb_ListaPreferiti Select emp.idChannel)
 
 
-        Dim numeroCanaliGen As Integer = TuttiCanali.Count
-        Dim numeroCanaliNOPref As Integer = InNoPreferiti.Count
-        Dim numeroCanaliPrefTV As Integer = InPreferitiC.Count
-        Dim numeroCanaliPrefRadio As Integer = InPreferitiR.Count
-
-
         'Adesso costruisco la lista canali GENERALI che andranno sul decoder'
         'prima i canali nei preferiti'
         w_tb_ListaCanaliGenerali.Clear()
@@ -1252,8 +1229,6 @@ Module Modulo_Spark
                 w_tb_ListaCanaliGenerali.Add(ChTP)
             End If
         Next
-        Dim numeroCanaliFinaliTV As Integer = (From tb1 In w_tb_ListaCanaliGenerali Where tb1.TV = True).Count
-        Dim numeroCanaliFinaliRadio As Integer = (From tb1 In w_tb_ListaCanaliGenerali Where tb1.TV = False).Count
 
         'adeguo satelliti
         Dim wNumeroSatUscente As Integer = 0
@@ -1306,11 +1281,9 @@ Module Modulo_Spark
         uscente.Close()
         entrante.Close()
         If Not sostituito Then
-            Dim tstm As New StreamReader(filepath, encod)
-            Return tstm
+            Return New StreamReader(filepath, encod)
         Else
-            Dim tstm As New StreamReader(Application.StartupPath + "\file.tmp", encod)
-            Return tstm
+            Return New StreamReader(Application.StartupPath + "\file.tmp", encod)
         End If
 
     End Function
@@ -1378,7 +1351,7 @@ Module Modulo_Spark
             GoTo ritorno
         End If
 ritorno:
-        Return 1
+        Return True
     End Function
 
     ''' <summary>
