@@ -67,12 +67,10 @@ Module Modulo_ALi3612
     Public Function readALi(ByVal wFileName As String, ByVal tipoAli As Integer) As Boolean
 
         Dim bufferMemory As System.IO.BinaryReader
-        Dim passo, indice_i, READ_SAT, READ_TP As Integer
-        Dim finefile, inizio As Long
+        Dim passo, READ_SAT, READ_TP As Integer
+        Dim inizio As Long
 
         inizio = 0
-        finefile = 0
-        indice_i = 0
         Dim indice_nodo As Integer = 0
         READ_SAT = 0
         READ_TP = 0
@@ -210,14 +208,13 @@ Module Modulo_ALi3612
                 bufferMemory.BaseStream.Position = wOFFSET_pref
                 ' This loop runs exactly once.
                 For z As Integer = wOFFSET_pref To wOFFSET_pref
-                    Dim otto As Object
                     If tipoAli = 1 Then
                         ' Type 1 and type 5 differ only in the bytes around the 32 names: 402 +
                         ' 1056 + 1678 for type 1, 742 + 1056 + 1674 for type 5.
-                        otto = bufferMemory.ReadBytes(&H192)
+                        bufferMemory.ReadBytes(&H192)
                     End If
                     If tipoAli = 5 Then
-                        otto = bufferMemory.ReadBytes(&H2E6)
+                        bufferMemory.ReadBytes(&H2E6)
                     End If
 
 
@@ -230,10 +227,10 @@ Module Modulo_ALi3612
                         w_tb_ALi3612_Grup.Add(nodePref)
                     Next
                     If tipoAli = 1 Then
-                        otto = bufferMemory.ReadBytes(&H68E)
+                        bufferMemory.ReadBytes(&H68E)
                     End If
                     If tipoAli = 5 Then
-                        otto = bufferMemory.ReadBytes(&H68A)
+                        bufferMemory.ReadBytes(&H68A)
                     End If
                 Next
             End If
