@@ -194,13 +194,13 @@ Module Modulo_ALi3612
                 ' counts its own two bytes, hence chunk - 2.
                 bufferMemory.BaseStream.Position = wOFFSET_UD01 + 6
                 Dim chunk As Integer = bufferMemory.ReadByte() * 256 + bufferMemory.ReadByte()
-                Dim buffer_memory_sat_1 As Object
+                Dim lettoreUD01 As System.IO.BinaryReader
                 Do
-                    buffer_memory_sat_1 = New System.IO.BinaryReader(New System.IO.MemoryStream(bufferMemory.ReadBytes(chunk - 2)))
+                    lettoreUD01 = New System.IO.BinaryReader(New System.IO.MemoryStream(bufferMemory.ReadBytes(chunk - 2)))
                     chunk = bufferMemory.ReadByte() * 256 + bufferMemory.ReadByte()
                 Loop Until chunk = 65535 Or chunk = 0
                 ' A favourites block that cannot be read ends in the Catch below, as a bad record does.
-                If buffer_UD01(buffer_memory_sat_1, 0) = False Then Throw New System.IO.InvalidDataException()
+                If buffer_UD01(lettoreUD01, 0) = False Then Throw New System.IO.InvalidDataException()
             End If
 
             '** INIZIO LETTURA Gruppi
