@@ -262,7 +262,6 @@ Module Modulo_ALi3612
     Public Function WriteFileABS(ByVal wPath As String, ByVal pathFileBackup As String, ByVal tipoAli As Integer) As Boolean
 
         Dim wmemory As New System.IO.MemoryStream
-        Dim codifica As New System.Text.UTF8Encoding
         v_header_A = New System.IO.MemoryStream
         Dim bufferMemory As System.IO.BinaryReader
         Dim filetext As System.IO.FileStream
@@ -298,7 +297,6 @@ Module Modulo_ALi3612
         wmemory.Write(System.BitConverter.GetBytes(valuePointer), 0, 2)
 
         Dim count_primo_passo As Integer = 0
-        Dim count_primo_file As Integer = 0
         ' indice_h1 must be 2 before the channel loop. ControllaPassoHeader increments it, so the
         ' first page break inside v_header_A gets index 3. That header follows the index-2 header
         ' written just before v_header_A.
