@@ -741,7 +741,7 @@ Module Modulo_ALi3612
     ''' groups come last.
     ''' </summary>
     Public Sub Generic_to_ALi3612()
-        Dim scartoPref, indice_pref, conta_ch As Integer
+        Dim scartoPref, indice_pref As Integer
         Dim campo As Object
         Dim indice_pre As Integer = -1
         Dim lnb_pre As String = ""
@@ -928,7 +928,6 @@ Module Modulo_ALi3612
 
         scartoPref = -1
         indice_pref = 0
-        conta_ch = 1
         For Each tb In pl1.Distinct()
             ' A channel with no written transponder (a cable channel, or one whose transponder
             ' Adeguamento_ALi3612 trimmed) has no node key, so it is left out.
@@ -1024,7 +1023,6 @@ Module Modulo_ALi3612
 
             scartoPref = tb.tp_tb.tp_id
             indice_pref += 1
-            conta_ch += 1
 
         Next
 
