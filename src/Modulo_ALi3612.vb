@@ -741,7 +741,7 @@ Module Modulo_ALi3612
     ''' groups come last.
     ''' </summary>
     Public Sub Generic_to_ALi3612()
-        Dim scartoPref, indice_pref As Integer
+        Dim tp_pre, indice_prog As Integer
         Dim campo As Object
         Dim indice_pre As Integer = -1
         Dim lnb_pre As String = ""
@@ -926,8 +926,8 @@ Module Modulo_ALi3612
                   From tb3 In tbList1.DefaultIfEmpty() _
                   Select ch_tb = tb1, tp_tb = tb3
 
-        scartoPref = -1
-        indice_pref = 0
+        tp_pre = -1
+        indice_prog = 0
         For Each tb In pl1.Distinct()
             ' A channel with no written transponder (a cable channel, or one whose transponder
             ' Adeguamento_ALi3612 trimmed) has no node key, so it is left out.
@@ -936,13 +936,13 @@ Module Modulo_ALi3612
 
             ' The channel index restarts at 1 when the transponder id differs from the previous
             ' row. It is a 10-bit field, so at most 1023 channels fit per transponder.
-            If tb.tp_tb.tp_id <> scartoPref Then
-                indice_pref = 1
+            If tb.tp_tb.tp_id <> tp_pre Then
+                indice_prog = 1
             End If
 
             node_ch.sat_id = tb.tp_tb.sat_id
             node_ch.tp_id = tb.tp_tb.tp_id
-            node_ch.prog_id = indice_pref
+            node_ch.prog_id = indice_prog
             node_ch.level = 0
             node_ch.preset_flag = 0
             node_ch.av_flag = If(tb.ch_tb.Servicetype = 2, 0, 1)
@@ -1014,15 +1014,15 @@ Module Modulo_ALi3612
             Dim nodoApp As New ALi3612_PREF_channel
             nodoApp.sat_id = tb.tp_tb.sat_id
             nodoApp.tp_id = tb.tp_tb.tp_id
-            nodoApp.prog_id = indice_pref
+            nodoApp.prog_id = indice_prog
             ' id_gruppo holds the generic channel id, which the favourite rebuild below looks up.
             nodoApp.id_gruppo = tb.ch_tb.id
 
             wAppTb_Fav.Add(nodoApp)
 
 
-            scartoPref = tb.tp_tb.tp_id
-            indice_pref += 1
+            tp_pre = tb.tp_tb.tp_id
+            indice_prog += 1
 
         Next
 
