@@ -1188,18 +1188,18 @@ Module Modulo_ALi3612
         '******* processamento elementi TP ****************
         Dim cont_pre_3 As Integer = 0
         Dim cont_pre_4 As Integer = 0
-        Dim scartoLnb As Integer = -1
+        Dim pos_pre As Integer = -1
 
         w_tb_ListaSatelliti.Clear()
         ' Sorted by position so each position's rows are adjacent. The 256th distinct position
         ' ends the loop, and transponders past 1500 at one position are skipped.
         For Each tb In (From tbapp In tb_ListaSatelliti Where tbapp.position <> 9999 Order By tbapp.position, tbapp.frequency, tbapp.polarization, tbapp.symbol_rate, tbapp.fec_inner)
 
-            If tb.position <> scartoLnb Then
+            If tb.position <> pos_pre Then
 
                 cont_pre_3 += 1
                 cont_pre_4 = 0
-                scartoLnb = tb.position
+                pos_pre = tb.position
                 If cont_pre_3 > 255 Then Exit For
 
             End If
