@@ -957,17 +957,17 @@ Module Modulo_ALi3612
             node_ch.h264_flag = 0
 
             'Estrapolazione n preferito
-            Dim val As UInt32 = 0, max As UInt32 = 1
+            Dim maschera As UInt32 = 0, bit As UInt32 = 1
             Dim chnumpos = From e1 In w_tb_ListaPreferiti _
                            Where e1.idChannel = tb.ch_tb.id Select e1.IDBouquet + 1
             For Each n In chnumpos
                 ' Group n sets bit n - 1; the shift binds looser than the minus. Groups 1 and 3
                 ' give 1 + 4 = 5. Each channel/group pair must appear only once, because a repeat
                 ' adds the same bit twice and carries into the next bit.
-                val += max << n - 1
+                maschera += bit << n - 1
             Next
 
-            node_ch.fav_grp = val
+            node_ch.fav_grp = maschera
             node_ch.pmt_version = 0
             node_ch.service_type = tb.ch_tb.Servicetype
             node_ch.audio_channel = 2
