@@ -1138,8 +1138,6 @@ Module Modulo_ALi3612
         ' their channel. The others fill up to 6000; with 500 favourite channels, 5500 others fit.
         Dim tbM = (From cust In filtro Select cust.id).Intersect(From emp In w_tb_ListaPreferiti Select emp.idChannel)
         Dim tbM2 = (From cust In filtro Select cust.id).Except(From emp In w_tb_ListaPreferiti Select emp.idChannel)
-        Dim tot_canaliPre = filtro.Count
-        Dim tot_canaliPre_2 = tbM2.Count
         Dim tot_canaliM = tbM.Count
         '*****************
 
