@@ -208,12 +208,12 @@ Module Modulo_ALi3612
                 bufferMemory.BaseStream.Position = wOFFSET_pref
                 ' This loop runs exactly once.
                 For z As Integer = wOFFSET_pref To wOFFSET_pref
-                    If tipoAli = 1 Then
+                    If tipoAli = SettingType.ALi3612 Then
                         ' Type 1 and type 5 differ only in the bytes around the 32 names: 402 +
                         ' 1056 + 1678 for type 1, 742 + 1056 + 1674 for type 5.
                         bufferMemory.ReadBytes(&H192)
                     End If
-                    If tipoAli = 5 Then
+                    If tipoAli = SettingType.ALi3516 Then
                         bufferMemory.ReadBytes(&H2E6)
                     End If
 
@@ -226,10 +226,10 @@ Module Modulo_ALi3612
                         nodePref.Descr_gruppo = Replace(System.Text.Encoding.UTF8.GetString(bufferMemory.ReadBytes(33)), vbNullChar, "")
                         w_tb_ALi3612_Grup.Add(nodePref)
                     Next
-                    If tipoAli = 1 Then
+                    If tipoAli = SettingType.ALi3612 Then
                         bufferMemory.ReadBytes(&H68E)
                     End If
-                    If tipoAli = 5 Then
+                    If tipoAli = SettingType.ALi3516 Then
                         bufferMemory.ReadBytes(&H68A)
                     End If
                 Next
@@ -270,12 +270,12 @@ Module Modulo_ALi3612
         ' Converted to UInt16, so more than 65535 nodes in total throw OverflowException.
         Dim valuePointer As System.UInt16 = (w_tb_ALi3612_Sat.Count) + (w_tb_ALi3612_Tp.Count) + (w_tb_ALi3612_Ch.Count)
         '*************** LETTURA PARAMETRI SETTING ******************
-        If tipoAli = 5 Then
+        If tipoAli = SettingType.ALi3516 Then
             ' Type 5 places the same blocks &H800000 higher. Only types 1 and 5 set deltaALI; any
             ' other value keeps the one set earlier.
             deltaALI = &H800000
         End If
-        If tipoAli = 1 Then
+        If tipoAli = SettingType.ALi3612 Then
             deltaALI = &H0
         End If
         '*************** FINE LETTURA PARAMETRI SETTING ******************
@@ -402,7 +402,7 @@ Module Modulo_ALi3612
         '*****************************************************************
 
 
-        If tipoAli = 1 Then
+        If tipoAli = SettingType.ALi3612 Then
 
             ' The template supplies the bytes before and after the group names. Its 1056 default
             ' name bytes (&H420 = 32 × 33) are skipped and replaced by the current names.
@@ -425,7 +425,7 @@ Module Modulo_ALi3612
 
         End If
 
-        If tipoAli = 5 Then
+        If tipoAli = SettingType.ALi3516 Then
 
             Dim buffer_to_defaultRef As System.IO.BinaryReader = New System.IO.BinaryReader(System.IO.File.Open(Application.StartupPath & "/pref_FF0000.abs", System.IO.FileMode.Open))
             Dim buffer_to_copy As System.IO.BinaryReader = New System.IO.BinaryReader(New System.IO.MemoryStream(buffer_to_defaultRef.ReadBytes(3472)))
@@ -1434,10 +1434,10 @@ Module Modulo_ALi3612
 
             ' Type 1 requires "M3612" and type 5 requires "M3516" in the version. Any other type
             ' passes this check.
-            If InStr(versione.ToUpper, "M3612") = 0 And tipoALI = 1 Then
+            If InStr(versione.ToUpper, "M3612") = 0 And tipoALI = SettingType.ALi3612 Then
                 Return False
             End If
-            If InStr(versione.ToUpper, "M3516") = 0 And tipoALI = 5 Then
+            If InStr(versione.ToUpper, "M3516") = 0 And tipoALI = SettingType.ALi3516 Then
                 Return False
             End If
 
@@ -1459,12 +1459,12 @@ Module Modulo_ALi3612
             blocco.BaseStream.Position = Blocco_START_userdb
             posizioni = SearchBytePattern(wbuffsearchpref, blocco.ReadBytes(blocco.BaseStream.Length))
             If posizioni.Count > 0 Then
-                If tipoALI = 1 Then
+                If tipoALI = SettingType.ALi3612 Then
                     ' The group table starts a fixed distance before the last marker: 3132 bytes
                     ' for type 1, 3468 for type 5.
                     wOFFSET_pref = posizioni(posizioni.Count - 1) - 3132 + Blocco_START_userdb
                 End If
-                If tipoALI = 5 Then
+                If tipoALI = SettingType.ALi3516 Then
                     wOFFSET_pref = posizioni(posizioni.Count - 1) - 3468 + Blocco_START_userdb
                 End If
             End If
