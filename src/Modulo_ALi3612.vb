@@ -682,7 +682,7 @@ Module Modulo_ALi3612
                  Group Join tb3 In w_tb_ListaCanaliGenerali On tbList.id_gruppo Equals tb3.id Into tbList2 = Group _
                  Distinct _
                  From tb4 In tbList2.DefaultIfEmpty() _
-                 Select tb_pr = tb1, tb_xx = tbList, tb_ch = tb4
+                 Select tb_pr = tb1, tb_app = tbList, tb_ch = tb4
 
         For Each tb In q9
 
@@ -717,7 +717,7 @@ Module Modulo_ALi3612
             fav1.satPos = tb.tb_ch.satPos
             fav1.NomeSatellite = tb.tb_ch.NomeSatellite
             fav1.SID = tb.tb_ch.SID
-            fav1.idChannel = tb.tb_xx.id_gruppo
+            fav1.idChannel = tb.tb_app.id_gruppo
             fav1.CanaleName = tb.tb_pr.Descr_channel
             fav1.IDPreferiti = indice_fav
             fav1.TypeBouquet = 0
