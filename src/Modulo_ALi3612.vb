@@ -2263,7 +2263,7 @@ Module Modulo_ALi3612
             Dim descrizione As String = ""
             For i As Integer = 0 To campi.Length - 2
                 descrizione = campi(i)
-                Dim trovato As tabellaDati = wtb_blocco.FirstOrDefault(Function(f As tabellaDati) f.Descrizione = descrizione.ToString)
+                Dim trovato As tabellaDati = wtb_blocco.FirstOrDefault(Function(f As tabellaDati) f.Descrizione = descrizione)
                 If trovato Is Nothing Then
                     risultato &= "0;"
                 Else
