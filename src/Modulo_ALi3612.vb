@@ -67,12 +67,10 @@ Module Modulo_ALi3612
     Public Function readALi(ByVal wFileName As String, ByVal tipoAli As Integer) As Boolean
 
         Dim bufferMemory As System.IO.BinaryReader
-        Dim passo, indice_i, READ_SAT, READ_TP As Integer
-        Dim finefile, inizio As Long
+        Dim passo, READ_SAT, READ_TP As Integer
+        Dim inizio As Long
 
         inizio = 0
-        finefile = 0
-        indice_i = 0
         Dim indice_nodo As Integer = 0
         READ_SAT = 0
         READ_TP = 0
@@ -196,13 +194,13 @@ Module Modulo_ALi3612
                 ' counts its own two bytes, hence chunk - 2.
                 bufferMemory.BaseStream.Position = wOFFSET_UD01 + 6
                 Dim chunk As Integer = bufferMemory.ReadByte() * 256 + bufferMemory.ReadByte()
-                Dim buffer_memory_sat_1 As Object
+                Dim lettoreUD01 As System.IO.BinaryReader
                 Do
-                    buffer_memory_sat_1 = New System.IO.BinaryReader(New System.IO.MemoryStream(bufferMemory.ReadBytes(chunk - 2)))
+                    lettoreUD01 = New System.IO.BinaryReader(New System.IO.MemoryStream(bufferMemory.ReadBytes(chunk - 2)))
                     chunk = bufferMemory.ReadByte() * 256 + bufferMemory.ReadByte()
                 Loop Until chunk = 65535 Or chunk = 0
                 ' A favourites block that cannot be read ends in the Catch below, as a bad record does.
-                If buffer_UD01(buffer_memory_sat_1, 0) = False Then Throw New System.IO.InvalidDataException()
+                If buffer_UD01(lettoreUD01, 0) = False Then Throw New System.IO.InvalidDataException()
             End If
 
             '** INIZIO LETTURA Gruppi
@@ -210,14 +208,13 @@ Module Modulo_ALi3612
                 bufferMemory.BaseStream.Position = wOFFSET_pref
                 ' This loop runs exactly once.
                 For z As Integer = wOFFSET_pref To wOFFSET_pref
-                    Dim otto As Object
-                    If tipoAli = 1 Then
+                    If tipoAli = SettingType.ALi3612 Then
                         ' Type 1 and type 5 differ only in the bytes around the 32 names: 402 +
                         ' 1056 + 1678 for type 1, 742 + 1056 + 1674 for type 5.
-                        otto = bufferMemory.ReadBytes(&H192)
+                        bufferMemory.ReadBytes(&H192)
                     End If
-                    If tipoAli = 5 Then
-                        otto = bufferMemory.ReadBytes(&H2E6)
+                    If tipoAli = SettingType.ALi3516 Then
+                        bufferMemory.ReadBytes(&H2E6)
                     End If
 
 
@@ -229,11 +226,11 @@ Module Modulo_ALi3612
                         nodePref.Descr_gruppo = Replace(System.Text.Encoding.UTF8.GetString(bufferMemory.ReadBytes(33)), vbNullChar, "")
                         w_tb_ALi3612_Grup.Add(nodePref)
                     Next
-                    If tipoAli = 1 Then
-                        otto = bufferMemory.ReadBytes(&H68E)
+                    If tipoAli = SettingType.ALi3612 Then
+                        bufferMemory.ReadBytes(&H68E)
                     End If
-                    If tipoAli = 5 Then
-                        otto = bufferMemory.ReadBytes(&H68A)
+                    If tipoAli = SettingType.ALi3516 Then
+                        bufferMemory.ReadBytes(&H68A)
                     End If
                 Next
             End If
@@ -265,7 +262,6 @@ Module Modulo_ALi3612
     Public Function WriteFileABS(ByVal wPath As String, ByVal pathFileBackup As String, ByVal tipoAli As Integer) As Boolean
 
         Dim wmemory As New System.IO.MemoryStream
-        Dim codifica As New System.Text.UTF8Encoding
         v_header_A = New System.IO.MemoryStream
         Dim bufferMemory As System.IO.BinaryReader
         Dim filetext As System.IO.FileStream
@@ -274,12 +270,12 @@ Module Modulo_ALi3612
         ' Converted to UInt16, so more than 65535 nodes in total throw OverflowException.
         Dim valuePointer As System.UInt16 = (w_tb_ALi3612_Sat.Count) + (w_tb_ALi3612_Tp.Count) + (w_tb_ALi3612_Ch.Count)
         '*************** LETTURA PARAMETRI SETTING ******************
-        If tipoAli = 5 Then
+        If tipoAli = SettingType.ALi3516 Then
             ' Type 5 places the same blocks &H800000 higher. Only types 1 and 5 set deltaALI; any
             ' other value keeps the one set earlier.
             deltaALI = &H800000
         End If
-        If tipoAli = 1 Then
+        If tipoAli = SettingType.ALi3612 Then
             deltaALI = &H0
         End If
         '*************** FINE LETTURA PARAMETRI SETTING ******************
@@ -301,7 +297,6 @@ Module Modulo_ALi3612
         wmemory.Write(System.BitConverter.GetBytes(valuePointer), 0, 2)
 
         Dim count_primo_passo As Integer = 0
-        Dim count_primo_file As Integer = 0
         ' indice_h1 must be 2 before the channel loop. ControllaPassoHeader increments it, so the
         ' first page break inside v_header_A gets index 3. That header follows the index-2 header
         ' written just before v_header_A.
@@ -407,7 +402,7 @@ Module Modulo_ALi3612
         '*****************************************************************
 
 
-        If tipoAli = 1 Then
+        If tipoAli = SettingType.ALi3612 Then
 
             ' The template supplies the bytes before and after the group names. Its 1056 default
             ' name bytes (&H420 = 32 × 33) are skipped and replaced by the current names.
@@ -430,7 +425,7 @@ Module Modulo_ALi3612
 
         End If
 
-        If tipoAli = 5 Then
+        If tipoAli = SettingType.ALi3516 Then
 
             Dim buffer_to_defaultRef As System.IO.BinaryReader = New System.IO.BinaryReader(System.IO.File.Open(Application.StartupPath & "/pref_FF0000.abs", System.IO.FileMode.Open))
             Dim buffer_to_copy As System.IO.BinaryReader = New System.IO.BinaryReader(New System.IO.MemoryStream(buffer_to_defaultRef.ReadBytes(3472)))
@@ -687,7 +682,7 @@ Module Modulo_ALi3612
                  Group Join tb3 In w_tb_ListaCanaliGenerali On tbList.id_gruppo Equals tb3.id Into tbList2 = Group _
                  Distinct _
                  From tb4 In tbList2.DefaultIfEmpty() _
-                 Select tb_pr = tb1, tb_xx = tbList, tb_ch = tb4
+                 Select tb_pr = tb1, tb_app = tbList, tb_ch = tb4
 
         For Each tb In q9
 
@@ -722,7 +717,7 @@ Module Modulo_ALi3612
             fav1.satPos = tb.tb_ch.satPos
             fav1.NomeSatellite = tb.tb_ch.NomeSatellite
             fav1.SID = tb.tb_ch.SID
-            fav1.idChannel = tb.tb_xx.id_gruppo
+            fav1.idChannel = tb.tb_app.id_gruppo
             fav1.CanaleName = tb.tb_pr.Descr_channel
             fav1.IDPreferiti = indice_fav
             fav1.TypeBouquet = 0
@@ -746,7 +741,7 @@ Module Modulo_ALi3612
     ''' groups come last.
     ''' </summary>
     Public Sub Generic_to_ALi3612()
-        Dim scartoPref, indice_pref, conta_ch As Integer
+        Dim tp_pre, indice_prog As Integer
         Dim campo As Object
         Dim indice_pre As Integer = -1
         Dim lnb_pre As String = ""
@@ -931,9 +926,8 @@ Module Modulo_ALi3612
                   From tb3 In tbList1.DefaultIfEmpty() _
                   Select ch_tb = tb1, tp_tb = tb3
 
-        scartoPref = -1
-        indice_pref = 0
-        conta_ch = 1
+        tp_pre = -1
+        indice_prog = 0
         For Each tb In pl1.Distinct()
             ' A channel with no written transponder (a cable channel, or one whose transponder
             ' Adeguamento_ALi3612 trimmed) has no node key, so it is left out.
@@ -942,13 +936,13 @@ Module Modulo_ALi3612
 
             ' The channel index restarts at 1 when the transponder id differs from the previous
             ' row. It is a 10-bit field, so at most 1023 channels fit per transponder.
-            If tb.tp_tb.tp_id <> scartoPref Then
-                indice_pref = 1
+            If tb.tp_tb.tp_id <> tp_pre Then
+                indice_prog = 1
             End If
 
             node_ch.sat_id = tb.tp_tb.sat_id
             node_ch.tp_id = tb.tp_tb.tp_id
-            node_ch.prog_id = indice_pref
+            node_ch.prog_id = indice_prog
             node_ch.level = 0
             node_ch.preset_flag = 0
             node_ch.av_flag = If(tb.ch_tb.Servicetype = 2, 0, 1)
@@ -963,17 +957,17 @@ Module Modulo_ALi3612
             node_ch.h264_flag = 0
 
             'Estrapolazione n preferito
-            Dim val As UInt32 = 0, max As UInt32 = 1
+            Dim maschera As UInt32 = 0, bit As UInt32 = 1
             Dim chnumpos = From e1 In w_tb_ListaPreferiti _
                            Where e1.idChannel = tb.ch_tb.id Select e1.IDBouquet + 1
             For Each n In chnumpos
                 ' Group n sets bit n - 1; the shift binds looser than the minus. Groups 1 and 3
                 ' give 1 + 4 = 5. Each channel/group pair must appear only once, because a repeat
                 ' adds the same bit twice and carries into the next bit.
-                val += max << n - 1
+                maschera += bit << n - 1
             Next
 
-            node_ch.fav_grp = val
+            node_ch.fav_grp = maschera
             node_ch.pmt_version = 0
             node_ch.service_type = tb.ch_tb.Servicetype
             node_ch.audio_channel = 2
@@ -1020,16 +1014,15 @@ Module Modulo_ALi3612
             Dim nodoApp As New ALi3612_PREF_channel
             nodoApp.sat_id = tb.tp_tb.sat_id
             nodoApp.tp_id = tb.tp_tb.tp_id
-            nodoApp.prog_id = indice_pref
+            nodoApp.prog_id = indice_prog
             ' id_gruppo holds the generic channel id, which the favourite rebuild below looks up.
             nodoApp.id_gruppo = tb.ch_tb.id
 
             wAppTb_Fav.Add(nodoApp)
 
 
-            scartoPref = tb.tp_tb.tp_id
-            indice_pref += 1
-            conta_ch += 1
+            tp_pre = tb.tp_tb.tp_id
+            indice_prog += 1
 
         Next
 
@@ -1145,8 +1138,6 @@ Module Modulo_ALi3612
         ' their channel. The others fill up to 6000; with 500 favourite channels, 5500 others fit.
         Dim tbM = (From cust In filtro Select cust.id).Intersect(From emp In w_tb_ListaPreferiti Select emp.idChannel)
         Dim tbM2 = (From cust In filtro Select cust.id).Except(From emp In w_tb_ListaPreferiti Select emp.idChannel)
-        Dim tot_canaliPre = filtro.Count
-        Dim tot_canaliPre_2 = tbM2.Count
         Dim tot_canaliM = tbM.Count
         '*****************
 
@@ -1195,18 +1186,18 @@ Module Modulo_ALi3612
         '******* processamento elementi TP ****************
         Dim cont_pre_3 As Integer = 0
         Dim cont_pre_4 As Integer = 0
-        Dim scartoLnb As Integer = -1
+        Dim pos_pre As Integer = -1
 
         w_tb_ListaSatelliti.Clear()
         ' Sorted by position so each position's rows are adjacent. The 256th distinct position
         ' ends the loop, and transponders past 1500 at one position are skipped.
         For Each tb In (From tbapp In tb_ListaSatelliti Where tbapp.position <> 9999 Order By tbapp.position, tbapp.frequency, tbapp.polarization, tbapp.symbol_rate, tbapp.fec_inner)
 
-            If tb.position <> scartoLnb Then
+            If tb.position <> pos_pre Then
 
                 cont_pre_3 += 1
                 cont_pre_4 = 0
-                scartoLnb = tb.position
+                pos_pre = tb.position
                 If cont_pre_3 > 255 Then Exit For
 
             End If
@@ -1443,10 +1434,10 @@ Module Modulo_ALi3612
 
             ' Type 1 requires "M3612" and type 5 requires "M3516" in the version. Any other type
             ' passes this check.
-            If InStr(versione.ToUpper, "M3612") = 0 And tipoALI = 1 Then
+            If InStr(versione.ToUpper, "M3612") = 0 And tipoALI = SettingType.ALi3612 Then
                 Return False
             End If
-            If InStr(versione.ToUpper, "M3516") = 0 And tipoALI = 5 Then
+            If InStr(versione.ToUpper, "M3516") = 0 And tipoALI = SettingType.ALi3516 Then
                 Return False
             End If
 
@@ -1468,12 +1459,12 @@ Module Modulo_ALi3612
             blocco.BaseStream.Position = Blocco_START_userdb
             posizioni = SearchBytePattern(wbuffsearchpref, blocco.ReadBytes(blocco.BaseStream.Length))
             If posizioni.Count > 0 Then
-                If tipoALI = 1 Then
+                If tipoALI = SettingType.ALi3612 Then
                     ' The group table starts a fixed distance before the last marker: 3132 bytes
                     ' for type 1, 3468 for type 5.
                     wOFFSET_pref = posizioni(posizioni.Count - 1) - 3132 + Blocco_START_userdb
                 End If
-                If tipoALI = 5 Then
+                If tipoALI = SettingType.ALi3516 Then
                     wOFFSET_pref = posizioni(posizioni.Count - 1) - 3468 + Blocco_START_userdb
                 End If
             End If
@@ -2272,7 +2263,7 @@ Module Modulo_ALi3612
             Dim descrizione As String = ""
             For i As Integer = 0 To campi.Length - 2
                 descrizione = campi(i)
-                Dim trovato As tabellaDati = wtb_blocco.FirstOrDefault(Function(f As tabellaDati) f.Descrizione = descrizione.ToString)
+                Dim trovato As tabellaDati = wtb_blocco.FirstOrDefault(Function(f As tabellaDati) f.Descrizione = descrizione)
                 If trovato Is Nothing Then
                     risultato &= "0;"
                 Else
