@@ -1,7 +1,6 @@
 Imports System.IO
 Imports SevenZip
 Imports ESettings_.Modulo_Generico
-Imports ObjectListView
 Imports Microsoft.Win32
 
 Partial Public Class eSettings
