@@ -205,10 +205,7 @@ Partial Public Class eSettings
     End Sub
 
     Public Sub InizializzaConnessioni(ByVal daMenu As Boolean)
-        Dim dirName As String = ""
-        Dim destinationDir As String = "http://updates.example/update_prod/"
 
-        Dim frmsplash As SplashScreen1 = My.Application.SplashScreen
         Dim myFtp As New ftp
 
         ' With no connection the splash bar jumps to 99 and the method returns. It shows no

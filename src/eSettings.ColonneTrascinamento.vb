@@ -180,15 +180,11 @@ Partial Public Class eSettings
         ' DropSink refers to the same event object, so setting Handled on it also sets it on e.
         Dim DropSink As ModelDropEventArgs = e ' salva le info dell'evento e le copia nella variabile DropSink
         Dim selezioni As IList = olvListaBouquet.SelectedObjects
-        Dim conta_obj As Integer = selezioni.Count
-        Dim selez_index() As Integer  ' contiene gli indici delle voci selezionate
-        Dim i As Integer = 0
         Dim idb As Integer = 0
 
         ' Every selected bouquet is compared with the target. A drop onto one of them skips the
         ' move, but the reselection and refresh below still run.
         If Not selezioni.Cast(Of Object).Any(Function(b) b.idbouquet = DropSink.TargetModel.idbouquet) Then     'controllo per non eseguire lo spostamento su se stessi
-            ReDim selez_index(conta_obj)
             Dim j As Integer = 0
             Dim Indice As Integer
             pos_ListaBouquet = DropSink.DropTargetIndex
@@ -238,7 +234,6 @@ Partial Public Class eSettings
 
     Private Sub olvListaPreferiti_ModelCanDrop(sender As Object, e As ModelDropEventArgs) Handles olvListaPreferiti.ModelCanDrop
         Dim idb As Integer = 0
-        Dim indx As Integer
 
         'tutte quante (lista canali, listabouquet)
         If e.SourceListView.Name = olvListaBouquet.Name Or e.SourceListView.Name = OlvListaCanali.Name And olvListaBouquet.SelectedItem Is Nothing Then
@@ -252,8 +247,6 @@ Partial Public Class eSettings
             ' The duplicate check runs only when s_Setting_Corrente is 7. Otherwise the drop is
             ' left to the default handling.
             If s_Setting_Corrente = 7 Then                               ' solo nella lista preferiti
-                Dim conta_obj As Integer = OlvListaCanali.SelectedObjects.Count       'canali selezionati da aggiungere ai preferiti
-                Dim tot_pref As Integer = olvListaPreferiti.Items.Count     'totale canali preferiti      
                 Dim indx_pref As Integer = -1
                 Dim msgerr As String = ""
                 For Each a As Object In OlvListaCanali.SelectedObjects

@@ -26,7 +26,6 @@ Partial Public Class eSettings
         Me.Cursor = Cursors.WaitCursor
 
         Dim _stream As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(_filename, False)
-        Dim riga As Double = 0
         _stream.WriteLine("eSettings+ - bouquet export")
         Try
             For Each vsource As Object In olvListaBouquet.SelectedObjects
@@ -170,8 +169,6 @@ Partial Public Class eSettings
         If myStream.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
 
         Application.DoEvents()
-
-        Dim riga As Integer = 0
 
         Dim _filename As String = myStream.FileName
         Dim _stream As StreamReader = My.Computer.FileSystem.OpenTextFileReader(_filename)

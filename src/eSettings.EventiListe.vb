@@ -21,7 +21,6 @@ Partial Public Class eSettings
             Dim lista As New List(Of ListaPreferiti)
             Dim objectsDragged As IList
             objectsDragged = olvListaPreferiti.SelectedObjects
-            Dim total As Integer = objectsDragged.Count
             t_idbouquet = objectsDragged(0).idbouquet
             For Each row In objectsDragged
                 'stop if there is no target row or source and dest is the same object

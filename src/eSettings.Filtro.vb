@@ -36,11 +36,7 @@ Partial Public Class eSettings
         If Not highlightingRenderer Is Nothing Then
             highlightingRenderer.Filter = filter1
         End If
-        Dim stopWatch As New Stopwatch
-        stopWatch.Start()
         olv.AdditionalFilter = filter1
-        stopWatch.Stop()
-        Dim objects1 As IList = CType(olv.Objects, IList)
 
     End Sub
 
