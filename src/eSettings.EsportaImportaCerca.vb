@@ -435,8 +435,8 @@ Partial Public Class eSettings
 
         ' On the last row the start stays put, so the search checks that row again instead of
         ' running past the end.
-        If SerachRow < OlvListaCanali.Items.Count - 1 Then SerachRow = SerachRow + 1
-        If SerachRow > OlvListaCanali.Items.Count Then
+        If SearchRow < OlvListaCanali.Items.Count - 1 Then SearchRow = SearchRow + 1
+        If SearchRow > OlvListaCanali.Items.Count Then
             Exit Sub
         End If
 
@@ -444,7 +444,7 @@ Partial Public Class eSettings
         Dim myColumn As OLVColumn = OlvListaCanali.GetColumn(0)
         OlvListaCanali.PrimarySortColumn = myColumn
 
-        Dim Riga As Integer = OlvListaCanali.FindMatchingRow(tsCerca_Testo.Text, SerachRow, SearchDirectionHint.Down)
+        Dim Riga As Integer = OlvListaCanali.FindMatchingRow(tsCerca_Testo.Text, SearchRow, SearchDirectionHint.Down)
         If Riga = -1 Then
             Exit Sub
         End If
@@ -453,23 +453,23 @@ Partial Public Class eSettings
         OlvListaCanali.Items(Riga).EnsureVisible()
 
         ' The next search continues from the found row. A miss leaves the position unchanged.
-        SerachRow = Riga
+        SearchRow = Riga
     End Sub
 
     Private Sub tsCerca_cercaSU_Click(sender As Object, e As System.EventArgs) Handles tsCerca_cercaSU.Click
         OlvListaCanali.Focus()
 
-        If SerachRow > OlvListaCanali.Items.Count Then
+        If SearchRow > OlvListaCanali.Items.Count Then
             Exit Sub
         End If
 
         ' Stepping back one row first keeps an upward search from finding the current row again.
-        If SerachRow > 0 Then SerachRow = SerachRow - 1
+        If SearchRow > 0 Then SearchRow = SearchRow - 1
 
         Dim myColumn As OLVColumn = OlvListaCanali.GetColumn(0)
         OlvListaCanali.PrimarySortColumn = myColumn
 
-        Dim Riga As Integer = OlvListaCanali.FindMatchingRow(tsCerca_Testo.Text, SerachRow, SearchDirectionHint.Up)
+        Dim Riga As Integer = OlvListaCanali.FindMatchingRow(tsCerca_Testo.Text, SearchRow, SearchDirectionHint.Up)
         If Riga = -1 Then
             Exit Sub
         End If
@@ -477,7 +477,7 @@ Partial Public Class eSettings
         OlvListaCanali.SelectedIndex = Riga
         OlvListaCanali.Items(Riga).EnsureVisible()
 
-        SerachRow = Riga
+        SearchRow = Riga
     End Sub
 
     Private Sub tsFiltro_Filtro_Click(sender As Object, e As System.EventArgs) Handles tsFiltro_Filtro.Click

@@ -450,7 +450,7 @@ Partial Public Class eSettings
         StatusStrip1.Items(6).Visible = True
         StatusStrip1.Items(7).Visible = False
         ' Starting a new search begins again from row 0.
-        SerachRow = 0
+        SearchRow = 0
     End Sub
 
     Private Sub cmsListaCanali_Filtro_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmsListaCanali_Filtro.Click

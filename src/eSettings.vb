@@ -250,7 +250,7 @@ Partial Public Class eSettings
     Private flag_numeri_canali_pref As Boolean = False
     Private pos_ListaBouquet As Integer = 0
     Private pos_ListaPreferiti As Integer = 0
-    Private SerachRow As Integer = 0
+    Private SearchRow As Integer = 0
     Private buffer_riga As IList
 
     Public Sub New()
