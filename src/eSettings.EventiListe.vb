@@ -167,13 +167,13 @@ Partial Public Class eSettings
     End Sub
     Private Sub olvListaBouquet_MouseDown(sender As Object, e As MouseEventArgs) Handles olvListaBouquet.MouseDown, olvListaPreferiti.MouseDown
         ' One field serves both lists and holds the selection from before the click.
-        flag_selectedindex = sender.selectedindex
+        selezione_precedente = sender.selectedindex
     End Sub
     Private Sub olvListaBouquet_MouseUp(sender As Object, e As MouseEventArgs) Handles olvListaBouquet.MouseUp, olvListaPreferiti.MouseUp
         ' A click on empty space clears the selection; restoring it keeps a bouquet and its
         ' favourites on screen.
         If sender.selectedindex = -1 AndAlso sender.selectedobjects.count = 0 Then
-            sender.SelectedIndex = flag_selectedindex
+            sender.SelectedIndex = selezione_precedente
         End If
     End Sub
     Private Sub olvListaBouquet_SelectionChanged(sender As Object, e As EventArgs) Handles olvListaBouquet.SelectionChanged

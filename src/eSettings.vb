@@ -246,7 +246,7 @@ Partial Public Class eSettings
     Private flag_canali_pref_Taglia As Boolean = True
     Private flag_canali_pref_copia As Boolean = True
     Private flag_canali_pref_Incolla As Boolean = False
-    Private flag_selectedindex As Integer = (-1)
+    Private selezione_precedente As Integer = (-1)
     Private flag_numeri_canali_pref As Boolean = False
     Private pos_ListaBouquet As Integer = 0
     Private pos_ListaPreferiti As Integer = 0
