@@ -27,37 +27,37 @@ Partial Public Class eSettings
     Friend WithEvents cmsListaCanali_InputIPTV As System.Windows.Forms.ToolStripMenuItem
 
     Private Sub olv_CellToolTipShowing(ByVal sender As Object, ByVal e As ToolTipShowingEventArgs)
-        Dim sw As ListaCanali
+        Dim canale As ListaCanali
         ' Only the first column gets the custom balloon; other columns keep the default tooltip.
         If e.ColumnIndex <> 0 Then
             Return
         End If
         ' Get the text directly from the column by looking it up in the row data
-        sw = OlvListaCanali.GetItem(e.RowIndex).RowObject
+        canale = OlvListaCanali.GetItem(e.RowIndex).RowObject
         e.Font = New Font("Microsoft Sans Serif", 14)
-        e.Title = sw.NomeCanale
+        e.Title = canale.NomeCanale
         e.IsBalloon = True
         e.StandardIcon = ToolTipControl.StandardIcons.Info
         e.Font = New Font("Microsoft Sans Serif", 9)
         ' Appending "" turns a Nothing field into an empty string; {0,-12} pads on the right, e.g.
         ' "Astra" becomes "Astra" plus seven spaces.
-        e.Text = String.Format("Satellite : {0,-12}", sw.NomeSatellite & "") & vbLf
-        e.Text &= String.Format("Provider : {0,-12}", sw.Provider & "") & vbLf & vbLf
+        e.Text = String.Format("Satellite : {0,-12}", canale.NomeSatellite & "") & vbLf
+        e.Text &= String.Format("Provider : {0,-12}", canale.Provider & "") & vbLf & vbLf
         ' For satPos 8888 only the frequency is shown; polarization, symbol rate and FEC are left
         ' out.
-        If sw.satPos = 8888 Then
-            e.Text &= String.Format("freq:{0,-8}", sw.frequency) & vbLf & vbLf
+        If canale.satPos = 8888 Then
+            e.Text &= String.Format("freq:{0,-8}", canale.frequency) & vbLf & vbLf
         Else
-            e.Text &= String.Format("freq:{0,-8}   pol:{1,-4} Sym:{2,-8}   FEC:{3,-8}", sw.frequency, sw.Polarization, sw.SymRate, sw.FEC) & vbLf & vbLf
+            e.Text &= String.Format("freq:{0,-8}   pol:{1,-4} Sym:{2,-8}   FEC:{3,-8}", canale.frequency, canale.Polarization, canale.SymRate, canale.FEC) & vbLf & vbLf
         End If
         ' Labels are padded to 10 characters and values to 8 so the three pairs line up across
         ' rows.
-        e.Text &= String.Format("{0,-10:D}{1,-8} {2,-10:D}{3,-8} {4,-10:D}{5,-8}", "SID:", sw.SID, "TID:", sw.TID, "NID:", sw.NID) & vbLf
-        e.Text &= String.Format("{0,-10:D}{1,-8} {2,-10:D}{3,-8} {4,-10:D}{5,-8} {6,-10:D}{7,-8}", "vPID:", sw.VPID, "aPID:", sw.Audio_pid, "PCR:", sw.PCRPID, "PMT:", sw.PMTPID) & vbLf & vbLf
+        e.Text &= String.Format("{0,-10:D}{1,-8} {2,-10:D}{3,-8} {4,-10:D}{5,-8}", "SID:", canale.SID, "TID:", canale.TID, "NID:", canale.NID) & vbLf
+        e.Text &= String.Format("{0,-10:D}{1,-8} {2,-10:D}{3,-8} {4,-10:D}{5,-8} {6,-10:D}{7,-8}", "vPID:", canale.VPID, "aPID:", canale.Audio_pid, "PCR:", canale.PCRPID, "PMT:", canale.PMTPID) & vbLf & vbLf
 
         ' A bouquet entry matches only when its service, channel id and satellite position all
         ' agree.
-        Dim lista As IEnumerable(Of ListaPreferiti) = From chso In tb_ListaPreferiti Where (chso.SID = sw.SID) And (chso.idChannel = sw.id) And (chso.satPos = sw.satPos)
+        Dim lista As IEnumerable(Of ListaPreferiti) = From pref In tb_ListaPreferiti Where (pref.SID = canale.SID) And (pref.idChannel = canale.id) And (pref.satPos = canale.satPos)
 
         ' No header is written when no bouquet holds the channel.
         If Not lista.Any() Then Return
