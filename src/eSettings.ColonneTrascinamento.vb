@@ -233,7 +233,7 @@ Partial Public Class eSettings
 #Region " olvListaPreferiti "
 
     Private Sub olvListaPreferiti_ModelCanDrop(sender As Object, e As ModelDropEventArgs) Handles olvListaPreferiti.ModelCanDrop
-        Dim idb As Integer = 0
+        Dim idCanale As Integer = 0
 
         'tutte quante (lista canali, listabouquet)
         If e.SourceListView.Name = olvListaBouquet.Name Or e.SourceListView.Name = OlvListaCanali.Name And olvListaBouquet.SelectedItem Is Nothing Then
@@ -250,10 +250,10 @@ Partial Public Class eSettings
                 Dim indx_pref As Integer = -1
                 Dim msgerr As String = ""
                 For Each a As Object In OlvListaCanali.SelectedObjects
-                    idb = a.id                            '  prende l'id del canale selezionato
+                    idCanale = a.id                            '  prende l'id del canale selezionato
                     ' Channels are matched by id. Each one already in the favourites adds its name
                     ' on its own line to the refusal message.
-                    indx_pref = tb_ListaPreferiti.FindIndex(Function(x) x.idChannel = idb) 'cerca se l'indice in tb_preferiti
+                    indx_pref = tb_ListaPreferiti.FindIndex(Function(x) x.idChannel = idCanale) 'cerca se l'indice in tb_preferiti
                     If indx_pref <> -1 Then                  'ad"index" del canale trovato
                         msgerr = msgerr & tb_ListaPreferiti.Item(indx_pref).CanaleName + vbLf
                     End If
