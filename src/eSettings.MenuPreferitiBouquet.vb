@@ -95,8 +95,8 @@ Partial Public Class eSettings
         ' Lock is set on the channel in tb_ListaCanaliGenerali, matched by idchannel, so it
         ' applies to that channel in every bouquet, not only the selected one.
         For Each item In olvListaPreferiti.SelectedObjects
-            Dim pos_bersaglio As Integer = item.idchannel
-            tb_ListaCanaliGenerali.Find(Function(c) c.id = pos_bersaglio).lock = True
+            Dim idCanale As Integer = item.idchannel
+            tb_ListaCanaliGenerali.Find(Function(c) c.id = idCanale).lock = True
         Next
 
         ' The channel list is reset to its first row and reloaded, then the bouquet selection
@@ -113,8 +113,8 @@ Partial Public Class eSettings
         Me.Cursor = Cursors.WaitCursor
 
         For Each item In olvListaPreferiti.SelectedObjects
-            Dim pos_bersaglio As Integer = item.idchannel
-            tb_ListaCanaliGenerali.Find(Function(c) c.id = pos_bersaglio).lock = False
+            Dim idCanale As Integer = item.idchannel
+            tb_ListaCanaliGenerali.Find(Function(c) c.id = idCanale).lock = False
         Next
 
         OlvListaCanali.SelectedIndex = 0
@@ -128,8 +128,8 @@ Partial Public Class eSettings
         Me.Cursor = Cursors.WaitCursor
 
         For Each item In olvListaPreferiti.SelectedObjects
-            Dim pos_bersaglio As Integer = item.idchannel
-            tb_ListaCanaliGenerali.Find(Function(c) c.id = pos_bersaglio).skip = True
+            Dim idCanale As Integer = item.idchannel
+            tb_ListaCanaliGenerali.Find(Function(c) c.id = idCanale).skip = True
         Next
 
         OlvListaCanali.SelectedIndex = 0
@@ -144,8 +144,8 @@ Partial Public Class eSettings
         Me.Cursor = Cursors.WaitCursor
 
         For Each item In olvListaPreferiti.SelectedObjects
-            Dim pos_bersaglio As Integer = item.idchannel
-            tb_ListaCanaliGenerali.Find(Function(c) c.id = pos_bersaglio).skip = False
+            Dim idCanale As Integer = item.idchannel
+            tb_ListaCanaliGenerali.Find(Function(c) c.id = idCanale).skip = False
         Next
 
         OlvListaCanali.SelectedIndex = 0
@@ -206,11 +206,11 @@ Partial Public Class eSettings
 
 
             'inserimento del preferito
-            Dim pos_bersaglio As Integer = myIDBouquet(0).idBouquet
+            Dim idb As Integer = myIDBouquet(0).idBouquet
             ' The new bouquet goes right after the last row of the selected bouquet. If that
             ' bouquet's rows sit at 4 to 7, it is inserted at 8. If none match, FindLastIndex
             ' returns -1 and it goes to index 0.
-            Dim pos_inserimento = tb_ListaPreferiti.FindLastIndex(Function(c) c.IDPreferiti > 0 And c.IDBouquet = pos_bersaglio) + 1
+            Dim pos_inserimento = tb_ListaPreferiti.FindLastIndex(Function(c) c.IDPreferiti > 0 And c.IDBouquet = idb) + 1
             tb_ListaPreferiti.Insert(pos_inserimento, canalePref)
         End If
 
@@ -226,12 +226,11 @@ Partial Public Class eSettings
         Dim myBouquets As IList
 
         Dim stmp As New frmMessageBox("Input", 2, msg009)
-        Dim flag_skip As Integer = 0
+        Dim idb As Integer = 0
 
 
         stmp.ShowDialog()
-        Dim test As Boolean = stmp.Risposta
-        If test = False Then Exit Sub
+        If stmp.Risposta = False Then Exit Sub
 
         Application.DoEvents()
         Me.Cursor = Cursors.WaitCursor
@@ -241,9 +240,9 @@ Partial Public Class eSettings
 
 
         For Each item In myBouquets
-            flag_skip = item.idBouquet
+            idb = item.idBouquet
             ' Every row with that IDBouquet is removed, both the bouquet row and its favourites.
-            tb_ListaPreferiti.RemoveAll(Function(c) c.IDBouquet = flag_skip)
+            tb_ListaPreferiti.RemoveAll(Function(c) c.IDBouquet = idb)
         Next
 
 
