@@ -136,11 +136,11 @@ Partial Public Class eSettings
         ' take over the UI thread.
         System.Windows.Forms.Application.DoEvents()
         Me.Cursor = Cursors.WaitCursor
-        Dim RigaTestata, RigaCanale, showPos As Integer
+        Dim RigaTestata, RigaCanale, idCanale As Integer
         For Each wRigaCanale In OlvListaCanali.SelectedObjects
-            showPos = wRigaCanale.id
+            idCanale = wRigaCanale.id
             ' Each pass copies the id into a local used straight away by the RemoveAll lambdas.
-            RigaCanale = showPos
+            RigaCanale = idCanale
             ' The channel is removed from the general table and from every favourites list that
             ' points to it. This way no favourite is left referring to a deleted id.
             tb_ListaCanaliGenerali.RemoveAll(Function(x) x.id = RigaCanale)
@@ -171,14 +171,14 @@ Partial Public Class eSettings
     Private Sub cmsListaCanali_Blocca_Attiva_Click(sender As System.Object, e As System.EventArgs) Handles cmsListaCanali_Blocca_Attiva.Click
         System.Windows.Forms.Application.DoEvents()
         Me.Cursor = Cursors.WaitCursor
-        Dim showPos As Integer
+        Dim idCanale As Integer
         For Each wRigaCanale In OlvListaCanali.SelectedObjects
-            showPos = wRigaCanale.id
+            idCanale = wRigaCanale.id
             ' Find returns the object held in the table, so the flag changes in place. ListaCanali
             ' must be a class, since assigning to a member of a returned structure does not
             ' compile. Find returns Nothing for an id missing from the table, so every row shown
             ' must still exist there.
-            tb_ListaCanaliGenerali.Find(Function(x) x.id = showPos).lock = True
+            tb_ListaCanaliGenerali.Find(Function(x) x.id = idCanale).lock = True
         Next
         ' Same refresh order as the other flag handlers: reset the selection, reload for the
         ' satellite, restore the bouquet position.
@@ -191,10 +191,10 @@ Partial Public Class eSettings
     Private Sub cmsListaCanali_Blocca_Disattiva_Click(sender As System.Object, e As System.EventArgs) Handles cmsListaCanali_Blocca_Disattiva.Click
         System.Windows.Forms.Application.DoEvents()
         Me.Cursor = Cursors.WaitCursor
-        Dim showPos As Integer
+        Dim idCanale As Integer
         For Each wRigaCanale In OlvListaCanali.SelectedObjects
-            showPos = wRigaCanale.id
-            tb_ListaCanaliGenerali.Find(Function(x) x.id = showPos).lock = False
+            idCanale = wRigaCanale.id
+            tb_ListaCanaliGenerali.Find(Function(x) x.id = idCanale).lock = False
         Next
         OlvListaCanali.SelectedIndex = 0
         cbSatelliti_SelectedIndexChanged(sender, e)
@@ -205,10 +205,10 @@ Partial Public Class eSettings
     Private Sub cmsListaCanali_Nascondi_Attiva_Click(sender As System.Object, e As System.EventArgs) Handles cmsListaCanali_Nascondi_Attiva.Click
         System.Windows.Forms.Application.DoEvents()
         Me.Cursor = Cursors.WaitCursor
-        Dim showPos As Integer
+        Dim idCanale As Integer
         For Each wRigaCanale In OlvListaCanali.SelectedObjects
-            showPos = wRigaCanale.id
-            tb_ListaCanaliGenerali.Find(Function(x) x.id = showPos).skip = True
+            idCanale = wRigaCanale.id
+            tb_ListaCanaliGenerali.Find(Function(x) x.id = idCanale).skip = True
         Next
         OlvListaCanali.SelectedIndex = 0
         cbSatelliti_SelectedIndexChanged(sender, e)
@@ -219,10 +219,10 @@ Partial Public Class eSettings
     Private Sub cmsListaCanali_Nascondi_Disattiva_Click(sender As System.Object, e As System.EventArgs) Handles cmsListaCanali_Nascondi_Disattiva.Click
         System.Windows.Forms.Application.DoEvents()
         Me.Cursor = Cursors.WaitCursor
-        Dim showPos As Integer
+        Dim idCanale As Integer
         For Each wRigaCanale In OlvListaCanali.SelectedObjects
-            showPos = wRigaCanale.id
-            tb_ListaCanaliGenerali.Find(Function(x) x.id = showPos).skip = False
+            idCanale = wRigaCanale.id
+            tb_ListaCanaliGenerali.Find(Function(x) x.id = idCanale).skip = False
         Next
         OlvListaCanali.SelectedIndex = 0
         cbSatelliti_SelectedIndexChanged(sender, e)
@@ -233,10 +233,10 @@ Partial Public Class eSettings
     Private Sub cmsListaCanali_Criptato_Attiva_Click(sender As System.Object, e As System.EventArgs) Handles cmsListaCanali_Criptato_Attiva.Click
         System.Windows.Forms.Application.DoEvents()
         Me.Cursor = Cursors.WaitCursor
-        Dim showPos As Integer
+        Dim idCanale As Integer
         For Each wRigaCanale In OlvListaCanali.SelectedObjects
-            showPos = wRigaCanale.id
-            tb_ListaCanaliGenerali.Find(Function(x) x.id = showPos).criptato = True
+            idCanale = wRigaCanale.id
+            tb_ListaCanaliGenerali.Find(Function(x) x.id = idCanale).criptato = True
         Next
         OlvListaCanali.SelectedIndex = 0
         cbSatelliti_SelectedIndexChanged(sender, e)
@@ -247,10 +247,10 @@ Partial Public Class eSettings
     Private Sub cmsListaCanali_Criptato_Disattiva_Click(sender As System.Object, e As System.EventArgs) Handles cmsListaCanali_Criptato_Disattiva.Click
         System.Windows.Forms.Application.DoEvents()
         Me.Cursor = Cursors.WaitCursor
-        Dim showPos As Integer
+        Dim idCanale As Integer
         For Each wRigaCanale In OlvListaCanali.SelectedObjects
-            showPos = wRigaCanale.id
-            tb_ListaCanaliGenerali.Find(Function(x) x.id = showPos).criptato = False
+            idCanale = wRigaCanale.id
+            tb_ListaCanaliGenerali.Find(Function(x) x.id = idCanale).criptato = False
         Next
         OlvListaCanali.SelectedIndex = 0
         cbSatelliti_SelectedIndexChanged(sender, e)
