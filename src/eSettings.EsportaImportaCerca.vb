@@ -13,13 +13,13 @@ Partial Public Class eSettings
     ''' Field order must match the indices read by the import below.
     ''' </summary>
     Private Sub cmsListaBouquet_Esporta_Click(sender As Object, e As System.EventArgs) Handles cmsListaBouquet_Esporta.Click
-        Dim myStream = New SaveFileDialog()
+        Dim dialogo = New SaveFileDialog()
 
-        myStream.Filter = "eSettings+ import/export (*.dsc) |*.dsc;"
+        dialogo.Filter = "eSettings+ import/export (*.dsc) |*.dsc;"
 
-        If myStream.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
-        Dim _filename As String = myStream.FileName
-        myStream.Dispose()
+        If dialogo.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
+        Dim _filename As String = dialogo.FileName
+        dialogo.Dispose()
 
         Application.DoEvents()
 
@@ -162,20 +162,20 @@ Partial Public Class eSettings
     ''' are reused, and every favourite is appended under new bouquet ids.
     ''' </summary>
     Private Sub cmsListaBouquet_Importa_Click(sender As Object, e As System.EventArgs) Handles cmsListaBouquet_Importa.Click
-        Dim myStream As New OpenFileDialog()
+        Dim dialogo As New OpenFileDialog()
 
-        myStream.Filter = "eSettings+ import/export (*.dsc) |*.dsc;"
+        dialogo.Filter = "eSettings+ import/export (*.dsc) |*.dsc;"
 
-        If myStream.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
+        If dialogo.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
 
         Application.DoEvents()
 
-        Dim _filename As String = myStream.FileName
+        Dim _filename As String = dialogo.FileName
         Dim _stream As StreamReader = My.Computer.FileSystem.OpenTextFileReader(_filename)
         ' Only the first line is checked. A file with any other first line is rejected before any
         ' list is changed.
-        Dim qq As String() = Split(_stream.ReadLine, ";")
-        If qq(0) <> "eSettings+ - bouquet export" Then
+        Dim intestazione As String() = Split(_stream.ReadLine, ";")
+        If intestazione(0) <> "eSettings+ - bouquet export" Then
             _stream.Close()
             Dim frmMsg As New frmMessageBox("Display", 5, msg034)
             frmMsg.ShowDialog()
@@ -320,14 +320,14 @@ Partial Public Class eSettings
                     Dim tx As String = ""
                     ' A satellite already known at this position keeps its name. Otherwise the
                     ' channel's satellite name from the file is used.
-                    Dim idseat As Integer = tb_ListaSatelliti.FindIndex(Function(p) p.position = SatPostmp)
+                    Dim idsat As Integer = tb_ListaSatelliti.FindIndex(Function(p) p.position = SatPostmp)
 
-                    If idseat = -1 Then
+                    If idsat = -1 Then
 
                         tx = _Parts(15)
 
                     Else
-                        tx = tb_ListaSatelliti.FirstOrDefault(Function(_t1) _t1.position = SatPostmp).SatName
+                        tx = tb_ListaSatelliti.FirstOrDefault(Function(s) s.position = SatPostmp).SatName
                     End If
 
                     ' A transponder entry is added only when none exists for this position, TID and
