@@ -441,8 +441,7 @@ Partial Public Class eSettings
         End If
 
         ' Column 0 is made the sort column so the search runs against it.
-        Dim myColumn As OLVColumn = OlvListaCanali.GetColumn(0)
-        OlvListaCanali.PrimarySortColumn = myColumn
+        OlvListaCanali.PrimarySortColumn = OlvListaCanali.GetColumn(0)
 
         Dim Riga As Integer = OlvListaCanali.FindMatchingRow(tsCerca_Testo.Text, SearchRow, SearchDirectionHint.Down)
         If Riga = -1 Then
@@ -466,8 +465,7 @@ Partial Public Class eSettings
         ' Stepping back one row first keeps an upward search from finding the current row again.
         If SearchRow > 0 Then SearchRow = SearchRow - 1
 
-        Dim myColumn As OLVColumn = OlvListaCanali.GetColumn(0)
-        OlvListaCanali.PrimarySortColumn = myColumn
+        OlvListaCanali.PrimarySortColumn = OlvListaCanali.GetColumn(0)
 
         Dim Riga As Integer = OlvListaCanali.FindMatchingRow(tsCerca_Testo.Text, SearchRow, SearchDirectionHint.Up)
         If Riga = -1 Then
