@@ -17,7 +17,7 @@ Partial Public Class eSettings
         Dim pos As Integer = 0
         ' A drag that starts in the favourites list is a reorder; any other source adds channels
         ' from the channel list.
-        If e.SourceListView.Name.ToString = olvListaPreferiti.Name.ToString Then
+        If e.SourceListView.Name = olvListaPreferiti.Name Then
             Dim lista As New List(Of ListaPreferiti)
             Dim objectsDragged As IList
             objectsDragged = olvListaPreferiti.SelectedObjects
@@ -142,7 +142,7 @@ Partial Public Class eSettings
                                      Select t)
             Else
                 listaCanaliGriglia = (From t As ListaCanali In tb_ListaCanaliGenerali
-                                     Where CType(t.satPos, Integer) = cbsatelliti.SelectedItem.value
+                                     Where t.satPos = cbsatelliti.SelectedItem.value
                                      Select t)
             End If
         Else
@@ -155,7 +155,7 @@ Partial Public Class eSettings
             Else
                 listaCanaliGriglia = (From t As ListaCanali In tb_ListaCanaliGenerali
                                      Where ((cbTipo.SelectedItem.value = 1 And t.IPTV = False And t.radio = True) Or (cbTipo.SelectedItem.value = 0 And t.IPTV = False And t.radio = False) _
-                                    Or (cbTipo.SelectedItem.value = 3 And t.IPTV = True) Or (cbTipo.SelectedItem.value = 2 And t.dati = True)) And (CType(t.satPos, Integer) = cbsatelliti.SelectedItem.value)
+                                    Or (cbTipo.SelectedItem.value = 3 And t.IPTV = True) Or (cbTipo.SelectedItem.value = 2 And t.dati = True)) And (t.satPos = cbsatelliti.SelectedItem.value)
                                      Select t)
             End If
         End If
@@ -214,7 +214,7 @@ Partial Public Class eSettings
     End Sub
 
 #End Region
-#Region "Relaod"
+#Region "Reload"
     Public Function refresh_olvListaBouquet() As Boolean
         ' One row per distinct name, ID and type, so a bouquet whose entries differ in name
         ' appears more than once.
