@@ -218,7 +218,7 @@ Partial Public Class eSettings
             ' Keeps the same bouquet selected after the move. Example: selection at 2, one item,
             ' target 5, eight rows gives 5-1+0=4. Dropping on the last row, with six rows and
             ' target 5, gives 5-1+1=5.
-            pos_ListaBouquet = CInt(DropSink.DropTargetIndex - sender.selectedindices.count + If(sender.items.count = DropSink.DropTargetIndex + 1, 1, 0))
+            pos_ListaBouquet = DropSink.DropTargetIndex - sender.selectedindices.count + If(sender.items.count = DropSink.DropTargetIndex + 1, 1, 0)
         Else
             pos_ListaBouquet = DropSink.DropTargetIndex
         End If
