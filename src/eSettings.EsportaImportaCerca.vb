@@ -13,20 +13,19 @@ Partial Public Class eSettings
     ''' Field order must match the indices read by the import below.
     ''' </summary>
     Private Sub cmsListaBouquet_Esporta_Click(sender As Object, e As System.EventArgs) Handles cmsListaBouquet_Esporta.Click
-        Dim myStream = New SaveFileDialog()
+        Dim dialogo = New SaveFileDialog()
 
-        myStream.Filter = "eSettings+ import/export (*.dsc) |*.dsc;"
+        dialogo.Filter = "eSettings+ import/export (*.dsc) |*.dsc;"
 
-        If myStream.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
-        Dim _filename As String = myStream.FileName
-        myStream.Dispose()
+        If dialogo.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
+        Dim _filename As String = dialogo.FileName
+        dialogo.Dispose()
 
         Application.DoEvents()
 
         Me.Cursor = Cursors.WaitCursor
 
         Dim _stream As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(_filename, False)
-        Dim riga As Double = 0
         _stream.WriteLine("eSettings+ - bouquet export")
         Try
             For Each vsource As Object In olvListaBouquet.SelectedObjects
@@ -163,22 +162,20 @@ Partial Public Class eSettings
     ''' are reused, and every favourite is appended under new bouquet ids.
     ''' </summary>
     Private Sub cmsListaBouquet_Importa_Click(sender As Object, e As System.EventArgs) Handles cmsListaBouquet_Importa.Click
-        Dim myStream As New OpenFileDialog()
+        Dim dialogo As New OpenFileDialog()
 
-        myStream.Filter = "eSettings+ import/export (*.dsc) |*.dsc;"
+        dialogo.Filter = "eSettings+ import/export (*.dsc) |*.dsc;"
 
-        If myStream.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
+        If dialogo.ShowDialog() = Windows.Forms.DialogResult.Cancel Then Exit Sub
 
         Application.DoEvents()
 
-        Dim riga As Integer = 0
-
-        Dim _filename As String = myStream.FileName
+        Dim _filename As String = dialogo.FileName
         Dim _stream As StreamReader = My.Computer.FileSystem.OpenTextFileReader(_filename)
         ' Only the first line is checked. A file with any other first line is rejected before any
         ' list is changed.
-        Dim qq As String() = Split(_stream.ReadLine, ";")
-        If qq(0) <> "eSettings+ - bouquet export" Then
+        Dim intestazione As String() = Split(_stream.ReadLine, ";")
+        If intestazione(0) <> "eSettings+ - bouquet export" Then
             _stream.Close()
             Dim frmMsg As New frmMessageBox("Display", 5, msg034)
             frmMsg.ShowDialog()
@@ -323,14 +320,14 @@ Partial Public Class eSettings
                     Dim tx As String = ""
                     ' A satellite already known at this position keeps its name. Otherwise the
                     ' channel's satellite name from the file is used.
-                    Dim idseat As Integer = tb_ListaSatelliti.FindIndex(Function(p) p.position = SatPostmp)
+                    Dim idsat As Integer = tb_ListaSatelliti.FindIndex(Function(p) p.position = SatPostmp)
 
-                    If idseat = -1 Then
+                    If idsat = -1 Then
 
                         tx = _Parts(15)
 
                     Else
-                        tx = tb_ListaSatelliti.FirstOrDefault(Function(_t1) _t1.position = SatPostmp).SatName
+                        tx = tb_ListaSatelliti.FirstOrDefault(Function(s) s.position = SatPostmp).SatName
                     End If
 
                     ' A transponder entry is added only when none exists for this position, TID and
@@ -438,16 +435,15 @@ Partial Public Class eSettings
 
         ' On the last row the start stays put, so the search checks that row again instead of
         ' running past the end.
-        If SerachRow < OlvListaCanali.Items.Count - 1 Then SerachRow = SerachRow + 1
-        If SerachRow > OlvListaCanali.Items.Count Then
+        If SearchRow < OlvListaCanali.Items.Count - 1 Then SearchRow = SearchRow + 1
+        If SearchRow > OlvListaCanali.Items.Count Then
             Exit Sub
         End If
 
         ' Column 0 is made the sort column so the search runs against it.
-        Dim myColumn As OLVColumn = OlvListaCanali.GetColumn(0)
-        OlvListaCanali.PrimarySortColumn = myColumn
+        OlvListaCanali.PrimarySortColumn = OlvListaCanali.GetColumn(0)
 
-        Dim Riga As Integer = OlvListaCanali.FindMatchingRow(tsCerca_Testo.Text, SerachRow, SearchDirectionHint.Down)
+        Dim Riga As Integer = OlvListaCanali.FindMatchingRow(tsCerca_Testo.Text, SearchRow, SearchDirectionHint.Down)
         If Riga = -1 Then
             Exit Sub
         End If
@@ -456,23 +452,22 @@ Partial Public Class eSettings
         OlvListaCanali.Items(Riga).EnsureVisible()
 
         ' The next search continues from the found row. A miss leaves the position unchanged.
-        SerachRow = Riga
+        SearchRow = Riga
     End Sub
 
     Private Sub tsCerca_cercaSU_Click(sender As Object, e As System.EventArgs) Handles tsCerca_cercaSU.Click
         OlvListaCanali.Focus()
 
-        If SerachRow > OlvListaCanali.Items.Count Then
+        If SearchRow > OlvListaCanali.Items.Count Then
             Exit Sub
         End If
 
         ' Stepping back one row first keeps an upward search from finding the current row again.
-        If SerachRow > 0 Then SerachRow = SerachRow - 1
+        If SearchRow > 0 Then SearchRow = SearchRow - 1
 
-        Dim myColumn As OLVColumn = OlvListaCanali.GetColumn(0)
-        OlvListaCanali.PrimarySortColumn = myColumn
+        OlvListaCanali.PrimarySortColumn = OlvListaCanali.GetColumn(0)
 
-        Dim Riga As Integer = OlvListaCanali.FindMatchingRow(tsCerca_Testo.Text, SerachRow, SearchDirectionHint.Up)
+        Dim Riga As Integer = OlvListaCanali.FindMatchingRow(tsCerca_Testo.Text, SearchRow, SearchDirectionHint.Up)
         If Riga = -1 Then
             Exit Sub
         End If
@@ -480,7 +475,7 @@ Partial Public Class eSettings
         OlvListaCanali.SelectedIndex = Riga
         OlvListaCanali.Items(Riga).EnsureVisible()
 
-        SerachRow = Riga
+        SearchRow = Riga
     End Sub
 
     Private Sub tsFiltro_Filtro_Click(sender As Object, e As System.EventArgs) Handles tsFiltro_Filtro.Click

@@ -17,11 +17,10 @@ Partial Public Class eSettings
         Dim pos As Integer = 0
         ' A drag that starts in the favourites list is a reorder; any other source adds channels
         ' from the channel list.
-        If e.SourceListView.Name.ToString = olvListaPreferiti.Name.ToString Then
+        If e.SourceListView.Name = olvListaPreferiti.Name Then
             Dim lista As New List(Of ListaPreferiti)
             Dim objectsDragged As IList
             objectsDragged = olvListaPreferiti.SelectedObjects
-            Dim total As Integer = objectsDragged.Count
             t_idbouquet = objectsDragged(0).idbouquet
             For Each row In objectsDragged
                 'stop if there is no target row or source and dest is the same object
@@ -143,7 +142,7 @@ Partial Public Class eSettings
                                      Select t)
             Else
                 listaCanaliGriglia = (From t As ListaCanali In tb_ListaCanaliGenerali
-                                     Where CType(t.satPos, Integer) = cbsatelliti.SelectedItem.value
+                                     Where t.satPos = cbsatelliti.SelectedItem.value
                                      Select t)
             End If
         Else
@@ -156,7 +155,7 @@ Partial Public Class eSettings
             Else
                 listaCanaliGriglia = (From t As ListaCanali In tb_ListaCanaliGenerali
                                      Where ((cbTipo.SelectedItem.value = 1 And t.IPTV = False And t.radio = True) Or (cbTipo.SelectedItem.value = 0 And t.IPTV = False And t.radio = False) _
-                                    Or (cbTipo.SelectedItem.value = 3 And t.IPTV = True) Or (cbTipo.SelectedItem.value = 2 And t.dati = True)) And (CType(t.satPos, Integer) = cbsatelliti.SelectedItem.value)
+                                    Or (cbTipo.SelectedItem.value = 3 And t.IPTV = True) Or (cbTipo.SelectedItem.value = 2 And t.dati = True)) And (t.satPos = cbsatelliti.SelectedItem.value)
                                      Select t)
             End If
         End If
@@ -168,13 +167,13 @@ Partial Public Class eSettings
     End Sub
     Private Sub olvListaBouquet_MouseDown(sender As Object, e As MouseEventArgs) Handles olvListaBouquet.MouseDown, olvListaPreferiti.MouseDown
         ' One field serves both lists and holds the selection from before the click.
-        flag_selectedindex = sender.selectedindex
+        selezione_precedente = sender.selectedindex
     End Sub
     Private Sub olvListaBouquet_MouseUp(sender As Object, e As MouseEventArgs) Handles olvListaBouquet.MouseUp, olvListaPreferiti.MouseUp
         ' A click on empty space clears the selection; restoring it keeps a bouquet and its
         ' favourites on screen.
         If sender.selectedindex = -1 AndAlso sender.selectedobjects.count = 0 Then
-            sender.SelectedIndex = flag_selectedindex
+            sender.SelectedIndex = selezione_precedente
         End If
     End Sub
     Private Sub olvListaBouquet_SelectionChanged(sender As Object, e As EventArgs) Handles olvListaBouquet.SelectionChanged
@@ -215,7 +214,7 @@ Partial Public Class eSettings
     End Sub
 
 #End Region
-#Region "Relaod"
+#Region "Reload"
     Public Function refresh_olvListaBouquet() As Boolean
         ' One row per distinct name, ID and type, so a bouquet whose entries differ in name
         ' appears more than once.
