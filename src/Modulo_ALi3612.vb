@@ -632,7 +632,7 @@ Module Modulo_ALi3612
             nodoC.AudioChannel = tb.ch_tb.audio_channel
             nodoC.AC3Delay = -1
             nodoC.PCMDelay = -1
-            nodoC.SubtitlePD = tb.ch_tb.subtitle_pid
+            nodoC.SubtitlePID = tb.ch_tb.subtitle_pid
             nodoC.TeletextPID = tb.ch_tb.teletext_pid
             nodoC.SFlags = -1
 
@@ -988,7 +988,7 @@ Module Modulo_ALi3612
             node_ch.reserved = 0
             node_ch.country = 0
             node_ch.provider_lock = 0
-            node_ch.subtitle_pid = If(tb.ch_tb.SubtitlePD = -1, 0, tb.ch_tb.SubtitlePD)
+            node_ch.subtitle_pid = If(tb.ch_tb.SubtitlePID = -1, 0, tb.ch_tb.SubtitlePID)
             node_ch.teletext_pid = If(tb.ch_tb.TeletextPID = -1, 0, tb.ch_tb.TeletextPID)
             node_ch.cur_audio = 0
             node_ch.cas_count = 0

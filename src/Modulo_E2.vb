@@ -404,7 +404,7 @@ Public Module Modulo_E2
             ch.AudioChannel = sv.AudioChannel
             ch.AC3Delay = sv.AC3Delay
             ch.PCMDelay = sv.PCMDelay
-            ch.SubtitlePD = sv.SubtitlePID
+            ch.SubtitlePID = sv.SubtitlePID
             ch.TeletextPID = sv.TeletextPID
             ch.SFlags = sv.Flags
             ch.ServiceNumber = sv.ServiceNumber
@@ -653,7 +653,7 @@ Public Module Modulo_E2
             sv.AudioChannel = ch.AudioChannel
             sv.AC3Delay = ch.AC3Delay
             sv.PCMDelay = ch.PCMDelay
-            sv.SubtitlePID = If(ch.SubtitlePD > 0, ch.SubtitlePD, -1)
+            sv.SubtitlePID = If(ch.SubtitlePID > 0, ch.SubtitlePID, -1)
             w_tb_E2_Service.Add(sv)
             If Not servPerCanale.ContainsKey(ch.id) Then servPerCanale.Add(ch.id, sv)
         Next

@@ -944,7 +944,7 @@ Module Modulo_NeutrinoHD
             tb_ListaCanali.AudioChannel = -1
             tb_ListaCanali.AC3Delay = -1
             tb_ListaCanali.PCMDelay = -1
-            tb_ListaCanali.SubtitlePD = -1
+            tb_ListaCanali.SubtitlePID = -1
             tb_ListaCanali.TeletextPID = no_servizio.tb_ch.TXTPid
             tb_ListaCanali.SFlags = 0
             tb_ListaCanali.ServiceNumber = 0

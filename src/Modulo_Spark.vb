@@ -742,7 +742,7 @@ Module Modulo_Spark
                     .AudioChannel = -1
                     .AC3Delay = -1
                     .PCMDelay = -1
-                    .SubtitlePD = -1
+                    .SubtitlePID = -1
                     .SFlags = -1
                     .ServiceNumber = 0
                     ' Spark's 0 TV / 1 radio becomes the DVB service type the other readers store.

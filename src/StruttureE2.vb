@@ -129,7 +129,7 @@ Public Class ListaCanali
     Property AudioChannel As Integer = -1
     Property AC3Delay As Integer = -1
     Property PCMDelay As Integer = -1
-    Property SubtitlePD As Integer = -1
+    Property SubtitlePID As Integer = -1
     Property TeletextPID As Integer = -1
     Property SFlags As Integer = -1
     Property ServiceNumber As Integer = -1

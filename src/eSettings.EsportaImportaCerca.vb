@@ -104,7 +104,7 @@ Partial Public Class eSettings
                         sTmp &= rowInfo.tb_chan.AudioChannel.ToString & "|"
                         sTmp &= rowInfo.tb_chan.AC3Delay.ToString & "|"
                         sTmp &= rowInfo.tb_chan.PCMDelay.ToString & "|"
-                        sTmp &= rowInfo.tb_chan.SubtitlePD.ToString & "|"
+                        sTmp &= rowInfo.tb_chan.SubtitlePID.ToString & "|"
                         sTmp &= rowInfo.tb_chan.TeletextPID.ToString & "|"
                         sTmp &= rowInfo.tb_chan.SFlags.ToString & "|"
                         sTmp &= rowInfo.tb_chan.ServiceNumber.ToString & "|"
@@ -277,7 +277,7 @@ Partial Public Class eSettings
                         xT.AudioChannel = _Parts(43)
                         xT.AC3Delay = _Parts(44)
                         xT.PCMDelay = _Parts(45)
-                        xT.SubtitlePD = _Parts(46)
+                        xT.SubtitlePID = _Parts(46)
                         xT.TeletextPID = _Parts(47)
                         xT.SFlags = _Parts(48)
                         xT.ServiceNumber = _Parts(49)

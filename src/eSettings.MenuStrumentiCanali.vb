@@ -405,7 +405,7 @@ Partial Public Class eSettings
             outpuRiga = outpuRiga & riga.AudioChannel.ToString & ";"
             outpuRiga = outpuRiga & riga.AC3Delay.ToString & ";"
             outpuRiga = outpuRiga & riga.PCMDelay.ToString & ";"
-            outpuRiga = outpuRiga & riga.SubtitlePD.ToString & ";"
+            outpuRiga = outpuRiga & riga.SubtitlePID.ToString & ";"
             outpuRiga = outpuRiga & riga.TeletextPID.ToString & ";"
             outpuRiga = outpuRiga & riga.SFlags.ToString & ";"
             outpuRiga = outpuRiga & riga.ServiceNumber.ToString & ";"

@@ -150,7 +150,7 @@ Public Class frmModificaCanale
                                       New Buff(2, des_AudioChannel, rigaCanale.AudioChannel, 5, Nothing, tip_AudioChannel, True, 14),
                               New Buff(2, des_AC3Delay, rigaCanale.AC3Delay, 5, Nothing, tip_AC3Delay, True, 15),
                               New Buff(2, des_PCMDelay, rigaCanale.PCMDelay, 5, Nothing, tip_PCMDelay, True, 16),
-                              New Buff(2, des_SubtitlePD, rigaCanale.SubtitlePD, 5, Nothing, tip_SubtitlePD, True, 17),
+                              New Buff(2, des_SubtitlePD, rigaCanale.SubtitlePID, 5, Nothing, tip_SubtitlePD, True, 17),
                               New Buff(2, des_TeletextPID, rigaCanale.TeletextPID, 5, Nothing, tip_TeletextPID, True, 18),
                               New Buff(2, des_Audio_pid, rigaCanale.Audio_pid, 10, Nothing, tip_Audio_pid, True, 19),
                               New Buff(2, des_Audio_type, rigaCanale.Audio_type, 10, Nothing, tip_Audio_type, True, 20),
@@ -673,7 +673,7 @@ Public Class frmModificaCanale
             rowapp.AudioChannel = olvListaField.Items(13).SubItems.Item(2).Text
             rowapp.AC3Delay = olvListaField.Items(14).SubItems.Item(2).Text
             rowapp.PCMDelay = olvListaField.Items(15).SubItems.Item(2).Text
-            rowapp.SubtitlePD = olvListaField.Items(16).SubItems.Item(2).Text
+            rowapp.SubtitlePID = olvListaField.Items(16).SubItems.Item(2).Text
             rowapp.TeletextPID = olvListaField.Items(17).SubItems.Item(2).Text
 
             ' The count assumes each PID is followed by a semicolon. "101;102;" splits into three
