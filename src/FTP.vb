@@ -166,8 +166,8 @@ Public Class ftp
             Dim risCode As Boolean
 
             ' -1 sets fail-if-exists, so the download fails when fileClient already exists. 32 is
-            ' the archive attribute for the new file. 0 is FTP_TRANSFER_TYPE_UNKNOWN, which
-            ' WinINet treats as binary.
+            ' the archive attribute for the new file. WinINet treats
+            ' FTP_TRANSFER_TYPE_UNKNOWN as binary.
             risCode = FtpGetFile(INetConn, fileServer, fileClient, -1, 32, FTP_TRANSFER_TYPE_UNKNOWN, 0)
             If risCode = False Then
                 Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
@@ -185,7 +185,7 @@ Public Class ftp
         Try
             Dim ris As Boolean
 
-            ' Flags 0 is FTP_TRANSFER_TYPE_UNKNOWN, the same transfer type that ReadFTP uses.
+            ' FTP_TRANSFER_TYPE_UNKNOWN is the same transfer type that ReadFTP uses.
             ris = FtpPutFile(INetConn, fileClient, fileServer, FTP_TRANSFER_TYPE_UNKNOWN, 0)
             If ris = False Then
                 Errore = New Win32Exception(Marshal.GetLastWin32Error()).Message
